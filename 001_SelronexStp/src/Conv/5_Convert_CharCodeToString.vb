@@ -1,0 +1,3 @@
+Namespace Conv
+
+End Namespace

@@ -1,0 +1,9 @@
+Imports System.Windows.Forms
+
+Namespace Custom
+
+    Public Class DataGridViewNumericUpDownCell
+
+    End Class
+
+End Namespace

@@ -1,0 +1,9 @@
+Namespace Log
+''' <summary>
+''' Sec is 0 and is the default; Min is 1.
+''' </summary>
+Public Enum IntervalUnitIndex
+  Sec
+  Min
+End Enum
+End Namespace

@@ -1,0 +1,4 @@
+Partial Class frm89DebugValue
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frm89Measure
+    Inherits System.Windows.Forms.Form
+
+End Class
