@@ -3,7 +3,7 @@ Option Strict On
 
 Namespace Protocol.AmbHandle
 Public Class EchoBack
-    Inherits Selronex.Stp.Protocol.Base
+    Inherits Selronex.Stp.Protocol.AmbHandle.Base
 
     Public Sub New()
         InitializeReadHandle(CByte(32))

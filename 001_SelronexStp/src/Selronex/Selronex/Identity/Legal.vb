@@ -2,7 +2,7 @@ Imports Selronex.Stp
 Imports System.Text
 
 
-Namespace Global.Selronex.Selronex.Identity
+Namespace Global.Selronex.Identity
 ''' <summary>
 ''' Fixed legal notice strings for display.
 ''' </summary>

@@ -1,5 +1,5 @@
 Imports Selronex.Stp
-Namespace Global.Selronex.Selronex.Identity
+Namespace Global.Selronex.Identity
 Public Class Web
 #Region "Web"
     ''' <summary>

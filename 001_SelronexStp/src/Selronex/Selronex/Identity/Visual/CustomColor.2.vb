@@ -1,5 +1,5 @@
 Imports Selronex.Stp
-Namespace Global.Selronex.Selronex.Identity.Visual
+Namespace Global.Selronex.Identity.Visual
     ''' <summary>
     ''' These have the same names and values as the Tellerix enums but are distinct types, so
     ''' crossing namespaces needs an explicit cast.

@@ -2,7 +2,7 @@ Imports Selronex.Stp
 Imports System.Drawing
 
 
-Namespace Global.Selronex.Selronex.Identity.Visual
+Namespace Global.Selronex.Identity.Visual
 ''' <summary>
 ''' Fixed brand colours. Each getter builds a new Color, and all colours are opaque unless an alpha
 ''' parameter is given.

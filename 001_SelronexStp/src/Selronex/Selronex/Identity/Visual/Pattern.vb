@@ -2,7 +2,7 @@ Imports Selronex.Stp
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 
-Namespace Global.Selronex.Selronex.Identity.Visual
+Namespace Global.Selronex.Identity.Visual
     ''' <summary>
     ''' Fills a caller's bitmap with a diagonal brand gradient. Each property draws onto the given
     ''' Bitmap and returns that same instance.

@@ -1,5 +1,5 @@
 Imports Selronex.Stp
-Namespace Global.Selronex.Selronex.Identity.Visual
+Namespace Global.Selronex.Identity.Visual
     ''' <summary>
     ''' Logo proportions come from a fixed 591 × 154 reference, and every size here derives from
     ''' that ratio.
