@@ -26,7 +26,7 @@ Public Module GlobalVariable
     Public _IsAdminMode As Boolean           ' Administratorモードフラグ
 
     '********  インスタンス化したもの  ********
-    Public _Stp As Layer                     ' STP Layer
+    Public _Stp As Protocol.Application.Layer ' STP Layer
     Public _Config As Config.Collection      ' Configクラス
     Public _Log As Log.Collection            ' Logマネージャ
 
@@ -36,7 +36,7 @@ Public Module GlobalVariable
     Public Sub InitializeApplicationMode()
 
         ' Administratorモードかを判定
-        _IsAdminMode = Defined.AppInfo.ConfirmAdministratorModeAvailable()
+        _IsAdminMode = Stp.Defined.AppInfo.ConfirmAdministratorModeAvailable()
 
         ' Administrator mode implies Service mode, so the service check is skipped.
         If (_IsAdminMode) Then          ' Administratorとして実行した
@@ -47,7 +47,7 @@ Public Module GlobalVariable
 
             ' This is reached only when not running as administrator. Service mode then
             ' depends solely on this check.
-            _IsServiceMode = Defined.AppInfo.ConfirmServiceModeAvailable()
+            _IsServiceMode = Stp.Defined.AppInfo.ConfirmServiceModeAvailable()
         End If
 
     End Sub
@@ -61,7 +61,7 @@ Public Module GlobalVariable
         '================================================================================================
         '      各Classのインスタンスを生成
         '================================================================================================
-        _Stp = New Layer                    ' STP Layer
+        _Stp = New Protocol.Application.Layer   ' STP Layer
         _Config = New Config.Collection     ' コンフィグ設定
         _Log = New Log.Collection           ' ロギング
 

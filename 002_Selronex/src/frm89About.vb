@@ -104,7 +104,7 @@ Public Class frm89About
                 .BackColor = Color.Transparent
 
             Else
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.alpha88)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Location = New Point(250, 0)
                 .Size = New Size(Width - .Left, 135)
                 .BackColor = Color.Transparent
@@ -200,7 +200,7 @@ Public Class frm89About
             .Parent = pnlBack
             .BackColor = Color.Transparent
             .Font = Stp.UI.Defined.Font(FontStyle.Bold, 14.0!)
-            .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.alpha88)
+            .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
             ' Each label is placed 10 px below the one before it, so these blocks must run in this
             ' order.
             .Location = New Point(lblProduct.Left, lblProduct.Top + lblProduct.Height + 10)
@@ -228,7 +228,7 @@ Public Class frm89About
                 .Parent = pnlBack
                 .BackColor = Color.Transparent
                 .Font = New Font("Arial", 9.0!, FontStyle.Bold)
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.alpha88)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Location = New Point(lblProduct.Left, lblProduct2.Top + lblProduct2.Height + 10)
                 .Text = strArg.ToString
             End If
@@ -246,7 +246,7 @@ Public Class frm89About
                 .Parent = pnlBack
                 .BackColor = Color.Transparent
                 .Font = New Font("Arial", 6.0!, FontStyle.Regular)
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.alpha88)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Location = New Point(lblVer.Left, lblVer.Top + lblVer.Height + 10)
                 .Text = Tellerix.Identity.Legal.CopyrightStatement(Stp.Defined.AppInfo.ReleaseYear)
             End If
@@ -267,7 +267,7 @@ Public Class frm89About
                 .AutoSize = False
                 .Font = New Font("Arial", 6.0!, FontStyle.Regular)
                 .BackColor = Color.Transparent
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.alpha88)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Size = New Size(280, 85)
                 .Text = Tellerix.Identity.Legal.Warning
                 .Location = New Point(lblCopyrights.Left, lblCopyrights.Top + lblCopyrights.Height + 10)

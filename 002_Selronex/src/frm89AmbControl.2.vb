@@ -14,20 +14,20 @@ Partial Public Class frm89AmbControl
 
 #Region " Event "
 #Region " Form "
-    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Call Initialize()
     End Sub
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Call Me.BeginDialogProc()
     End Sub
 
-    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cleared before the form closes, so Comm_Activated starts no new processing while the
         ' dialog shuts down.
         _Dialog.Activated = False
     End Sub
 
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Call Me.EndDialogProc()
     End Sub
 #End Region

@@ -72,7 +72,7 @@ Partial Public Class frm89AmbControl
                 Select Case .ColumnIndex
                     ' Only the index column is centered; the others keep the default near
                     ' alignment.
-                    Case HeaderIndex.Index : StrFmt.Alignment = StringAlignment.Center
+                    Case HeaderIndex.No : StrFmt.Alignment = StringAlignment.Center
                 End Select
                 StrFmt.LineAlignment = StringAlignment.Center
 
@@ -111,13 +111,13 @@ Partial Public Class frm89AmbControl
             ' pumped. Without DoEvents, IsBusy would stay True and this loop would never end.
             Do While bgwStw.IsBusy
                 System.Threading.Thread.Sleep(1)
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
             Loop
         End If
 
         ' Form and AmbControl settings are saved before disposing, while the controls still hold
         ' their values.
-        _Config.Forms.Form.Item(FormIndex.AmbControl).SaveFormProperty(Me)
+        _Config.Forms.Form(FormIndex.AmbControl).SaveFormProperty(Me)
         _Config.AmbControl.SaveXml(_Config.AmbControl, Nothing)
 
         InitializeEventHandler(False)
@@ -183,73 +183,73 @@ Partial Public Class frm89AmbControl
                     ' a second read of an item that is still pending.
                     If Not _Stp.Data.EepromImage(0).IsReadProcessing Then
                         _Stp.Data.EepromImage(0).IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadTunSetEep, False)
+                        _Stp.Enqueue(ProcessIndex.ReadEepromImage0, False)
                     End If
                     If Not _Stp.Data.AmbHandle.Scale.IsReadProcessing Then
                         _Stp.Data.AmbHandle.Scale.IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadScale, True)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, True)
                     End If
                     If Not _Stp.Data.AmbHandle.TuningSetting.IsReadProcessing Then
                         _Stp.Data.AmbHandle.TuningSetting.IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadTunSetAmb, True)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTuningSetting, True)
                     End If
                     If Not _Stp.Data.AmbHandle.TestBox.IsReadProcessing Then
                         _Stp.Data.AmbHandle.TestBox.IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadTestBox, True)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTestBox, True)
                     End If
                     If Not _Stp.Data.AmbHandle.TestCurrent.IsReadProcessing Then
                         _Stp.Data.AmbHandle.TestCurrent.IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadTestCrnt, True)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTestCurrent, True)
                     End If
                     If Not _Stp.Data.AmbHandle.TuningPosition.IsReadProcessing Then
                         _Stp.Data.AmbHandle.TuningPosition.IsReadProcessing = True
-                        _Stp.Enqueue(ProcessIndex.ReadTunPos, True)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTuningPosition, True)
                     End If
                 End With
 
             Case ProcIndex.ReadScale
-                _Stp.Enqueue(ProcessIndex.ReadScale, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, False)
             Case ProcIndex.ReadTunSetAmb
                 ClearIndication(Index)
-                _Stp.Enqueue(ProcessIndex.ReadTunSetAmb, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleTuningSetting, False)
             Case ProcIndex.ReadTunSetEep
                 ClearIndication(Index)
                 With _Stp.Data.EepromImage(0)
                     .SetReadParamAddress(Def.TunSetAddr)
                     .SetReadParamSize(Def.TunSetSize)
                 End With
-                _Stp.Enqueue(ProcessIndex.ReadTunSetEep, False)
+                _Stp.Enqueue(ProcessIndex.ReadEepromImage0, False)
             Case ProcIndex.ReadTestBox
                 ClearIndication(Index)
-                _Stp.Enqueue(ProcessIndex.ReadTestBox, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleTestBox, False)
             Case ProcIndex.ReadTestCrnt
-                _Stp.Enqueue(ProcessIndex.ReadTestCrnt, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleTestCurrent, False)
             Case ProcIndex.ReadTunPos
-                _Stp.Enqueue(ProcessIndex.ReadTunPos, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleTuningPosition, False)
             Case ProcIndex.WriteTunSetAmb
                 _Stp.Data.AmbHandle.TuningSetting.SetWriteParamHandle(Me.MakeCommStringsTuning)
-                _Stp.Enqueue(ProcessIndex.WriteTunSetAmb, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbHandleTuningSetting, False)
             Case ProcIndex.WriteTunSetEep
                 With _Stp.Data.EepromImage(0)
                     .SetWriteParamAddress(Def.TunSetAddr)
                     .SetWriteParamData(Me.MakeCommStringsTuning)
                 End With
-                _Stp.Enqueue(ProcessIndex.WriteTunSetEep, False)
+                _Stp.Enqueue(ProcessIndex.WriteEepromImage0, False)
             Case ProcIndex.WriteTestBox
                 ' The Data cell must hold at least 72 characters. Only the 64 characters after the
                 ' first 8 are sent as the pattern, and a shorter value or an empty selection
                 ' throws here.
                 Dim TestBoxData As String = Me.dgvTestbox.SelectedRows(0).Cells(3).Value.ToString.Substring(8, 64)
                 _Stp.Data.AmbHandle.TestBox.SetWriteParamHandle(TestBoxData)
-                _Stp.Enqueue(ProcessIndex.WriteTestBox, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbHandleTestBox, False)
             Case ProcIndex.WriteTestCrnt
                 _Stp.Data.AmbHandle.TestCurrent.SetWriteParamHandle(Me.MakeCommStringTestCurrent(_Stp.Data.AmbHandle.TestCurrent.FullScaleValueCurrent))
-                _Stp.Enqueue(ProcessIndex.WriteTestCrnt, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbHandleTestCurrent, False)
             Case ProcIndex.WriteTestBoxOn, ProcIndex.WriteTestBoxOff
                 ' The on or off code is chosen by whether Index is WriteTestBoxOn. Both cases go
                 ' through the same WriteTestBox process.
                 _Stp.Data.AmbHandle.TestBox.SetWriteParamHandle(Def.CodeTextBoxCmd(Index = ProcIndex.WriteTestBoxOn))
-                _Stp.Enqueue(ProcessIndex.WriteTestBox, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbHandleTestBox, False)
             Case ProcIndex.WriteCmd
                 With _Stp.Data.AmbHandle.Position
                     .SetWriteParamCommand(0, Obj.GetCheckedHex(_chkCmd(0), _chkCmd(0).Count, False))
@@ -257,12 +257,12 @@ Partial Public Class frm89AmbControl
                     .ApplyWriteParam()
                 End With
                 ' The command check boxes are reset only after the position write has been queued.
-                _Stp.Enqueue(ProcessIndex.WritePosition, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbHandlePosition, False)
                 Me.InitializeAmbCommandItem()
             Case ProcIndex.WriteLev
-                _Stp.Enqueue(ProcessIndex.WriteLev, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbLevitateCommand, False)
             Case ProcIndex.WriteDelev
-                _Stp.Enqueue(ProcessIndex.WriteDelev, False)
+                _Stp.Enqueue(ProcessIndex.WriteAmbDelevitateCommand, False)
         End Select
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class frm89AmbControl
                     Else
                         _Crnt.Retry += 1
                         If Not _Crnt.IsRetryFailed Then
-                            _Stp.Enqueue(ProcessIndex.ReadScale, False)
+                            _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, False)
                             Exit Sub
                         Else
                             UpdateMessage(ShortMessage.InitializationFailure, True)
@@ -609,7 +609,7 @@ Partial Public Class frm89AmbControl
                     ' whole request ends as failed.
                     _Crnt.Retry += 1
                     If Not _Crnt.IsRetryFailed Then
-                        _Stp.Enqueue(ProcessIndex.ReadTunSetAmb, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTuningSetting, False)
                         Exit Sub
                     Else
                         UpdateMessage(ShortMessage.InitializationFailure, True)
@@ -663,7 +663,7 @@ Partial Public Class frm89AmbControl
                 Else
                     _Crnt.Retry += 1
                     If Not _Crnt.IsRetryFailed Then
-                        _Stp.Enqueue(ProcessIndex.ReadTestBox, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleTestBox, False)
                         Exit Sub
                     Else
                         UpdateMessage(ShortMessage.InitializationFailure, True)

@@ -50,7 +50,7 @@ Partial Public Class frm89AmbControl
                             If Not ._Crnt.IsRetryFailed Then
                                 ' The same read is queued again. The next reply comes back into
                                 ' this method and takes the same checks.
-                                _Stp.Enqueue(Protocol.ProcessIndex.TestCrnt, False)
+                                _Stp.Enqueue(Protocol.ProcessIndex.ReadAmbHandleTestCurrent, False)
                                 Return
                             Else
                                 ' Once retries are used up, the whole procedure ends as failed, so
@@ -120,7 +120,7 @@ Partial Public Class frm89AmbControl
                             ._Crnt.Retry += 1                 'Each initialize have one retry
 
                             If Not ._Crnt.IsRetryFailed Then
-                                _Stp.Enqueue(Protocol.ProcessIndex.TunPos, False)
+                                _Stp.Enqueue(Protocol.ProcessIndex.ReadAmbHandleTuningPosition, False)
                                 Return
                             Else
                                 .UpdateMessage(Defined.ShortMessage.InitializationFailure, True)
@@ -190,7 +190,7 @@ Partial Public Class frm89AmbControl
                             ._Crnt.Retry += 1                 'Each initialize have one retry
 
                             If Not ._Crnt.IsRetryFailed Then
-                                _Stp.Enqueue(Protocol.ProcessIndex.ReadTunSetEep, False)
+                                _Stp.Enqueue(Protocol.ProcessIndex.ReadEepromImage0, False)
                                 Return
                             Else
                                 .UpdateMessage(Defined.ShortMessage.InitializationFailure, True)
@@ -242,7 +242,7 @@ Partial Public Class frm89AmbControl
     ''' </summary>
     Private Sub CheckCommWrite(Comm As Protocol.AmbHandle.Position)
         With Me
-            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WritePos Then
+            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WriteCmd Then
                 ' ProcIndex is cleared before the result is checked, so a late or repeated reply
                 ' of this type fails the guard above and is ignored.
                 ._Dialog.ProcIndex = ProcIndex.None             'Reset
@@ -305,7 +305,7 @@ Partial Public Class frm89AmbControl
             If ._Dialog.Activated Then
                 ' Three different procedures share the TestBox reply, and all three end the same
                 ' way.
-                If ._Dialog.ProcIndex = ProcIndex.WriteTestBox OrElse ._Dialog.ProcIndex = ProcIndex.WrPWMAmb OrElse ._Dialog.ProcIndex = ProcIndex.WrPWMEep Then
+                If ._Dialog.ProcIndex = ProcIndex.WriteTestBox OrElse ._Dialog.ProcIndex = ProcIndex.WriteTestBoxOn OrElse ._Dialog.ProcIndex = ProcIndex.WriteTestBoxOff Then
                     ._Dialog.ProcIndex = ProcIndex.None         'Reset
 
                     'Return NAK
@@ -332,7 +332,7 @@ Partial Public Class frm89AmbControl
 
     Private Sub CheckCommWrite(Comm As Protocol.AmbHandle.TestCurrent)
         With Me
-            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WrTestCrnt Then
+            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WriteTestCrnt Then
                 ._Dialog.ProcIndex = ProcIndex.None             'Reset
 
                 'Return NAK
@@ -390,7 +390,7 @@ Partial Public Class frm89AmbControl
 
     Private Sub CheckCommWrite(Comm As Protocol.N3.AmbLevitateCommand)
         With Me
-            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WrAmbLevCmd Then
+            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WriteLev Then
                 ._Dialog.ProcIndex = ProcIndex.None             'Reset
 
                 'Return NAK
@@ -416,7 +416,7 @@ Partial Public Class frm89AmbControl
 
     Private Sub CheckCommWrite(Comm As Protocol.N3.AmbDelevitateCommand)
         With Me
-            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WrAmbDelevCmd Then
+            If ._Dialog.Activated AndAlso ._Dialog.ProcIndex = ProcIndex.WriteDelev Then
                 ._Dialog.ProcIndex = ProcIndex.None             'Reset
 
                 'Return NAK
@@ -855,7 +855,7 @@ Partial Public Class frm89AmbControl
             '
             '   Update Opt Tun 
             '
-            Dim tsddbOptTun As ToolStripMenuItem = DirectCast(.tsddbOpt.DropDownItems(MenuOptIndex.Tun), ToolStripMenuItem)
+            Dim tsddbOptTun As ToolStripMenuItem = DirectCast(.tsddbOpt.DropDownItems(MenuOptIndex.TunSet), ToolStripMenuItem)
             Dim itm_cnt As Integer = tsddbOptTun.DropDownItems.Count
 
             For itm_idx = 0 To itm_cnt - 1

@@ -925,7 +925,7 @@ Partial Public Class frm89AmbMemory
                 End With
                 ' Only the read setting is sent here. ProcessAfterReadDataSetting queues the data
                 ' read itself once the status bit reports ready.
-                _Stp.Enqueue(Protocol.ProcessIndex.AmbHandleReadDataSetting, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteAmbHandleReadDataSetting, True)
             Case ProcIndex.Read
                 MemAddr = Convert.ToInt32(nudEditAddr0.Value).ToString("X8")
                 MemOffset = 0
@@ -952,7 +952,7 @@ Partial Public Class frm89AmbMemory
                     .SetWriteParamCommand(IsLong)
                     .ApplyWriteParam()
                 End With
-                _Stp.Enqueue(Protocol.ProcessIndex.AmbHandleReadDataSetting, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteAmbHandleReadDataSetting, True)
             Case ProcIndex.Write
                 MemAddr = Convert.ToInt32(nudEditAddr0.Value).ToString("X8")
                 MemOffset = 0
@@ -978,7 +978,7 @@ Partial Public Class frm89AmbMemory
                 End With
                 ' ProcessAfterWriteDataSetting sends the data itself, after bit 8 of the status
                 ' confirms this setting.
-                _Stp.Enqueue(Protocol.ProcessIndex.AmbHandleWriteDataSetting, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteAmbHandleWriteDataSetting, True)
         End Select
     End Sub
 
@@ -994,7 +994,7 @@ Partial Public Class frm89AmbMemory
                 Method.Wait(1)
             End If
         End While
-        _Stp.Enqueue(Protocol.ProcessIndex.AmbHandleReadData, True)
+        _Stp.Enqueue(Protocol.ProcessIndex.ReadAmbHandleData, True)
     End Sub
     Private Sub ProcessAfterWriteDataSetting()
         ' This is the same wait as the read path, but on bit 8 of AmbStatus(0). The value to write
@@ -1035,7 +1035,7 @@ Partial Public Class frm89AmbMemory
         ' for dual longs.
         _Stp.Data.AmbHandle.Data.SetWriteParamHandle(ValueToWrite.ToString())
 
-        _Stp.Enqueue(Protocol.ProcessIndex.AmbHandleWriteData, True)
+        _Stp.Enqueue(Protocol.ProcessIndex.WriteAmbHandleData, True)
     End Sub
     Private Sub ProcessAfterDataRead()
         If _IsDialogClosed = False Then

@@ -9,11 +9,6 @@ Partial Public Class frm89AmbMonitor
 #Region "Declarations"
 
     ''' <summary>
-    ''' ToolTip control for communication.
-    ''' </summary>
-    Private WithEvents tipComm As ToolTip
-
-    ''' <summary>
     ''' Timer control for communication.
     ''' </summary>
     Private WithEvents tmrCycle As Timer
@@ -66,7 +61,7 @@ Partial Public Class frm89AmbMonitor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         ' All components are created in Initialize, so no handler may use them before Load has
         ' run.
         Initialize()
@@ -78,7 +73,7 @@ Partial Public Class frm89AmbMonitor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Started from Shown rather than Load, so dialog processing begins only after the form has
         ' first been displayed and Initialize has finished.
         BeginDialogProc()
@@ -90,7 +85,7 @@ Partial Public Class frm89AmbMonitor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is cancelled whenever CheckDialogClosable returns False, so FormClosed and
         ' EndDialogProc run only after it has allowed the close.
         e.Cancel = Not CheckDialogClosable()
@@ -102,7 +97,7 @@ Partial Public Class frm89AmbMonitor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' Runs after a close that was not cancelled.
         EndDialogProc()
     End Sub
@@ -426,7 +421,7 @@ Partial Public Class frm89AmbMonitor
         ' first reading.
         DrawPosition()
         DrawVibrationComponent(Amb.Vib.H)
-        DrawVibrationComponent(Amb.Vib.V)
+        DrawVibrationComponent(Amb.Vib.B)
 
         'Loads the setting for 89 AMBR.
         _Config.AmbMonitor.Initialize(_Config.AmbMonitor, Nothing)

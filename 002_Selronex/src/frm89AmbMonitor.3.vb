@@ -458,9 +458,9 @@ Partial Public Class frm89AmbMonitor
 
         ' The vibration legend colors are indexed by ShaftIndex, so they match the H, B, Z
         ' order of the vibration lists.
-        Me.lblItemVibCompH.ForeColor = Def.ColorVib(frm89AmbMonitor.ShaftIndex.H)
-        Me.lblItemVibCompB.ForeColor = Def.ColorVib(frm89AmbMonitor.ShaftIndex.B)
-        Me.lblItemVibCompZ.ForeColor = Def.ColorVib(frm89AmbMonitor.ShaftIndex.Z)
+        Me.lblItemVibCompH.ForeColor = Def.ColorVib(Stp.Item.Amb.Vib.H)
+        Me.lblItemVibCompB.ForeColor = Def.ColorVib(Stp.Item.Amb.Vib.B)
+        Me.lblItemVibCompZ.ForeColor = Def.ColorVib(Stp.Item.Amb.Vib.Z)
         With Me.lblCrntSum
             .BackColor = Stp.UI.Defined.ColorDefaultBack
             .Text = String.Empty

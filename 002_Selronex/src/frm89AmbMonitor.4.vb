@@ -98,7 +98,7 @@ Partial Public Class frm89AmbMonitor
             _Log.Amb.Stop()
 
             While (_Log.Amb.IsBusy)
-                Wait(10)
+                Method.Wait(10)
             End While
 
         End If
@@ -180,7 +180,7 @@ Partial Public Class frm89AmbMonitor
 
         ' プログレスバーを初期化します。
 
-        UpdateProgressValue(tspbProg, 0, -1, True)
+        Obj.UpdateProgressValue(tspbProg, 0, -1, True)
 
         ' 対応するＳＴＰが接続されていない場合は、再リンク要求メッセージ後、終了します。
 
@@ -295,7 +295,7 @@ Partial Public Class frm89AmbMonitor
                     ' same read twice. The True argument is the interrupt flag, as named in
                     ' PrepareCommAmbId.
                     _Stp.Data.AmbHandle.Scale.IsReadProcessing = True
-                    _Stp.Enqueue(ProcessIndex.AmbScale89, True)
+                    _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, True)
                 End If
 
                 ' カートリッジＩＤ（加変する場合あり）
@@ -306,14 +306,14 @@ Partial Public Class frm89AmbMonitor
 
                 If Not (_Stp.Data.AmbHandle.Position.IsReadProcessing) Then
                     _Stp.Data.AmbHandle.Position.IsReadProcessing = True
-                    _Stp.Enqueue(ProcessIndex.AmbPosition89, True)
+                    _Stp.Enqueue(ProcessIndex.ReadAmbHandlePosition, True)
                 End If
 
                 ' 残量
 
                 If Not (_Stp.Data.AmbHandle.Current.IsReadProcessing) Then
                     _Stp.Data.AmbHandle.Current.IsReadProcessing = True
-                    _Stp.Enqueue(ProcessIndex.AmbCurrent89, True)
+                    _Stp.Enqueue(ProcessIndex.ReadAmbHandleCurrent, True)
                 End If
 
             Case ProcIndex.ReadAmbScale
@@ -328,7 +328,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' 通信を指示します。
 
-                _Stp.Enqueue(ProcessIndex.AmbScale89, False)
+                _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, False)
 
             Case ProcIndex.ReadAmbId
 
@@ -373,22 +373,22 @@ Partial Public Class frm89AmbMonitor
             Case _Crnt.Initialized(2)
 
                 _Crnt.AmbIdIndex = frm89AmbMonitor.ValueIndex.AmbIdCtrlVer
-                ContentsIndex = AmbHandle.ContentsIndex.CtrlComponentNo
+                ContentsIndex = AmbHandle.ContentsIndex.AmbCtrlVersion
 
             Case _Crnt.Initialized(3)
 
                 _Crnt.AmbIdIndex = frm89AmbMonitor.ValueIndex.AmbIdCtrlDscrp
-                ContentsIndex = AmbHandle.ContentsIndex.CtrlDiscription
+                ContentsIndex = AmbHandle.ContentsIndex.AmbCtrlDescription
 
             Case _Crnt.Initialized(4)
 
                 _Crnt.AmbIdIndex = frm89AmbMonitor.ValueIndex.AmbIdPrmVer
-                ContentsIndex = AmbHandle.ContentsIndex.PrmComponentNo
+                ContentsIndex = AmbHandle.ContentsIndex.AmbParamVersion
 
             Case _Crnt.Initialized(5)
 
                 _Crnt.AmbIdIndex = frm89AmbMonitor.ValueIndex.AmbIdPrmDscrp
-                ContentsIndex = AmbHandle.ContentsIndex.PrmDiscription
+                ContentsIndex = AmbHandle.ContentsIndex.AmbParamDescription
 
             ' Once all four items are read, nothing is enqueued. The pass ends only when every
             ' other item is also complete.
@@ -432,7 +432,7 @@ Partial Public Class frm89AmbMonitor
 
         ' 通信を指示します。
 
-        _Stp.Enqueue(ProcessIndex.AmbId89, IsInterrupted)
+        _Stp.Enqueue(ProcessIndex.ReadAmbHandleIdentification, IsInterrupted)
 
         Return True
 
@@ -470,7 +470,7 @@ Partial Public Class frm89AmbMonitor
 
                         ' メッセージを消す時間を待機します。
 
-                        If Not (_Dialog.Wait(WaitCommCompleted)) Then Exit Sub
+                        If Not (_Dialog.Wait(Stp.UI.Defined.WaitCommCompleted)) Then Exit Sub
 
                         ' プログレスバーを消します。
 
@@ -692,7 +692,7 @@ Partial Public Class frm89AmbMonitor
         ' 通信中断中、ビジー時、<ALT>キー無効の場合は一時中断／再開を行いません。
 
         If Not (_Stp.IsAborted) AndAlso _
-               AltKeyDown(False) AndAlso _
+               Operation.AltKeyDown(False) AndAlso _
               Not (_Log.Amb.IsBusy) Then
 
             ' 一時停止中フラグを設定します。
@@ -799,8 +799,8 @@ Partial Public Class frm89AmbMonitor
 
                     ' 通信の指示を行います。
 
-                    _Stp.Enqueue(ProcessIndex.AmbPosition89, False)
-                    _Stp.Enqueue(ProcessIndex.AmbCurrent89, False)
+                    _Stp.Enqueue(ProcessIndex.ReadAmbHandlePosition, False)
+                    _Stp.Enqueue(ProcessIndex.ReadAmbHandleCurrent, False)
 
                 End If
 
@@ -939,7 +939,7 @@ Partial Public Class frm89AmbMonitor
 
                         ' 通信を指示します。
 
-                        _Stp.Enqueue(ProcessIndex.AmbScale89, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleScale, False)
 
                         ' The counter is the single _Crnt.Retry shared by all items, and
                         ' BeginCommProc(Index) resets it to 0 before each single re-read. After
@@ -976,7 +976,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' プログレスバーを進行させます。
 
-                UpdateProgressValue(tspbProg, -1, -1, True)
+                Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
                 ' 初期化済みフラグを設定します。
 
@@ -1104,7 +1104,7 @@ Partial Public Class frm89AmbMonitor
 
                         ' 通信を指示します。
 
-                        _Stp.Enqueue(ProcessIndex.AmbId89, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleIdentification, False)
 
                         Exit Sub
 
@@ -1136,7 +1136,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' プログレスバーを進行させます。
 
-                UpdateProgressValue(tspbProg, -1, -1, True)
+                Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
                 ' 初期化済みフラグを設定します。
 
@@ -1272,7 +1272,7 @@ Partial Public Class frm89AmbMonitor
 
                         ' 通信を指示します。
 
-                        _Stp.Enqueue(ProcessIndex.AmbPosition89, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandlePosition, False)
 
                         Exit Sub
 
@@ -1304,7 +1304,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' プログレスバーを進行させます。
 
-                UpdateProgressValue(tspbProg, -1, -1, True)
+                Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
                 ' 初期化済みフラグを設定します。
 
@@ -1427,7 +1427,7 @@ Partial Public Class frm89AmbMonitor
 
                         ' 通信を指示します。
 
-                        _Stp.Enqueue(ProcessIndex.AmbCurrent89, False)
+                        _Stp.Enqueue(ProcessIndex.ReadAmbHandleCurrent, False)
 
                         Exit Sub
 
@@ -1459,7 +1459,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' プログレスバーを進行させます。
 
-                UpdateProgressValue(tspbProg, -1, -1, True)
+                Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
                 ' 初期化済みフラグを設定します。
 
@@ -1632,7 +1632,7 @@ Partial Public Class frm89AmbMonitor
 
                 ' プログレスバーを進行させます。
 
-                UpdateProgressValue(tspbProg, -1, -1, True)
+                Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
                 ' 初期化済みフラグを設定します。
 

@@ -59,7 +59,7 @@ Partial Public Class frm89AmbMonitor
 
         For Each _tsmi As ToolStripMenuItem In tsmi.DropDownItems
             ' Items stay disabled while the log monitor is busy, even when Enabled is True.
-            _tsmi.Enabled = Enabled AndAlso Not GlobalVariable._Log.Mtr.IsBusy
+            _tsmi.Enabled = Enabled AndAlso Not GlobalVariable._Log.Amb.IsBusy
         Next _tsmi
     End Sub
 #End Region
@@ -332,14 +332,14 @@ Partial Public Class frm89AmbMonitor
                 Dim vVibration As Double() = Nothing
                 Dim vAngle As Double() = Nothing
 
-                ' Position and peak arrays follow Defined.NumAxis, and vibration and angle arrays
-                ' follow Defined.NumVib. The label lists below are indexed the same way.
-                Array.Resize(Of Double)(vPosVal, Defined.NumAxis)
-                Array.Resize(Of Double)(vPeakPosVal, Defined.NumAxis)
-                Array.Resize(Of Double)(vPos, Defined.NumVib)
-                Array.Resize(Of Double)(vPeak, Defined.NumVib)
-                Array.Resize(Of Double)(vVibration, Defined.NumVib)
-                Array.Resize(Of Double)(vAngle, Defined.NumVib)
+                ' Position and peak arrays follow Stp.Item.Amb.Defined.NumAxis, and vibration and angle arrays
+                ' follow Stp.Item.Amb.Defined.NumVib. The label lists below are indexed the same way.
+                Array.Resize(Of Double)(vPosVal, Stp.Item.Amb.Defined.NumAxis)
+                Array.Resize(Of Double)(vPeakPosVal, Stp.Item.Amb.Defined.NumAxis)
+                Array.Resize(Of Double)(vPos, Stp.Item.Amb.Defined.NumVib)
+                Array.Resize(Of Double)(vPeak, Stp.Item.Amb.Defined.NumVib)
+                Array.Resize(Of Double)(vVibration, Stp.Item.Amb.Defined.NumVib)
+                Array.Resize(Of Double)(vAngle, Stp.Item.Amb.Defined.NumVib)
 
                 'set digital scale status if flag enabled
                 For i As Integer = 0 To .Status.Length - 1
@@ -347,7 +347,7 @@ Partial Public Class frm89AmbMonitor
                 Next i
 
                 '位置情報
-                For i As Integer = 0 To Defined.NumAxis - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumAxis - 1
                     With .Pos(i)
                         ' The colour comes from the absolute value, so -12.3 and 12.3 get the same
                         ' colour while the label keeps the sign.
@@ -360,7 +360,7 @@ Partial Public Class frm89AmbMonitor
                     End With
                 Next i
 
-                For i As Integer = 0 To Defined.NumAxis - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumAxis - 1
                     With .Peak(i)
                         vPeakPosVal(i) = Math.Abs(.SignedFsvConverted)
                         Me._lblPeak(i).Text = .SignedFsvConverted.ToString("F1").PadLeft(7)
@@ -369,7 +369,7 @@ Partial Public Class frm89AmbMonitor
                     End With
                 Next i
 
-                For i As Integer = 0 To Defined.NumVib - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumVib - 1
                     With .VibR(i)
                         ' vPos holds the VibR magnitudes and vPeak holds the VibQ magnitudes. Both
                         ' are coloured with the Position settings below.
@@ -380,7 +380,7 @@ Partial Public Class frm89AmbMonitor
                     End With
                 Next i
 
-                For i As Integer = 0 To Defined.NumVib - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumVib - 1
                     With .VibQ(i)
                         vPeak(i) = Math.Abs(.SignedFsvConverted)
                         Me._lblVibQ(i).Text = .SignedFsvConverted.ToString("F1").PadLeft(7)
@@ -389,14 +389,14 @@ Partial Public Class frm89AmbMonitor
                     End With
                 Next i
 
-                For i As Integer = 0 To Defined.NumVib - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumVib - 1
                     vVibration(i) = .Vibration(i)
                     Me._lblVib(i).Text = .Vibration(i).ToString("F1").PadLeft(7)
 
                     Me.tipComm.SetToolTip(Me._lblVib(i), .Vibration(i).ToString())
                 Next i
 
-                For i As Integer = 0 To Defined.NumVib - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumVib - 1
                     vAngle(i) = .Angle(i)
                     ' Angles pad to 5 characters, not 7.
                     Me._lblAngle(i).Text = .Angle(i).ToString("F1").PadLeft(5)
@@ -407,10 +407,10 @@ Partial Public Class frm89AmbMonitor
                 'draw position
                 Me.DrawPosition()
                 'draw vibration component
-                Me.DrawVibrationComponent(Vib.Radial)
-                Me.DrawVibrationComponent(Vib.Axial)
+                Me.DrawVibrationComponent(Vib.H)
+                Me.DrawVibrationComponent(Vib.B)
 
-                ' vVibration is sized by Defined.NumVib, so _picVib must not hold more boxes than
+                ' vVibration is sized by Stp.Item.Amb.Defined.NumVib, so _picVib must not hold more boxes than
                 ' that.
                 For i As Integer = 0 To Me._picVib.Count - 1
                     Me.DrawGraphHorizontal(Me._picVib(i), vVibration(i), GlobalVariable._Config.AmbMonitor.Vibration)
@@ -446,7 +446,7 @@ Partial Public Class frm89AmbMonitor
             Dim vRsrvd01 As Double = 0
 
             ' The array is fixed at 10 slots and filled in pairs. Axis i puts its plus current at
-            ' i*2 and its minus current at i*2+1, so axis 2 uses slots 4 and 5. Defined.NumAxis
+            ' i*2 and its minus current at i*2+1, so axis 2 uses slots 4 and 5. Stp.Item.Amb.Defined.NumAxis
             ' above 5 overruns it, _picCrnt may hold at most 10 boxes, and slots past 2*NumAxis
             ' graph as zero.
             Array.Resize(Of Double)(vCrnt, 10)
@@ -458,7 +458,7 @@ Partial Public Class frm89AmbMonitor
                 Next i
 
                 'CURRENT情報
-                For i As Integer = 0 To Defined.NumAxis - 1
+                For i As Integer = 0 To Stp.Item.Amb.Defined.NumAxis - 1
                     ' The plus and minus currents of one axis sit side by side in _lblCrnt,
                     ' matching the vCrnt layout.
                     With .CurrentPlus(i)

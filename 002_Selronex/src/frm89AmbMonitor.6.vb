@@ -253,8 +253,8 @@ Partial Public Class frm89AmbMonitor
       DrawPosition()
 
       ' horizontal bar
-      DrawVibrationComponent(Item.Amb.Vib.AxB0)
-      DrawVibrationComponent(Item.Amb.Vib.AxB1)
+      DrawVibrationComponent(Item.Amb.Vib.H)
+      DrawVibrationComponent(Item.Amb.Vib.B)
 
       ' Vib has NumVib entries, so _picVib must not hold more pictures than that. Likewise,
       ' _picCrnt must not exceed the ten Crnt slots.
@@ -324,13 +324,13 @@ Partial Public Class frm89AmbMonitor
     Friend Shared ReadOnly Property ColorVib(Index As Integer) As Color
       Get
         Select Case Index
-          Case Item.Amb.Vib.AxB0
+          Case Item.Amb.Vib.H
             Return Color.Blue
 
-          Case Item.Amb.Vib.AxB1
+          Case Item.Amb.Vib.B
             Return Color.Green
 
-          Case Item.Amb.Vib.AxB2
+          Case Item.Amb.Vib.Z
             Return Color.Orange
 
           ' Any other axis falls back to the default foreground colour.
@@ -375,7 +375,7 @@ Partial Public Class frm89AmbMonitor
           ' Each of these bearings uses two label slots: X at Index * 2 and Y at Index * 2 + 1.
           ' AxB2 below reads only slot Index * 2 and is drawn on the horizontal centre line
           ' alone.
-          Case Item.Amb.Vib.AxB0, Item.Amb.Vib.AxB1
+          Case Item.Amb.Vib.H, Item.Amb.Vib.B
             Dim PosXPos As Single = 0
             Dim PosYPos As Single = 0
             ' The markers are placed from the label texts set in UpdateIndication, so those
@@ -397,7 +397,7 @@ Partial Public Class frm89AmbMonitor
               PosYPeak /= (2 * PosFullScale / 100)
               DC.FillRectangle(New SolidBrush(Def.ColorPeak), PosXPeak + HalfWidth - 2.5F, HalfHeight - PosYPeak - 2.5F, 5.0F, 5.0F)
             End If
-          Case Item.Amb.Vib.AxB2
+          Case Item.Amb.Vib.Z
             Dim PosYPos As Single = 0
             If Single.TryParse(_lblPos(Index * 2 + 0).Text, PosYPos) Then
               PosYPos /= (2 * PosFullScale / 100)
@@ -415,10 +415,10 @@ Partial Public Class frm89AmbMonitor
           Completion.DashStyle = Drawing2D.DashStyle.Dash
 
           Select Case Index
-            Case Item.Amb.Vib.AxB0, Item.Amb.Vib.AxB1
+            Case Item.Amb.Vib.H, Item.Amb.Vib.B
               DC.DrawLine(Completion, HalfWidth, 0, HalfWidth, Height)
               DC.DrawLine(Completion, 0, HalfHeight, Width, HalfHeight)
-            Case Item.Amb.Vib.AxB2
+            Case Item.Amb.Vib.Z
               DC.DrawLine(Completion, 0, HalfHeight, Width, HalfHeight)
           End Select
         End Using
@@ -426,7 +426,7 @@ Partial Public Class frm89AmbMonitor
         ' 軸名称描画
         Using ItemFont As New Font(Me.Font.FontFamily, 7)
           Select Case Index
-            Case Item.Amb.Vib.AxB0, Item.Amb.Vib.AxB1
+            Case Item.Amb.Vib.H, Item.Amb.Vib.B
               ItemTitle = Item.Amb.Defined.VibTitle(Index)
               PosX = 0
               PosY = 0
@@ -442,7 +442,7 @@ Partial Public Class frm89AmbMonitor
               PosX = HalfWidth + 2
               PosY = 0
               DC.DrawString(ItemTitle, ItemFont, PenBrush, PosX, PosY)
-            Case Item.Amb.Vib.AxB2
+            Case Item.Amb.Vib.Z
               ItemTitle = Item.Amb.Defined.VibTitle(Index)
               PosX = 0
               PosY = 0

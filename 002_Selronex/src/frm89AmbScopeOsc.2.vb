@@ -14,23 +14,23 @@ Partial Class frm89AmbScopeOsc
     Private WithEvents tsddbOpt As ToolStripDropDownButton
 
     'Form
-    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Initialize()
     End Sub
 
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Shown fires after Load, so Initialize has already run when the session begins. The
         ' spectrum items are updated only after BeginDialogProc.
         BeginDialogProc()
         UpdateIndicationSpectrumItem()
     End Sub
 
-    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Activated is cleared here in FormClosing, before EndDialogProc runs in FormClosed.
         _Dialog.Activated = False
     End Sub
 
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         EndDialogProc()
     End Sub
 

@@ -197,7 +197,7 @@ Partial Public Class frm89AmbScopeOsc
     End Sub
 
     Private Sub tsmiOptWinRect_Click(sender As Object, e As EventArgs)
-        ApplyWindowType(Defined.FftWindowIndex.Rect)
+        ApplyWindowType(Defined.FftWindowIndex.Rectangular)
     End Sub
 
     Private Sub tsmiOptWinHam_Click(sender As Object, e As EventArgs)
@@ -205,7 +205,7 @@ Partial Public Class frm89AmbScopeOsc
     End Sub
 
     Private Sub tsmiOptWinHan_Click(sender As Object, e As EventArgs)
-        ApplyWindowType(Defined.FftWindowIndex.Hanhing)
+        ApplyWindowType(Defined.FftWindowIndex.Hanning)
     End Sub
 
     Private Sub tsmiOptWinFlat_Click(sender As Object, e As EventArgs)

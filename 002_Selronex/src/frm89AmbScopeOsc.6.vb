@@ -399,7 +399,7 @@ Partial Class frm89AmbScopeOsc
                         '--- Send Command   
                         .IsWriteProcessing = True
                         .SetWriteParamHandle(AmbParam)
-                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbHandleWriteScopeSetting, IsInterrupted)
+                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbHandleScopeSetting, IsInterrupted)
                     End With
                 Else
                     With _Stp.Data.AmbScope89
@@ -410,7 +410,7 @@ Partial Class frm89AmbScopeOsc
                         '--- Send Command
                         .IsWriteProcessing = True
                         .SetWriteParamDirect(AmbParam)
-                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbScope89WriteScopeSetting, IsInterrupted)
+                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbScope89, IsInterrupted)
                     End With
                 End If
             Case ProcIndex.WriteScopeStop
@@ -421,10 +421,10 @@ Partial Class frm89AmbScopeOsc
                 Dim AmbParam As String = Stp.Protocol.AmbHandle.ScopeSetting.ScopeStopCode
                 If _Crnt.Conf.IsHandleUsed Then
                     _Stp.Data.AmbHandle.ScopeSetting.SetWriteParamHandle(AmbParam)
-                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbHandleWriteScopeSetting, IsInterrupted)
+                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbHandleScopeSetting, IsInterrupted)
                 Else
                     _Stp.Data.AmbScope89.SetWriteParamDirect(AmbParam)
-                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbScope89WriteScopeSetting, IsInterrupted)
+                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbScope89, IsInterrupted)
                 End If
             Case ProcIndex.ReadScale
                 _Dialog.ProcIndex = Index
@@ -434,7 +434,7 @@ Partial Class frm89AmbScopeOsc
                 End While
                 '--- Send Command   
                 _Stp.Data.AmbHandle.Scale.IsReadProcessing = True
-                _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbHandleReadScale, IsInterrupted)
+                _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbHandleScale, IsInterrupted)
             Case ProcIndex.ReadScopeSet
                 _Dialog.ProcIndex = Index
                 '--- if Reading
@@ -443,12 +443,12 @@ Partial Class frm89AmbScopeOsc
                 End While
                 '--- Send Command
                 _Stp.Data.AmbHandle.ScopeSetting.IsReadProcessing = True
-                _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbHandleReadScopeSetting, IsInterrupted)
+                _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbHandleScopeSetting, IsInterrupted)
             Case ProcIndex.ReadScopeData
                 _Dialog.ProcIndex = Index
                 If _Crnt.Conf.IsHandleUsed Then
                     _Stp.Data.AmbHandle.ScopeData.IsReadProcessing = True
-                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbHandleReadScopeData, IsInterrupted)
+                    _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbHandleScopeData, IsInterrupted)
                 Else
                     With _Stp.Data.AmbScope89
                         '--- if Reading
@@ -460,7 +460,7 @@ Partial Class frm89AmbScopeOsc
                         ' The packet index is sent as four uppercase hex digits, so 26 is sent as
                         ' "001A".
                         .ReadParameters(0) = _Crnt.PktIndex.ToString("X4")
-                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.AmbScope89ReadScopeData, IsInterrupted)
+                        _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbScope89, IsInterrupted)
                     End With
                 End If
             Case Else
@@ -572,21 +572,50 @@ Partial Class frm89AmbScopeOsc
     End Sub
 
     Private Function AdjustChannelConfig() As Stp.Protocol.AmbHandle.ChannelConfigIndex
-        AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Index00
+        AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Ch1Data12
         ' The configuration follows the highest-numbered channel with a selection above index 0.
         ' Any of channels 3 to 5 gives Index30. If only channel 2 is set, the result is Index20.
         ' If nothing is selected, it stays Index00.
         If _cboSig(5).SelectedIndex > 0 OrElse _
           _cboSig(4).SelectedIndex > 0 OrElse _
           _cboSig(3).SelectedIndex > 0 Then
-            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Index30
+            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Ch6Data02
         ElseIf _cboSig(2).SelectedIndex > 0 Then
-            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Index20
+            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Ch3Data04
         ElseIf _cboSig(1).SelectedIndex > 0 Then
-            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Index10
+            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Ch2Data06
         ElseIf _cboSig(0).SelectedIndex > 0 Then
-            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Index00
+            AdjustChannelConfig = Stp.Protocol.AmbHandle.ChannelConfigIndex.Ch1Data12
         End If
+    End Function
+
+    ''' <summary>
+    ''' The scope setting words as ScopeSetting reads them back: start command, sample multiple,
+    ''' trigger level and hysteresis, ScopeSetting0 (ScopeScopeSetting0BitIndex), a spare word and
+    ''' the six channel addresses, then four spare words; four hex digits each.
+    ''' </summary>
+    Private Function MakeCommStringsScopeSetting() As String
+        Dim Words(15) As Integer
+        With _Crnt.Conf.Settings
+            Words(0) = 1
+            Words(1) = .Multiple
+            Words(2) = .TriggerLevel
+            Words(3) = .TriggerHysteresis
+            ' The average count is sent zero-based, as LoadDataFile reads it back.
+            Words(4) = (CInt(.TriggerSourceIndex) << Stp.Protocol.AmbHandle.ScopeScopeSetting0BitIndex.TriggerSourceB00) _
+                    Or (CInt(.TriggerPolarityIndex) << Stp.Protocol.AmbHandle.ScopeScopeSetting0BitIndex.TriggerPolality) _
+                    Or (CInt(.ChannelConfigIndex) << Stp.Protocol.AmbHandle.ScopeScopeSetting0BitIndex.ChannelConfigB00) _
+                    Or (CInt(.PacketQtyIndex) << Stp.Protocol.AmbHandle.ScopeScopeSetting0BitIndex.PacketQuantityB00) _
+                    Or ((.AverageNum - 1) << Stp.Protocol.AmbHandle.ScopeScopeSetting0BitIndex.AverageNumB00)
+        End With
+        For I As Integer = 0 To Stp.Protocol.AmbHandle.ScopeSetting.MaxChannelNum - 1
+            Words(6 + I) = CInt(_Crnt.Conf.Ch(I).ChannelIndex)
+        Next I
+        Dim Text As New Text.StringBuilder
+        For Each Word As Integer In Words
+            Text.Append((Word And &HFFFF).ToString("X4"))
+        Next
+        Return Text.ToString
     End Function
 
     Private Sub ApplyCurrentSetting()

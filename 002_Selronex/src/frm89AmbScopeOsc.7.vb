@@ -22,12 +22,12 @@ Partial Public Class frm89AmbScopeOsc
         ' The file layout is the same as SaveDataFile writes: id, scale, setting, then scope data.
         ' Any extra lines are accepted only if none of them is empty.
         If Data.Length < 4 OrElse Data(0) <> Def.FileId Then
-            UpdateMessage(Defined.ShortMessage.InvalidDataFormat, True)
+            UpdateMessage(Stp.Defined.ShortMessage.InvalidDataFormat, True)
             Return
         End If
         For Index As Integer = 0 To Data.Length - 1
             If String.IsNullOrEmpty(Data(Index)) Then
-                UpdateMessage(Defined.ShortMessage.InvalidDataFormat, True)
+                UpdateMessage(Stp.Defined.ShortMessage.InvalidDataFormat, True)
                 Return
             End If
         Next Index
@@ -96,7 +96,7 @@ Partial Public Class frm89AmbScopeOsc
     Private Sub SaveDataFile()
         ' Saving needs scope data. Scale and setting are set together with it in SetScopeData.
         If String.IsNullOrEmpty(_Crnt.DataScope) Then
-            UpdateMessage(Defined.ShortMessage.NoData, True)
+            UpdateMessage(Stp.Defined.ShortMessage.NoData, True)
             Return
         End If
 
@@ -133,13 +133,13 @@ Partial Public Class frm89AmbScopeOsc
                 If _Crnt.Initialized(0) Then
                     ' ShownOnce makes the next blink tick stop the message timer.
                     _Dialog.ShownOnce = True
-                    _Dialog.Message = Defined.ShortMessage.InvalidOperation
+                    _Dialog.Message = Stp.Defined.ShortMessage.InvalidOperation
                     EndCommProc(False)
                     Return
                 End If
             Else
                 If _Crnt.Initialized(0) Then
-                    _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                    _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                     EndCommProc(False)
                     Return
                 Else
@@ -147,7 +147,7 @@ Partial Public Class frm89AmbScopeOsc
                     ' Until then the reply is ignored and the next poll tries again.
                     _Crnt.Retry += 1
                     If _Crnt.IsRetryFailed Then
-                        _Dialog.Message = Defined.ShortMessage.InitializationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.InitializationFailure
                         EndCommProc(False)
                         Return
                     Else
@@ -157,7 +157,7 @@ Partial Public Class frm89AmbScopeOsc
             End If
         End If
 
-        If _Dialog.ProcIndex = ProcIndex.CheckOscStatus Then
+        If _Dialog.ProcIndex = ProcIndex.Init Then
             If Not _Crnt.Initialized(0) Then
                 UI.Obj.UpdateProgressValue(tspbProg, -1, -1, True)
                 _Crnt.Initialized(0) = True
@@ -266,14 +266,14 @@ End_Proc:
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N3.AmbScope89)
         ' AndAlso binds tighter than OrElse. This returns when the dialog is inactive, or when the
         ' procedure is neither start nor resume.
-        If Not _Dialog.Activated OrElse _Dialog.ProcIndex <> ProcIndex.StartAmbScope AndAlso _Dialog.ProcIndex <> ProcIndex.ResumeAmbScope Then Return
+        If Not _Dialog.Activated OrElse _Dialog.ProcIndex <> ProcIndex.WriteScopeSet AndAlso _Dialog.ProcIndex <> ProcIndex.WriteScopeStop Then Return
         If Not Comm.IsWriteSucceeded Then
             EndCommProc(False)
             Return
         End If
 
         ' Start then waits for the capture to finish, while resume ends at once.
-        If _Dialog.ProcIndex = ProcIndex.StartAmbScope Then
+        If _Dialog.ProcIndex = ProcIndex.WriteScopeSet Then
             PrepareComm(ProcIndex.Wait, False)
         Else
             EndCommProc(True)
@@ -281,13 +281,13 @@ End_Proc:
     End Sub
 
     Private Sub CheckCommWrite(ByVal Comm As Protocol.AmbHandle.ScopeSetting)
-        If Not _Dialog.Activated OrElse _Dialog.ProcIndex <> ProcIndex.StartAmbScope AndAlso _Dialog.ProcIndex <> ProcIndex.ResumeAmbScope Then Return
+        If Not _Dialog.Activated OrElse _Dialog.ProcIndex <> ProcIndex.WriteScopeSet AndAlso _Dialog.ProcIndex <> ProcIndex.WriteScopeStop Then Return
         If Not Comm.IsWriteSucceeded Then
             EndCommProc(False)
             Return
         End If
 
-        If _Dialog.ProcIndex = ProcIndex.StartAmbScope Then
+        If _Dialog.ProcIndex = ProcIndex.WriteScopeSet Then
             PrepareComm(ProcIndex.Wait, False)
         Else
             EndCommProc(True)
@@ -295,7 +295,7 @@ End_Proc:
     End Sub
 
     Private Function CheckScopeReadCompleted(ByVal Value As Protocol.N1.RunInfo89) As Boolean
-        If _Dialog.ProcIndex <> ProcIndex.CheckScopeStatus Then Return False
+        If _Dialog.ProcIndex <> ProcIndex.Wait Then Return False
 
         If _Crnt.Conf.IsHandleUsed Then
             ' Completion is bit 6 of the first AmbStatus byte with the handle, otherwise bit 3 of
@@ -402,7 +402,7 @@ End_Proc:
         End If
     End Sub
 
-    Private Sub ApplyWindowType(ByVal Index As Defined.FftWindowIndex)
+    Private Sub ApplyWindowType(ByVal Index As Stp.Defined.FftWindowIndex)
         _Crnt.WinTypeIndex = Index
 
         ' This relies on option item 5 being the window submenu, with its entries in
@@ -497,11 +497,11 @@ End_Proc:
         Next I
     End Sub
 
-    Private Sub CalcFft(ByVal Index As Integer, ByVal Window As Defined.FftWindowIndex)
+    Private Sub CalcFft(ByVal Index As Integer, ByVal Window As Stp.Defined.FftWindowIndex)
         ' A channel with no samples returns before its spectrum list is cleared.
         If _Crnt.Wave(Index).Count = 0 Then Return
 
-        Dim FftNum As Integer = Defined.FftDataSize.GetFftDataNum(_Crnt.Wave(Index).Count)
+        Dim FftNum As Integer = Stp.Defined.FftDataSize.GetFftDataNum(_Crnt.Wave(Index).Count)
 
         Dim ParamX() As Double = Nothing
         Dim ParamY() As Double = Nothing
@@ -627,7 +627,7 @@ End_Proc:
 
                 With .Ch(Index)
                     .ChannelIndex = CType(_cboSig(Index).SelectedIndex, Protocol.AmbHandle.ChannelAddressIndex)
-                    _lblDiv(Index).Text = .OffsetDiv(True)
+                    _lblDiv(Index).Text = .DivUnitStrings(True)
                 End With
             End With
         End With
@@ -641,7 +641,7 @@ End_Proc:
 
     Private Sub UpdateIndicationMagnitudeDiv(ByVal Index As Integer, ByVal Value As Integer)
         _Crnt.Conf.Ch(Index).MagnitudeIndex = Value
-        _lblDiv(Index).Text = _Crnt.Conf.Ch(Index).OffsetDiv(True)
+        _lblDiv(Index).Text = _Crnt.Conf.Ch(Index).DivUnitStrings(True)
 
         DrawGraph()
     End Sub
@@ -652,7 +652,7 @@ End_Proc:
             _Crnt.Conf.Ch(I).DecibelIndex = Value
         Next I
 
-        lblDivDb.Text = Defined.DecibelDiv.StringsWithDiv(_Crnt.Conf.Ch(Index).DecibelIndex)
+        lblDivDb.Text = Stp.Defined.DecibelDiv.StringsWithDiv(_Crnt.Conf.Ch(Index).DecibelIndex)
         DrawGraph()
     End Sub
 
@@ -677,14 +677,14 @@ End_Proc:
 
     Private Sub UpdateIndicationTimeDiv(ByVal Value As Integer)
         _Crnt.Conf.Settings.TimeDivIndex = Value
-        lblTimeDiv.Text = Defined.TimeDiv.StringsWithDiv(_Crnt.Conf.Settings.TimeDivIndex)
+        lblTimeDiv.Text = Stp.Defined.TimeDiv.StringsWithDiv(_Crnt.Conf.Settings.TimeDivIndex)
 
         DrawGraph()
     End Sub
 
     Private Sub UpdateIndicationMaxFrq(ByVal Value As Integer)
         _Crnt.Conf.Settings.MaxFrqIndex = Value
-        lblMaxFrq.Text = Defined.MaximumFrequency.StringsWithHz(_Crnt.Conf.Settings.MaxFrqIndex)
+        lblMaxFrq.Text = Stp.Defined.MaximumFrequency.StringsWithHz(_Crnt.Conf.Settings.MaxFrqIndex)
 
         DrawGraph()
     End Sub

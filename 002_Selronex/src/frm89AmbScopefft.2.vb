@@ -372,7 +372,7 @@ Partial Class frm89AmbScopefft
 
     Private Sub tsmiOptWinRect_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ApplyWindowType(Defined.FftWindowIndex.Rectangle)
+        ApplyWindowType(Defined.FftWindowIndex.Rectangular)
 
     End Sub
 

@@ -89,7 +89,7 @@ Partial Class frm89AmbScopefft
         Me._rbtPlot(4).Checked = True
         ' Setting Checked raises rbtFft_CheckedChanged, which was attached in
         ' InitializeGenericList. Its handler therefore already runs during initialization.
-        Me._rbtFft(FftTypeIndex.FrequencyResolution).Checked = True
+        Me._rbtFft(FftTypeIndex.Lev).Checked = True
         ' For NumericUpDown object.(Analysis parameter)
         Me.SetParamMr()
         ' The parameter setters run before the settings are initialized and applied below.
@@ -223,11 +223,11 @@ Partial Class frm89AmbScopefft
             Me._lblDivY(i) = New List(Of Label)
         Next i
         ' Initialize LabelGen list(Divy)
-        Me._lblDivY(CInt(DivYIndex.Default)).AddRange(New Label() {Me.lblDivYA, Me.lblDivYB})
-        Me._lblDivY(CInt(DivYIndex.Minus)).AddRange(New Label() {Me.lblDivYmA, Me.lblDivYmB})
-        Me._lblDivY(CInt(DivYIndex.Plus)).AddRange(New Label() {Me.lblDivYpA, Me.lblDivYpB})
+        Me._lblDivY(CInt(DivYIndex.Div)).AddRange(New Label() {Me.lblDivYA, Me.lblDivYB})
+        Me._lblDivY(CInt(DivYIndex.MagM)).AddRange(New Label() {Me.lblDivYmA, Me.lblDivYmB})
+        Me._lblDivY(CInt(DivYIndex.MagP)).AddRange(New Label() {Me.lblDivYpA, Me.lblDivYpB})
         For i As Integer = 0 To Def.NumCh - 1
-            With Me._lblDivY(CInt(DivYIndex.Default))(i)
+            With Me._lblDivY(CInt(DivYIndex.Div))(i)
                 .Parent = Me._pnlCh(i)
                 .BackColor = Color.Transparent
                 .ForeColor = Def.ColorCh(i)
@@ -235,7 +235,7 @@ Partial Class frm89AmbScopefft
                 ' 5.
                 .Location = New Point(15, 25)
             End With
-            With Me._lblDivY(CInt(DivYIndex.Minus))(i)
+            With Me._lblDivY(CInt(DivYIndex.MagM))(i)
                 .Parent = Me._pnlCh(i)
                 ' AutoSize is off and Text is empty, so the label stays a fixed 16 x 16 image
                 ' button.
@@ -254,7 +254,7 @@ Partial Class frm89AmbScopefft
                 AddHandler .MouseEnter, AddressOf lblObj_Mouse_Enter
                 AddHandler .MouseLeave, AddressOf lblObj_Mouse_Leave
             End With
-            With Me._lblDivY(CInt(DivYIndex.Plus))(i)
+            With Me._lblDivY(CInt(DivYIndex.MagP))(i)
                 .Parent = Me._pnlCh(i)
                 .AutoSize = False
                 .BackColor = Color.Transparent

@@ -21,7 +21,7 @@ Partial Public Class frm89AmbScopefft
 
         ' The form and settings are saved before Dispose, while the controls still hold their
         ' values.
-        GlobalVariable._Config.Forms.Form(ConfigMatch.FormIndex.Lc2_89_Amb_Scope_Fft).SaveFormProperty(Me)
+        GlobalVariable._Config.Forms.Form(Stp.Defined.FormIndex.AmbScopeFft).SaveFormProperty(Me)
         GlobalVariable._Config.AmbScopeFft.SaveXml(GlobalVariable._Config.AmbScopeFft, Nothing)
 
         InitializeEventHandler(False)
@@ -311,6 +311,28 @@ Partial Public Class frm89AmbScopefft
             Exit Sub
         End If
 
+        ' The columns follow the plot on screen, picked as Redraw picks it: the waveforms over
+        ' time, or the gain and phase of the chosen spectrum over frequency.
+        Dim Separator As Char = Defined.CharCode.Comma
+        If IO.Path.GetExtension(FilePath).ToLower() = Storage.FileExtension.Tsv(True) Then Separator = Defined.CharCode.Tab
+        Dim PlotTop As Integer = DataIndex.WaveA
+        Select Case True
+            Case rbtPlotSpectA.Checked : PlotTop = DataIndex.SpGainA
+            Case rbtPlotSpectB.Checked : PlotTop = DataIndex.SpGainB
+            Case rbtPlotTrans.Checked : PlotTop = DataIndex.TransGain
+            Case rbtPlotOpen.Checked : PlotTop = DataIndex.LoopGain
+        End Select
+        Dim IsWave As Boolean = (PlotTop = DataIndex.WaveA)
+        Dim Resolution As Double = If(IsWave, GlobalVariable._Config.AmbScopeFft.ResolutionTime, GlobalVariable._Config.AmbScopeFft.ResolutionFrequency)
+        StrBuilder.AppendLine(lblTitleMain.Text)
+        StrBuilder.AppendLine(String.Join(Separator, If(IsWave, New String() {"No", "Time", "CH A", "CH B"}, New String() {"No", "Frequency", "Gain", "Phase"})))
+        For i As Integer = 0 To Math.Min(_Plot(PlotTop).Count, _Plot(PlotTop + 1).Count) - 1
+            StrBuilder.Append(i.ToString()).Append(Separator)
+            StrBuilder.Append((i * Resolution).ToString()).Append(Separator)
+            StrBuilder.Append(_Plot(PlotTop)(i).ToString()).Append(Separator)
+            StrBuilder.AppendLine(_Plot(PlotTop + 1)(i).ToString())
+        Next
+
         Storage.File.WriteNew(FilePath, "", Nothing)
 
         Storage.File.WriteAppend(FilePath, StrBuilder.ToString, Nothing)
@@ -411,7 +433,7 @@ Partial Public Class frm89AmbScopefft
     Private Function GetPlotIndexX(ByVal Index As Integer, ByVal IsLogScale As Boolean, ByVal PosX As Integer) As Integer
         Dim PlotIndexX As Integer = 0
 
-        If _PlotIndex = PlotIndex.Waveform Then
+        If _PlotIndex = PlotIndex.Wave Then
             PlotIndexX = GetCursorIndexWaveform(Index, PosX)
         Else
             PlotIndexX = GetCursorIndexSpectrum(Index, PosX, IsLogScale)
@@ -439,7 +461,7 @@ Partial Public Class frm89AmbScopefft
     End Sub
 
     Private Sub AdjustDivX(ByVal Diff As Integer)
-        If _PlotIndex = PlotIndex.Waveform Then
+        If _PlotIndex = PlotIndex.Wave Then
             GlobalVariable._Config.AmbScopeFft.TimeDivIndex += Diff
             lblDivX.Text = String.Format("{0}/div", GlobalVariable._Config.AmbScopeFft.TimeDivText)
         Else
@@ -451,7 +473,7 @@ Partial Public Class frm89AmbScopefft
     End Sub
 
     Private Sub AdjustDivY(ByVal Index As Integer, ByVal Diff As Integer)
-        If _PlotIndex = PlotIndex.Waveform Then
+        If _PlotIndex = PlotIndex.Wave Then
             GlobalVariable._Config.AmbScopeFft(Index) += Diff
             _lblDivY(0)(Index).Text = GlobalVariable._Config.AmbScopeFft.Ch(Index)(False)
         Else
@@ -470,7 +492,7 @@ Partial Public Class frm89AmbScopefft
     End Sub
 
     Private Sub AdjustOffsetY(ByVal Index As Integer, ByVal Diff As Integer)
-        If Me._PlotIndex = PlotIndex.Waveform Then
+        If Me._PlotIndex = PlotIndex.Wave Then
             GlobalVariable._Config.AmbScopeFft.Ch(Index).OffsetIndexY += Diff
         Else
             GlobalVariable._Config.AmbScopeFft.DbOffsetIndex(_PlotIndex - 1) += Diff
@@ -488,7 +510,7 @@ Partial Public Class frm89AmbScopefft
         Call AdjustDivY(1, 0)
         Call AdjustDivX(0)
 
-        If _PlotIndex = PlotIndex.Waveform Then
+        If _PlotIndex = PlotIndex.Wave Then
 
             lblItemChA.Text = Def.TextCh(ChIndex.A)
             lblItemChB.Text = Def.TextCh(ChIndex.B)
@@ -597,8 +619,8 @@ Partial Public Class frm89AmbScopefft
                 .Multiple = Convert.ToInt32(Multiple)
                 .PacketNum = Convert.ToInt32(PacketNum)
                 .GainFrq = Convert.ToDouble(nudFrGain.Value)
-                .Ch(ChIndex.A).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.Wav_Scope_uCurAmp_Ref_rms__rms_A
-                .Ch(ChIndex.B).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.Wav_Scope_uCurAmp_Invt_rms__rms_B
+                .Ch(ChIndex.A).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ExcRes
+                .Ch(ChIndex.B).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.FbkRes
             End With
         End If
     End Sub
@@ -632,8 +654,8 @@ Partial Public Class frm89AmbScopefft
 
         GlobalVariable._Config.AmbScopeFft.Multiple = Convert.ToInt32(Multiple)
         GlobalVariable._Config.AmbScopeFft.PacketNum = Convert.ToInt32(PacketNum)
-        GlobalVariable._Config.AmbScopeFft.Ch(ChIndex.A).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.Wav_Scope_uCurAmp_Ref_rms__rms_A
-        GlobalVariable._Config.AmbScopeFft.Ch(ChIndex.B).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.Wav_Scope_uCurAmp_Invt_rms__rms_B
+        GlobalVariable._Config.AmbScopeFft.Ch(ChIndex.A).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ExcRes
+        GlobalVariable._Config.AmbScopeFft.Ch(ChIndex.B).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.FbkRes
 
         _TestBoxConfMr = "01050002****####00000000C000C000C000C0000000000000010000$$$$$$00"
 

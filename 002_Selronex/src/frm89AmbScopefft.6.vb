@@ -67,8 +67,8 @@ Partial Public Class frm89AmbScopefft
         GlobalVariable._Config.AmbScopeFft.Multiple = CInt(Multiple)
         GlobalVariable._Config.AmbScopeFft.PacketNum = CInt(PacketNum)
 
-        GlobalVariable._Config.AmbScopeFft.Ch(0).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ExtAdc1  '外部ADC1
-        GlobalVariable._Config.AmbScopeFft.Ch(1).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ExtAdc2  '外部ADC2
+        GlobalVariable._Config.AmbScopeFft.Ch(0).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ChAUniversalPosition  '外部ADC1
+        GlobalVariable._Config.AmbScopeFft.Ch(1).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ChBUniversalPosition  '外部ADC2
 
         ' Placeholders are overwritten by position: "**" at 11–12, "####" at 13–16, "%%%%" at
         ' 53–56, "$$$$$$" at 57–62 and "%%" at 63–64.
@@ -295,7 +295,7 @@ Partial Public Class frm89AmbScopefft
                 '通信準備
                 GlobalVariable._Stp.Data.AmbHandle.TestCurrent.SetWriteParamHandle(_TestCrntConf)
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_HandleTestCurrent)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbHandleTestCurrent)
 
             Case ProcIndex.WriteTestBox 'Amp設定_2
                 If IsInitialized Then
@@ -308,7 +308,7 @@ Partial Public Class frm89AmbScopefft
                     GlobalVariable._Stp.Data.AmbHandle.TestBox.SetWriteParamHandle(_TestBoxConf)
                 End If
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_HandleTestBox)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbHandleTestBox)
 
             Case ProcIndex.WriteHandleScope
                 If IsInitialized Then
@@ -319,7 +319,7 @@ Partial Public Class frm89AmbScopefft
                     GlobalVariable._Stp.Data.AmbHandle.ScopeSetting.SetWriteParamHandle(_ScopeConf)
                 End If
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_HandleScope)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbHandleScopeSetting)
 
             Case ProcIndex.WriteScope
                 If IsInitialized Then
@@ -332,7 +332,7 @@ Partial Public Class frm89AmbScopefft
                     GlobalVariable._Stp.Data.AmbScope89.WriteParameters(0) = _ScopeConf
                 End If
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_Scope)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteAmbScope89)
 
 
             Case ProcIndex.ReadHandleScope
@@ -343,7 +343,7 @@ Partial Public Class frm89AmbScopefft
                 End If
 
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_HandleScopeData)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbHandleScopeData)
 
             Case ProcIndex.ReadScope
                 If IsInitialized Then
@@ -355,7 +355,7 @@ Partial Public Class frm89AmbScopefft
 
                 GlobalVariable._Stp.Data.AmbScope89.ReadParameters(0) = _PktIndex.ToString("X4")
                 ' ポーリング登録とコマンド送信処理
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_Scope89)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbScope89)
 
         End Select
     End Sub
@@ -541,7 +541,7 @@ Partial Public Class frm89AmbScopefft
 
             If _PktCnt < GlobalVariable._Config.AmbScopeFft.PacketNum Then
                 ' 再度コマンドを送信
-                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.AMB_HandleScopeData)
+                GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadAmbHandleScopeData)
                 Return
             End If
 

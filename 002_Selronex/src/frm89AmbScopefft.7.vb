@@ -23,7 +23,7 @@ Partial Public Class frm89AmbScopefft
     ' each sample lasts ResolutionTime. E.g. frx 500, PosX 250 px past the frame and offset,
     ' TimeDivValue 0.001 and ResolutionTime 0.0001 give 0.5 * 100 = sample 50.
     Dim p As Double = (PosX - toff - Def.FrX) / frx * (_Config.AmbScopeFft.TimeDivValue * numdiv / resTime)
-    Return AdjustMinMax(CInt(p), mincnt, maxcnt, False)
+    Return Method.AdjustMinMax(CInt(p), mincnt, maxcnt, False)
   End Function
 
   Private Function GetCursorIndexSpectrum(ByVal Index As Integer, ByVal PosX As Integer, ByVal IsLogScale As Boolean) As Integer
@@ -44,7 +44,7 @@ Partial Public Class frm89AmbScopefft
     ' Dividing by the bin width turns the frequency into a bin index, so 31.6 Hz at
     ' ResolutionFrequency 1 rounds to bin 32.
     p /= resFrequency
-    Return AdjustMinMax(CInt(p), mincnt, maxcnt, False)
+    Return Method.AdjustMinMax(CInt(p), mincnt, maxcnt, False)
   End Function
 
   Private Sub DrawWaveform(ByVal Index As Integer, ByVal Plot As List(Of Double), ByVal IsCursor As Boolean)
@@ -128,8 +128,8 @@ Partial Public Class frm89AmbScopefft
 
         ' x is clamped to one pixel beyond each side, so off-frame points sit just outside and the
         ' test below can reject segments that start there. y is pinned to the frame edges.
-        x1 = AdjustMinMax(x1, Def.FrX - 1, Def.FrX + frx + 1, False)
-        y1 = AdjustMinMax(y1, Def.FrY, Def.FrY + fry, False)
+        x1 = Method.AdjustMinMax(x1, Def.FrX - 1, Def.FrX + frx + 1, False)
+        y1 = Method.AdjustMinMax(y1, Def.FrY, Def.FrY + fry, False)
 
         Using PnGrd As New Pen(New SolidBrush(Def.ColorCh(Index)), 1)
 
@@ -137,8 +137,8 @@ Partial Public Class frm89AmbScopefft
             x2 = Def.FrX + offX + (i * resTime * scaleX)
             y2 = Def.FrY + cty - offY - (Plot(i) * scaleY)
 
-            x2 = AdjustMinMax(x2, Def.FrX - 1, Def.FrX + frx + 1, False)
-            y2 = AdjustMinMax(y2, Def.FrY, Def.FrY + fry, False)
+            x2 = Method.AdjustMinMax(x2, Def.FrX - 1, Def.FrX + frx + 1, False)
+            y2 = Method.AdjustMinMax(y2, Def.FrY, Def.FrY + fry, False)
 
             ' Only segments whose start lies inside the frame are drawn. The last one may still
             ' reach one pixel past the right edge.

@@ -13,6 +13,16 @@ Partial Public Class frm89AmbScopefft
         Return 2
       End Get
     End Property
+    ''' <summary>
+    ''' The cursor scroll bars' Maximum: the last sample index of a channel at the largest packet
+    ''' count, 384 packets of 12 words shared by the two channels (2303).
+    ''' </summary>
+    Friend Shared ReadOnly Property CurMax As Integer
+      Get
+        Dim Values() As Integer = Protocol.AmbHandle.PacketQty.Values
+        Return Values(Values.Length - 1) * Protocol.AmbHandle.ScopeData.EachPacketDataNum \ NumCh - 1
+      End Get
+    End Property
     Friend Shared ReadOnly Property NumType As Integer
       Get
         Return 6
@@ -263,6 +273,21 @@ Partial Public Class frm89AmbScopefft
     ReadHandleScope
     WriteScope
     ReadScope
+  End Enum
+  ''' <summary>
+  ''' Positions of cboAmpAxis (Def.AmpAxisDataTable): each axis gives plus, then minus.
+  ''' </summary>
+  Private Enum AxisIndex
+    Y_P
+    Y_N
+    Z_P
+    Z_N
+    RX_P
+    RX_N
+    RY_P
+    RY_N
+    RZ_P
+    RZ_N
   End Enum
   Private Enum MenuOptIndex
     Handle

@@ -19,14 +19,14 @@ Partial Public Class frm89Autotest
 
 #Region "Core Processing "
 
-    Private Sub frmObj_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' Setup runs in Load, and communication starts only later from the Shown event.
         Me.Initialize()
 
     End Sub
 
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         'The code always starts from here
         'Following code works if "Shown event" or "Activated event" occurs when inherit. If it occurs when a new instance, it doesn't work. So this code is placed here.
@@ -34,7 +34,7 @@ Partial Public Class frm89Autotest
 
     End Sub
 
-    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Clearing this flag stops Comm_Activated from starting another communication cycle once
         ' the form has begun closing.
@@ -42,7 +42,7 @@ Partial Public Class frm89Autotest
 
     End Sub
 
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         Me.EndDialogProc()
 
@@ -211,7 +211,7 @@ Partial Public Class frm89Autotest
 
         ' The item passed here must be EepromImage(0), the same item whose event is subscribed in
         ' InitializeEventHandler.
-        Me.CheckCommWrite(_Stp.Data.EepromImage.Item(0))
+        Me.CheckCommWrite(_Stp.Data.EepromImage(0))
 
     End Sub
 

@@ -557,17 +557,17 @@ Partial Public Class frm89Autotest
                     ' duplicates.
                     If Not .AutotestStatus89.IsReadProcessing Then
                         .AutotestStatus89.IsReadProcessing = True
-                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSttl, True)
+                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadAutotestStatus89, True)
                     End If
 
                     If Not .PumpIdTable.IsReadProcessing Then
                         .PumpIdTable.IsReadProcessing = True
-                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadIdTbl, True)
+                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadPumpIdTable, True)
                     End If
 
                     If Not .PumpIdentification.IsReadProcessing Then
                         .PumpIdentification.IsReadProcessing = True
-                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadId, True)
+                        GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadIdentification, True)
                     End If
 
                 End With
@@ -585,33 +585,33 @@ Partial Public Class frm89Autotest
                     GlobalVariable._Stp.Data.PumpIdentification.SetWriteParamPumpIdMyself()
                 End If
 
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteId, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteIdentification, True)
 
             Case ProcIndex.ReadAutoMem
                 ' The old display is cleared and the item is marked uninitialized before the read
                 ' is queued, so a failed read cannot leave stale values looking current.
                 ClearIndication(Index)
                 _Crnt.Initialized(CInt(TableIndex.AutoMem)) = False
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadMem, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadMemAutotest, False)
 
             Case ProcIndex.ReadAutoSt
                 ClearIndication(Index)
                 _Crnt.Initialized(CInt(TableIndex.AutoSt)) = False
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSttl, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadAutotestStatus89, False)
 
             Case ProcIndex.ReadTable
                 ClearIndication(Index)
                 _Crnt.Initialized(CInt(TableIndex.Table)) = False
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadIdTbl, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadPumpIdTable, False)
 
             Case ProcIndex.ReadId
                 ClearIndication(Index)
                 _Crnt.Initialized(CInt(TableIndex.Id)) = False
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadId, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadIdentification, False)
 
             Case ProcIndex.Reboot
                 GlobalVariable._Stp.Data.DebugModeSwitch.SetWriteParamModeEnable()
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteModeNv, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteDebugMode, True)
 
             Case ProcIndex.DestSum0
 
@@ -622,7 +622,7 @@ Partial Public Class frm89Autotest
                     .SetWriteParamData("00000000")
                 End With
 
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEep, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEepromDirect, True)
 
             Case ProcIndex.DestSum1
 
@@ -631,13 +631,13 @@ Partial Public Class frm89Autotest
                     .SetWriteParamData("00000000")
                 End With
 
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEep, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEepromDirect, True)
 
             Case ProcIndex.UpdateSum0
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.UpdateBsum0, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteChecksum0, True)
 
             Case ProcIndex.UpdateSum1
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.UpdateBsum1, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteChecksum1, True)
 
             Case ProcIndex.SetTun
 
@@ -648,7 +648,7 @@ Partial Public Class frm89Autotest
                     .SetWriteParamData("00FF")
                 End With
 
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteImg, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEepromImage0, True)
 
             Case ProcIndex.ResetTun
 
@@ -657,7 +657,7 @@ Partial Public Class frm89Autotest
                     .SetWriteParamData("0000")
                 End With
 
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteImg, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteEepromImage0, True)
 
             ' Returning False makes the caller re-enable controls and restore the cursor.
             Case Else

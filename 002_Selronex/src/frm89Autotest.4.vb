@@ -125,7 +125,7 @@ Partial Public Class frm89Autotest
                             EndCommProc(False)
                             Exit Sub
                         Else
-                            _Stp.Enqueue(Protocol.ProcessIndex.ReadAutoMem, False)
+                            _Stp.Enqueue(Protocol.ProcessIndex.ReadMemAutotest, False)
                             Exit Sub
                         End If
                     End If
@@ -193,7 +193,7 @@ Partial Public Class frm89Autotest
                         ' memory autotest read in its place. The step display is drawn only when
                         ' the status is unavailable.
                         _Crnt.Initialized(ValueIndex.AutoSt) = True
-                        _Stp.Enqueue(Protocol.ProcessIndex.ReadAutoMem, True)
+                        _Stp.Enqueue(Protocol.ProcessIndex.ReadMemAutotest, True)
                         Exit Sub
                     End If
                 Else
@@ -209,7 +209,7 @@ Partial Public Class frm89Autotest
                             EndCommProc(False)
                             Exit Sub
                         Else
-                            _Stp.Enqueue(Protocol.ProcessIndex.ReadAutoSt89, False)
+                            _Stp.Enqueue(Protocol.ProcessIndex.ReadAutotestStatus89, False)
                             Exit Sub
                         End If
                     End If
@@ -287,7 +287,7 @@ Partial Public Class frm89Autotest
                             EndCommProc(False)
                             Exit Sub
                         Else
-                            _Stp.Enqueue(Protocol.ProcessIndex.ReadTable, False)
+                            _Stp.Enqueue(Protocol.ProcessIndex.ReadPumpIdTable, False)
                             Exit Sub
                         End If
                     End If
@@ -362,7 +362,7 @@ Partial Public Class frm89Autotest
                             EndCommProc(False)
                             Exit Sub
                         Else
-                            _Stp.Enqueue(Protocol.ProcessIndex.ReadId, False)
+                            _Stp.Enqueue(Protocol.ProcessIndex.ReadIdentification, False)
                             Exit Sub
                         End If
                     End If
@@ -401,7 +401,7 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex <> ProcIndex.WriteInit Then
+            If _Dialog.ProcIndex <> ProcIndex.WriteInitEep Then
                 Exit Sub
             End If
 
@@ -436,12 +436,12 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex <> ProcIndex.Debug Then
+            If _Dialog.ProcIndex <> ProcIndex.Reboot Then
                 Exit Sub
             End If
 
             If Comm.IsWriteSucceeded Then
-                _Stp.Enqueue(Protocol.ProcessIndex.DebugModeSwitchEnter, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteForcedReboot, True)
             Else
                 If _Stp.IsAborted Then
                     Exit Sub
@@ -470,7 +470,7 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex <> ProcIndex.Debug Then
+            If _Dialog.ProcIndex <> ProcIndex.Reboot Then
                 Exit Sub
             End If
 
@@ -502,7 +502,7 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex = ProcIndex.WriteDirectChecksum0 OrElse _Dialog.ProcIndex = ProcIndex.WriteDirectChecksum1 Then
+            If _Dialog.ProcIndex = ProcIndex.DestSum0 OrElse _Dialog.ProcIndex = ProcIndex.DestSum1 Then
                 If Comm.IsWriteSucceeded Then
                     EndCommProc(True)
                 Else
@@ -531,7 +531,7 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex <> ProcIndex.WriteChecksum0 Then
+            If _Dialog.ProcIndex <> ProcIndex.UpdateSum0 Then
                 Exit Sub
             End If
 
@@ -562,7 +562,7 @@ Partial Public Class frm89Autotest
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex <> ProcIndex.WriteChecksum1 Then
+            If _Dialog.ProcIndex <> ProcIndex.UpdateSum1 Then
                 Exit Sub
             End If
 
@@ -590,13 +590,13 @@ Partial Public Class frm89Autotest
     End Sub
 
     ''' <summary>
-    ''' The WriteId and WriteAmb procedures are both answered with the EEPROM image reply.
+    ''' The SetTun and ResetTun procedures are both answered with the EEPROM image reply.
     ''' </summary>
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N9.EepromImage)
 
         If _Dialog.Activated Then
 
-            If _Dialog.ProcIndex = ProcIndex.WriteId OrElse _Dialog.ProcIndex = ProcIndex.WriteAmb Then
+            If _Dialog.ProcIndex = ProcIndex.SetTun OrElse _Dialog.ProcIndex = ProcIndex.ResetTun Then
                 If Comm.IsWriteSucceeded Then
                     EndCommProc(True)
                 Else
@@ -982,6 +982,168 @@ Partial Class frm89Autotest
             End Get
         End Property
 
+        ''' <summary>
+        ''' An index of -1 gives the off colour. Bit 15 (Autotest Discontinue) gives the failure
+        ''' colour, bit 12 (EEPROM Retry) the warning colour and every other step the normal colour.
+        ''' </summary>
+        Friend Shared ReadOnly Property ColorStep(ByVal Index As Integer) As Color
+            Get
+                Select Case Index
+                    Case -1
+                        Return Stp.UI.Defined.ColorStateOff
+                    Case 15
+                        Return Stp.UI.Defined.ColorStateFailure(False)
+                    Case 12
+                        Return Stp.UI.Defined.ColorStateWarning(False)
+                    Case Else
+                        Return Stp.UI.Defined.ColorStateNormal(False)
+                End Select
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Row height of the pump ID table, the same as the designer's row template.
+        ''' </summary>
+        Friend Shared ReadOnly Property HeightRaw() As Integer
+            Get
+                Return 21
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Rows shown without a scroll bar; the blank grid holds this many rows.
+        ''' </summary>
+        Friend Shared ReadOnly Property NumRaw() As Integer
+            Get
+                Return 10
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Height of the column header and the borders above and below the rows.
+        ''' </summary>
+        Friend Shared ReadOnly Property HeightOffset() As Integer
+            Get
+                Return 25
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property HeightBase() As Integer
+            Get
+                Return HeightRaw * NumRaw + HeightOffset
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property WidthNo() As Integer
+            Get
+                Return 36
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property WidthValue() As Integer
+            Get
+                Return 60
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property WidthDscrp() As Integer
+            Get
+                Return 85
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The sum of the column widths and the borders.
+        ''' </summary>
+        Friend Shared ReadOnly Property WidthBase() As Integer
+            Get
+                Return WidthNo + WidthValue * 3 + WidthDscrp + 3
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Extra width for the vertical scroll bar once the rows pass HeightBase.
+        ''' </summary>
+        Friend Shared ReadOnly Property WidthSlider() As Integer
+            Get
+                Return SystemInformation.VerticalScrollBarWidth
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>
+    ''' The procedures of this dialog; _Dialog.ProcIndex holds one of them, Null when none runs.
+    ''' </summary>
+    Private Enum ProcIndex As Integer
+        Null = 0
+        Init
+        WriteInitEep
+        ReadAutoMem
+        ReadAutoSt
+        ReadTable
+        ReadId
+        Reboot
+        DestSum0
+        DestSum1
+        UpdateSum0
+        UpdateSum1
+        SetTun
+        ResetTun
+    End Enum
+
+    ''' <summary>
+    ''' The values read by Init; each indexes the Initialized and Unavailable flags of Values.
+    ''' </summary>
+    Private Enum ValueIndex As Integer
+        AutoMem = 0
+        AutoSt = 1
+        Table = 2
+        Id = 3
+    End Enum
+
+    ''' <summary>
+    ''' The same slots as ValueIndex, named after the tables they fill.
+    ''' </summary>
+    Private Enum TableIndex As Integer
+        AutoMem = ValueIndex.AutoMem
+        AutoSt = ValueIndex.AutoSt
+        Table = ValueIndex.Table
+        Id = ValueIndex.Id
+    End Enum
+
+    ''' <summary>
+    ''' Columns of the pump ID table, 0 to n-1 without gaps.
+    ''' </summary>
+    Private Enum HeaderIndex As Integer
+        No = 0
+        Center = 1
+        Lower = 2
+        Upper = 3
+        Dscrp = 4
+    End Enum
+
+    Private Class Values
+        Inherits UI.Initialization
+
+        Friend AutoMem As Protocol.Char.MemoryAutotest
+        Friend AutoSt As Protocol.N1.AutotestStatus89
+        Friend Table As Protocol.N1.PumpIdTable
+        Friend Id As Protocol.N1.PumpIdentification
+
+        Friend Sub New()
+            MyBase.New([Enum].GetValues(GetType(ValueIndex)).Length)
+            Me.Initialize()
+        End Sub
+
+        Friend Overloads Sub Initialize()
+            MyBase.Initialize()
+
+            Me.AutoMem = New Protocol.Char.MemoryAutotest
+            Me.AutoSt = New Protocol.N1.AutotestStatus89
+            Me.Table = New Protocol.N1.PumpIdTable
+            Me.Id = New Protocol.N1.PumpIdentification
+        End Sub
     End Class
 
 End Class

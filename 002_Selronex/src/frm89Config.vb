@@ -1061,13 +1061,13 @@ Partial Public Class frm89Config
             Msg = _Stp.FailureMessage
             ico = MessageBoxIcon.Error
 
-            MessageBox.Show(Msg, Application.ProductName, MessageBoxButtons.OK, ico)
+            MessageBox.Show(Msg, Windows.Forms.Application.ProductName, MessageBoxButtons.OK, ico)
 
             Exit Sub
 
         End If
 
-        _Stp.SendOnce(ProcessIndex.Sts, 1000)
+        _Stp.SendOnce(Protocol.ProcessIndex.ReadTest, 1000)
 
         Dim val As Boolean = True
 
@@ -1093,7 +1093,7 @@ Partial Public Class frm89Config
 
         End Select
 
-        MessageBox.Show(Msg, Application.ProductName, MessageBoxButtons.OK, ico)
+        MessageBox.Show(Msg, Windows.Forms.Application.ProductName, MessageBoxButtons.OK, ico)
 
     End Sub
 

@@ -404,8 +404,8 @@ Public Class frm89DebugParam
             ' through the handler added in InitializeEventHandler. A block whose read fails keeps
             ' the blank text set above, so a stale value is never shown as current.
             _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadOptionFunc, False)
-            _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadDcsCtrlR, False)
-            _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadDcsPumpR, False)
+            _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadDcsCtrl, False)
+            _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadDcsPump, False)
             _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadSetPoint, False)
             _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadUserSettings, False)
             _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadSpeedSetPoint, False)

@@ -19,15 +19,15 @@ Partial Public Class frm89DebugValue
 
 #Region "event procedure for form"
 
-    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Initialize()
     End Sub
 
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         BeginDialogProc()
     End Sub
 
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         EndDialogProc()
     End Sub
 
@@ -235,15 +235,15 @@ Partial Public Class frm89DebugValue
             End With
 
             ' Enqueue the read process which you execute synchronizing with timer here.
-            _Stp.Enqueue(CType(85, ProcessIndex), False) ' RunInfo89
+            _Stp.Enqueue(CType(85, ProcessIndex), False) ' Measure
             ' If the session is aborted, nothing is queued. The highlight timer still runs and the
             ' form stays valid, but no values arrive.
-            _Stp.Enqueue(ProcessIndex.Char_7B, False)     ' Measure Vacuum
-            _Stp.Enqueue(ProcessIndex.N0_0E, False) ' Vibration
-            _Stp.Enqueue(ProcessIndex.Char_2A, False)       ' Measure D
-            _Stp.Enqueue(ProcessIndex.Char_B4, False)       ' MotorTemp
-            _Stp.Enqueue(ProcessIndex.N7_18, False)         ' DpuRunningInfo 0x70001
-            _Stp.Enqueue(ProcessIndex.Char_10, False)           ' 0x00008
+            _Stp.Enqueue(ProcessIndex.ReadVibration, False)     ' Vibration 0x0000E
+            _Stp.Enqueue(ProcessIndex.ReadMeasureD, False) ' Measure D
+            _Stp.Enqueue(ProcessIndex.ReadMotorTemp, False)       ' MotorTemp
+            _Stp.Enqueue(ProcessIndex.ReadDpuRunningInfo, False)       ' DpuRunningInfo
+            _Stp.Enqueue(ProcessIndex.ReadModFonct, False)         ' 0x00008
+            _Stp.Enqueue(ProcessIndex.ReadFailMessage, False)           ' FailMessage
         End If
     End Sub
 
@@ -300,7 +300,7 @@ Partial Public Class frm89DebugValue
         End With
         ' This only queues the write. It reaches the controller when the queue gets to it, after
         ' any reads already waiting.
-        _Stp.Enqueue(ProcessIndex.Char_D2, False)
+        _Stp.Enqueue(ProcessIndex.WriteEepromImage0, False)
     End Sub
 
 #End Region

@@ -9,7 +9,7 @@ Partial Class frm89Eeprom
         '----------------------------------------------------------------------------------------------------
         If IsCompleted = True Then
             Select Case _Dialog.ProcIndex
-                Case ProcIndex.ReadWord, ProcIndex.ReadByte, ProcIndex.WriteByte
+                Case ProcIndex.ReadEach, ProcIndex.ReadPage, ProcIndex.WritePage
                     ' When the file is the displayed source, the view is switched to the
                     ' communication source so the data just read is shown. IsUpdated is False
                     ' because the list is redrawn just below.
@@ -433,8 +433,8 @@ Partial Class frm89Eeprom
         End With
         '----------------------------------------------------------------------------------------------------
         Select Case Index
-            ' Values outside None..SlaveAll fall back to EepImg.
-            Case Stp.Eeprom.DataIndex.None To Stp.Eeprom.DataIndex.SlaveAll
+            ' Values outside EepImg..MemDir fall back to EepImg.
+            Case Stp.Eeprom.DataIndex.EepImg To Stp.Eeprom.DataIndex.MemDir
                 GlobalVariable._Config.Eeprom.CommIndex = Index
             Case Else
                 GlobalVariable._Config.Eeprom.CommIndex = Stp.Eeprom.DataIndex.EepImg
@@ -459,8 +459,8 @@ Partial Class frm89Eeprom
         End With
         '----------------------------------------------------------------------------------------------------
         Select Case Index
-            ' Sources from None to Excel can be displayed; any other value falls back to EepImg.
-            Case Stp.Eeprom.DataIndex.None To Stp.Eeprom.DataIndex.Excel
+            ' Sources from EepImg to File can be displayed; any other value falls back to EepImg.
+            Case Stp.Eeprom.DataIndex.EepImg To Stp.Eeprom.DataIndex.File
                 GlobalVariable._Config.Eeprom.IndicationIndex = Index
             Case Else
                 GlobalVariable._Config.Eeprom.IndicationIndex = Stp.Eeprom.DataIndex.EepImg
@@ -483,7 +483,7 @@ Partial Class frm89Eeprom
         End With
         '----------------------------------------------------------------------------------------------------
         Select Case Index
-            Case Stp.Eeprom.DataIndex.None To Stp.Eeprom.DataIndex.Excel
+            Case Stp.Eeprom.DataIndex.EepImg To Stp.Eeprom.DataIndex.None
                 GlobalVariable._Config.Eeprom.ComparisonIndex = Index
             Case Else
                 ' An out-of-range comparison choice means no comparison (None).
@@ -592,7 +592,7 @@ Partial Class frm89Eeprom
         '----------------------------------------------------------------------------------------------------
         Select Case GlobalVariable._Config.Eeprom.CommIndex
             ' Writing from these sources also requires service mode to be working.
-            Case Stp.Eeprom.DataIndex.File, Stp.Eeprom.DataIndex.Clipboard, Stp.Eeprom.DataIndex.Master, Stp.Eeprom.DataIndex.SlaveAll
+            Case Stp.Eeprom.DataIndex.File
                 Enab = (Enab = True AndAlso GlobalVariable._Stp.Data.RunInfo89.IsServiceModeWorking = True)
         End Select
         '----------------------------------------------------------------------------------------------------

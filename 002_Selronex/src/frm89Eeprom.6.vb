@@ -65,7 +65,7 @@ Partial Public Class frm89Eeprom
                 If _Dialog.ProcCount = 0 Then
 
                     UI.Obj.UpdateProgressValue(tspbProg, 0, Def.NumAllProc(_Config.Eeprom.IsVisibleRecordEx), True)
-                    UpdateMessage(Defined.ShortMessage.NowLoading, False)
+                    UpdateMessage(Stp.Defined.ShortMessage.NowLoading, False)
 
                 End If
 
@@ -105,7 +105,7 @@ Partial Public Class frm89Eeprom
                 If _Dialog.ProcCount = 0 Then
 
                     UI.Obj.UpdateProgressValue(tspbProg, 0, Def.NumAllProc(_Config.Eeprom.IsVisibleRecordEx), True)
-                    UpdateMessage(Defined.ShortMessage.InProgress, False)
+                    UpdateMessage(Stp.Defined.ShortMessage.InProgress, False)
 
                 End If
 
@@ -164,41 +164,41 @@ Partial Public Class frm89Eeprom
                 ' stale value on screen.
                 ClearIndication(Index)
 
-                _Stp.Enqueue(Protocol.ProcessIndex.ReadChk0, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.ReadChecksum0, True)
 
             Case ProcIndex.WriteSum0
 
                 ClearIndication(Index)
 
-                _Stp.Enqueue(Protocol.ProcessIndex.WriteChk0, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteChecksum0, True)
 
             Case ProcIndex.ReadSum1
 
                 ClearIndication(Index)
 
-                _Stp.Enqueue(Protocol.ProcessIndex.ReadChk1, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.ReadChecksum1, True)
 
             Case ProcIndex.WriteSum1
 
                 ClearIndication(Index)
 
-                _Stp.Enqueue(Protocol.ProcessIndex.WriteChk1, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteChecksum1, True)
 
             Case ProcIndex.ReadServ
 
-                _Stp.Enqueue(Protocol.ProcessIndex.ReadServKey, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.ReadServiceKey, True)
 
             Case ProcIndex.WriteServ
 
                 ' The parameter code has to be set on ServiceKey before the write is queued,
                 ' because the queued process sends whatever is set.
                 _Stp.Data.ServiceKey.SetWriteParamCodeMyself()
-                _Stp.Enqueue(Protocol.ProcessIndex.WriteServKey, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteServiceKey, True)
 
             Case ProcIndex.WriteServExit
 
                 _Stp.Data.ServiceKey.SetWriteParamCodeExit()
-                _Stp.Enqueue(Protocol.ProcessIndex.WriteServKey, True)
+                _Stp.Enqueue(Protocol.ProcessIndex.WriteServiceKey, True)
 
         End Select
 
@@ -222,7 +222,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadEepImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadEepromImage0, True)
 
                 End With
 
@@ -233,7 +233,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadEepDir, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadEepromDirect, True)
 
                 End With
 
@@ -244,7 +244,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr + Address.ImageTop)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadRamImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadRamEeprom, True)
 
                 End With
 
@@ -255,7 +255,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr + Address.DirectTop)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadRamImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadRamEeprom, True)
 
                 End With
 
@@ -266,7 +266,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr + Address.ImageTop)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadMemory, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadMemEeprom, True)
 
                 End With
 
@@ -277,7 +277,7 @@ Partial Public Class frm89Eeprom
                     .SetReadParamAddress(Addr + Address.DirectTop)
                     .SetReadParamSize(Size)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.ReadMemory, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadMemEeprom, True)
 
                 End With
 
@@ -296,7 +296,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteEepImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteEepromImage0, True)
 
                 End With
 
@@ -307,7 +307,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteEepDir, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteEepromDirect, True)
 
                 End With
 
@@ -318,7 +318,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr + Address.ImageTop)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteRamImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteRamEeprom, True)
 
                 End With
 
@@ -329,7 +329,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr + Address.DirectTop)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteRamImg, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteRamEeprom, True)
 
                 End With
 
@@ -343,7 +343,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr + Address.ImageTop)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteMemory, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteMemEeprom, True)
 
                 End With
 
@@ -355,7 +355,7 @@ Partial Public Class frm89Eeprom
                     .SetWriteParamAddress(Addr + Address.DirectTop)
                     .SetWriteParamData(Data)
 
-                    _Stp.Enqueue(Protocol.ProcessIndex.WriteMemory, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.WriteMemEeprom, True)
 
                 End With
 
@@ -382,7 +382,7 @@ Partial Public Class frm89Eeprom
                     ' data stays as it was.
                     If Not Comm.IsReadSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -391,7 +391,7 @@ Partial Public Class frm89Eeprom
 
                     If Not SetEepromData(_Config.Eeprom.CommIndex, Comm) Then
 
-                        _Dialog.Message = Defined.ShortMessage.InvalidData
+                        _Dialog.Message = Stp.Defined.ShortMessage.InvalidData
                         EndCommProc(False)
 
                         Exit Sub
@@ -418,7 +418,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsReadSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -443,7 +443,7 @@ Partial Public Class frm89Eeprom
 
                     If Not SetEepromData(_Config.Eeprom.CommIndex, Comm, Offset) Then
 
-                        _Dialog.Message = Defined.ShortMessage.InvalidData
+                        _Dialog.Message = Stp.Defined.ShortMessage.InvalidData
                         EndCommProc(False)
 
                         Exit Sub
@@ -470,7 +470,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsReadSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -488,7 +488,7 @@ Partial Public Class frm89Eeprom
 
                     If Not SetEepromData(_Config.Eeprom.CommIndex, Comm, Offset) Then
 
-                        _Dialog.Message = Defined.ShortMessage.InvalidData
+                        _Dialog.Message = Stp.Defined.ShortMessage.InvalidData
                         EndCommProc(False)
 
                         Exit Sub
@@ -514,7 +514,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsReadSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -541,7 +541,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsReadSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -553,7 +553,7 @@ Partial Public Class frm89Eeprom
                     ' or here on failure.
                     If Not PrepareComm(ProcIndex.WriteServ) Then
 
-                        _Dialog.Message = Defined.ShortMessage.InvalidParameter
+                        _Dialog.Message = Stp.Defined.ShortMessage.InvalidParameter
                         EndCommProc(False)
 
                     End If
@@ -599,7 +599,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsWriteSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -625,7 +625,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsWriteSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -653,7 +653,7 @@ Partial Public Class frm89Eeprom
 
                     If Not Comm.IsWriteSucceeded Then
 
-                        _Dialog.Message = Defined.ShortMessage.CommunicationFailure
+                        _Dialog.Message = Stp.Defined.ShortMessage.CommunicationFailure
                         EndCommProc(False)
 
                         Exit Sub
@@ -777,12 +777,12 @@ Partial Public Class frm89Eeprom
 
         ElseIf String.IsNullOrEmpty(FileData(0)) Then
 
-            UpdateMessage(Defined.ShortMessage.InvalidDataFormat, True)
+            UpdateMessage(Stp.Defined.ShortMessage.InvalidDataFormat, True)
             Return False
 
         ElseIf FileData(0).Length < (Def.NumItemExceptRecEx * 4) Then
 
-            UpdateMessage(Defined.ShortMessage.InvalidDataFormat, True)
+            UpdateMessage(Stp.Defined.ShortMessage.InvalidDataFormat, True)
             Return False
 
         End If
@@ -797,12 +797,12 @@ Partial Public Class frm89Eeprom
 
             If Not Short.TryParse(ReadData, Globalization.NumberStyles.HexNumber, Nothing, Nothing) Then
 
-                UpdateMessage(Defined.ShortMessage.InvalidDataFormat, True)
+                UpdateMessage(Stp.Defined.ShortMessage.InvalidDataFormat, True)
                 Return False
 
             End If
 
-            _Data(DataIndex.EepFile)(i) = ReadData
+            _Data(DataIndex.File)(i) = ReadData
 
         Next
 

@@ -481,13 +481,13 @@ Partial Public Class frm89Eeprom
             ' Address
             With dgvObj(HeaderIndex.Addr, RowIndex)
 
-                input = info.Address(Eeprom.Index.Eeprom).ToString("X4")
+                input = info.Address(Eeprom.AddressIndex.Eeprom).ToString("X4")
                 .Value = input
 
                 sb.Clear()
                 sb.AppendLine(String.Format("EEPROM: {0}", input))
-                sb.AppendLine(String.Format("RAM Direct: {0}", info.Address(Eeprom.Index.RamDir).ToString("X8")))
-                sb.AppendLine(String.Format("RAM Image: {0}", info.Address(Eeprom.Index.RamImg).ToString("X8")))
+                sb.AppendLine(String.Format("RAM Direct: {0}", info.Address(Eeprom.AddressIndex.Direct).ToString("X8")))
+                sb.AppendLine(String.Format("RAM Image: {0}", info.Address(Eeprom.AddressIndex.Image).ToString("X8")))
 
                 .ToolTipText = sb.ToString
             End With
@@ -498,9 +498,9 @@ Partial Public Class frm89Eeprom
 
             ' Dec
             If (info.IsSigned) Then
-                input = Conv.Display.Convert16(input, Conv.TypeIndex.S16_1000)
+                input = Conv.Display.Convert16(input, Conv.TypeIndex.Int16)
             Else
-                input = Conv.Display.Convert16(input, Conv.TypeIndex.U16_1000)
+                input = Conv.Display.Convert16(input, Conv.TypeIndex.UInt16)
             End If
             .Item(HeaderIndex.Dec, RowIndex).Value = input
 

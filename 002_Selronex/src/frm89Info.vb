@@ -608,7 +608,7 @@ Public Class frm89Info
             chkVerDetail.Visible = True
         End If
 
-        GlobalVariable._Config.Info.Initialize()
+        GlobalVariable._Config.Info.Initialize(GlobalVariable._Config.Info)
 
     End Sub
 
@@ -992,7 +992,7 @@ Public Class frm89Info
         ' フォームの閉じる間際の表示位置を記録します。
         GlobalVariable._Config.Forms.Form(FormIndex.StpInfo).SaveFormProperty(Me)
         ' 設定を保存します。
-        GlobalVariable._Config.Info.SaveXml()
+        GlobalVariable._Config.Info.SaveXml(GlobalVariable._Config.Info)
         ' 割り当てられているイベントハンドラを解除します。
         Me.InitializeEventHandler(False)
         ' フォームを破棄します。
@@ -1114,35 +1114,35 @@ Public Class frm89Info
                 ' read, its pending completion is still accepted, and no second request is queued.
                 If GlobalVariable._Stp.Data.VersionUser.IsReadProcessing Then Return True
                 GlobalVariable._Stp.Data.VersionUser.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadVer89User, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadVersionUser, IsInterrupted)
 
             Case ProcIndex.ReadVerServ
 
                 _Crnt.Initialized(ValueIndex.VerServ) = False
                 If GlobalVariable._Stp.Data.VersionService.IsReadProcessing Then Return True
                 GlobalVariable._Stp.Data.VersionService.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadVer89Serv, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadVersionService, IsInterrupted)
 
             Case ProcIndex.ReadCnt
 
                 _Crnt.Initialized(ValueIndex.Cnt) = False
                 If GlobalVariable._Stp.Data.Counter.IsReadProcessing Then Return True
                 GlobalVariable._Stp.Data.Counter.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCnt89, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCounter, IsInterrupted)
 
             Case ProcIndex.ReadCond
 
                 _Crnt.Initialized(ValueIndex.Cond) = False
                 If GlobalVariable._Stp.Data.Condition.IsReadProcessing Then Return True
                 GlobalVariable._Stp.Data.Condition.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCond89, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCondition, IsInterrupted)
 
             Case ProcIndex.ReadHist
 
                 _Crnt.Initialized(ValueIndex.Hist) = False
                 If GlobalVariable._Stp.Data.Events100WithTime.IsReadProcessing Then Return True
                 GlobalVariable._Stp.Data.Events100WithTime.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadEvent89, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadEvents100WithTime, IsInterrupted)
 
             Case ProcIndex.ReadEep
 
@@ -1162,7 +1162,7 @@ Public Class frm89Info
                 End With
                 ' EEPROM reads are always queued with the interrupt flag set, whatever
                 ' IsInterrupted was passed.
-                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCodUser, True)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadEepromImage1, True)
 
             Case ProcIndex.ReadRecList
 
@@ -1209,7 +1209,7 @@ Public Class frm89Info
                 End With
             Case Else : Return False
         End Select
-        GlobalVariable._Stp.Enqueue(ProcessIndex.ReadFailureRecord89, IsInterrupted)
+        GlobalVariable._Stp.Enqueue(ProcessIndex.ReadFailureRecorder89, IsInterrupted)
         Return True
     End Function
 

@@ -648,7 +648,7 @@ Partial Public Class frm89Inspection
     lblItemRemOut.BorderStyle = BorderStyle.FixedSingle
     lblItemLedOut.BorderStyle = BorderStyle.FixedSingle
     With lblItemInputTestRemark
-      .BackColor = ColorRemarks
+      .BackColor = UI.Defined.ColorRemarks
       .BorderStyle = BorderStyle.FixedSingle
     End With
     With txtInitFile
@@ -703,10 +703,10 @@ Partial Public Class frm89Inspection
 
     ' Comm
     ' Comm - Cycle
-    tmrCycle.Interval = CycleCommUpdated
+    tmrCycle.Interval = UI.Defined.CycleCommUpdated
 
     ' Comm - Message
-    tmrMsg.Interval = CycleMessageUpdated
+    tmrMsg.Interval = UI.Defined.CycleMessageUpdated
 
     '-------------------------------------
     ' Control Button Apply/Quit

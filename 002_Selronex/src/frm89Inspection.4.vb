@@ -221,7 +221,7 @@ Partial Public Class frm89Inspection
 
             Case ProcIndex.InputTest
 
-                _Crnt.TestIndex = (TestItem.Input)
+                _Crnt.TestIndex = (TestModeIndex.Input)
                 _Dialog.ProcIndex = 15
                 _Dialog.InitializeTickCount(True)
 
@@ -232,7 +232,7 @@ Partial Public Class frm89Inspection
 
             Case ProcIndex.OutputTest
 
-                _Crnt.TestIndex = (TestItem.Output)
+                _Crnt.TestIndex = (TestModeIndex.Output)
                 _Dialog.ProcIndex = 15
                 _Dialog.InitializeTickCount(True)
 
@@ -242,7 +242,7 @@ Partial Public Class frm89Inspection
 
                 Select Case (_Crnt.TestIndex)
 
-                    Case TestItem.Input, TestItem.Output
+                    Case TestModeIndex.Input, TestModeIndex.Output
 
                         _Crnt.Initialized(10) = False
 
@@ -250,7 +250,7 @@ Partial Public Class frm89Inspection
 
                         If (GlobalVariable._Stp.Data.ServiceKey.IsReadProcessing = False) Then
 
-                            GlobalVariable._Stp.Enqueue(ProcessIndex.ReadServKey, IsInterrupted)
+                            GlobalVariable._Stp.Enqueue(ProcessIndex.ReadServiceKey, IsInterrupted)
                         End If
 
                     Case Else
@@ -272,7 +272,7 @@ Partial Public Class frm89Inspection
                 ' code.
                 Select Case (_Crnt.TestIndex)
 
-                    Case TestItem.Input, TestItem.Output
+                    Case TestModeIndex.Input, TestModeIndex.Output
 
                         _Dialog.ProcIndex = Index
                         GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCodeMyself()
@@ -283,7 +283,7 @@ Partial Public Class frm89Inspection
                         GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCodeExit()
                 End Select
 
-                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServKey, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServiceKey, IsInterrupted)
 
             Case ProcIndex.WriteRemOut ' Remote output testing
 
@@ -306,7 +306,7 @@ Partial Public Class frm89Inspection
                     .SetWriteParamImage(_Crnt.WriteData)
                 End With
 
-                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteRemOut, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteRemoteOutputTest, IsInterrupted)
 
             Case ProcIndex.WriteLedOut  ' LED output testing
 
@@ -328,7 +328,7 @@ Partial Public Class frm89Inspection
                     .SetWriteParamImage(_Crnt.WriteData)
                 End With
 
-                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteLedOut, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteLedOutputTest, IsInterrupted)
 
             ' Unknown indexes return False without queuing anything.
             Case Else : Return False
@@ -633,17 +633,17 @@ Partial Public Class frm89Inspection
 
                 Select Case (_Dialog.ProcIndex)
 
-                    Case ProcStep.ReadOnce '01
+                    Case ProcIndex.Init '01
 
-                    Case ProcStep.ReadVer '02
+                    Case ProcIndex.VerTest '02
 
                         UpdateIndication(_Crnt.VerServ, _Crnt.EepVer)
 
-                    Case ProcStep.ReadEepId '08
+                    Case ProcIndex.ReadEepId '08
 
                         UpdateIndication(_Crnt.EepId)
 
-                    Case ProcStep.ReadTunPrm '13
+                    Case ProcIndex.ReadTunPrm '13
 
                         UpdateIndication(_Crnt.Tun)
 
@@ -657,33 +657,33 @@ Partial Public Class frm89Inspection
 
                         tspbProg.Visible = False
 
-                    Case ProcStep.RunInputTest '04
+                    Case ProcIndex.InputTest '04
 
                         UpdateIndication(_Crnt.RunInfo)
                         btnStopInput.Enabled = True
                         Exit Sub
 
-                    Case ProcStep.RunOutputTest '05
+                    Case ProcIndex.OutputTest '05
 
                         UpdateIndication(_Crnt.RunInfo)
                         SetObjectEnabledOutput(True)
                         btnStopOutput.Enabled = True
                         Exit Sub
 
-                    Case ProcStep.RunTest '16
+                    Case ProcIndex.WriteServKey '16
 
                         ' A TestIndex of -1, as EndTestProc sets it, matches no case here and
                         ' falls through to the reset.
                         Select Case (_Crnt.TestIndex)
 
-                            Case TestItem.Input
+                            Case TestModeIndex.Input
 
                                 _Dialog.InitializeTickCount(True)
                                 UpdateIndication(_Crnt.RunInfo)
                                 btnStopInput.Enabled = True
                                 Exit Sub
 
-                            Case TestItem.Output
+                            Case TestModeIndex.Output
 
                                 _Dialog.InitializeTickCount(True)
                                 UpdateIndication(_Crnt.RunInfo)
@@ -692,12 +692,12 @@ Partial Public Class frm89Inspection
                                 Exit Sub
                         End Select
 
-                    Case ProcStep.WriteRemOut '17
+                    Case ProcIndex.WriteRemOut '17
 
                         SetObjectEnabledOutput(True)
                         Exit Sub
 
-                    Case ProcStep.WriteLedOut '18
+                    Case ProcIndex.WriteLedOut '18
 
                         SetObjectEnabledOutput(True)
                         Exit Sub
@@ -721,7 +721,7 @@ Partial Public Class frm89Inspection
 
         Select Case Index
 
-            Case TestItem.Input
+            Case TestModeIndex.Input
 
                 Me.Cursor = Cursors.WaitCursor
                 btnStopInput.Enabled = False
@@ -729,12 +729,12 @@ Partial Public Class frm89Inspection
                 ' Same order as for the output test: TestIndex is cleared first so WriteServKey
                 ' sends the exit code.
                 _Crnt.TestIndex = -1
-                _Dialog.ProcIndex = ProcStep.RunTest '16(Run/Mode0F)
+                _Dialog.ProcIndex = ProcIndex.WriteServKey '16(Run/Mode0F)
 
                 ' Interrupted
                 PrepareComm(ProcIndex.WriteServKey, True)
 
-            Case TestItem.Output
+            Case TestModeIndex.Output
 
                 Me.Cursor = Cursors.WaitCursor
                 btnStopOutput.Enabled = False
@@ -744,7 +744,7 @@ Partial Public Class frm89Inspection
                 ' code only when no input or output test is set. Otherwise it sends the code that
                 ' keeps the test running.
                 _Crnt.TestIndex = -1
-                _Dialog.ProcIndex = ProcStep.RunTest '16(Run/Mode0F)
+                _Dialog.ProcIndex = ProcIndex.WriteServKey '16(Run/Mode0F)
 
                 ' Interrupted
                 PrepareComm(ProcIndex.WriteServKey, True)
@@ -758,8 +758,8 @@ Partial Public Class frm89Inspection
 
         Select Case (_Crnt.TestIndex)
 
-            Case TestItem.Input : tbcInspc.SelectedIndex = 3
-            Case TestItem.Output : tbcInspc.SelectedIndex = 4
+            Case TestModeIndex.Input : tbcInspc.SelectedIndex = 3
+            Case TestModeIndex.Output : tbcInspc.SelectedIndex = 4
 
             Case Else
 
@@ -771,7 +771,7 @@ Partial Public Class frm89Inspection
                 ' Set display message
                 Select Case Index
 
-                    Case TestItem.Input, TestItem.Output
+                    Case TestModeIndex.Input, TestModeIndex.Output
 
                         tsslCycle.Visible = True
 

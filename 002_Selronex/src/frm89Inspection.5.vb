@@ -35,7 +35,7 @@ Partial Public Class frm89Inspection
         If _Dialog.Activated Then
             ' Responses are handled only for the read in progress, and only until its slot is
             ' initialized, so a late duplicate response is ignored.
-            If _Dialog.ProcIndex = ProcIndex.ReadVerServ AndAlso Not _Crnt.Initialized(0) Then
+            If _Dialog.ProcIndex = ProcIndex.VerTest AndAlso Not _Crnt.Initialized(0) Then
                 If Not Comm.IsReadSucceeded Then
                     ' An aborted read leaves the slot's state as it was and is neither retried nor
                     ' reported.
@@ -111,7 +111,7 @@ Partial Public Class frm89Inspection
         If _Dialog.Activated Then
             ' One handler serves the version, ID and image-block reads; EepImgIndex selects the
             ' slot and the stored value.
-            If _Dialog.ProcIndex = ProcIndex.ReadVerEep OrElse _
+            If _Dialog.ProcIndex = ProcIndex.VerTest OrElse _
                 _Dialog.ProcIndex = ProcIndex.ReadEepId OrElse _
                 _Dialog.ProcIndex = ProcIndex.InitEep Then
 
@@ -389,9 +389,9 @@ Partial Public Class frm89Inspection
     ''' procedures are ignored.
     ''' </summary>
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N9.EepromImage)
-        If _Dialog.Activated AndAlso (_Dialog.ProcIndex = ProcIndex.WritePmmDef OrElse _
-            _Dialog.ProcIndex = ProcIndex.WriteModDef OrElse _
-            _Dialog.ProcIndex = ProcIndex.WriteEep) Then
+        If _Dialog.Activated AndAlso (_Dialog.ProcIndex = ProcIndex.WriteEepId OrElse _
+            _Dialog.ProcIndex = ProcIndex.WriteEepClr OrElse _
+            _Dialog.ProcIndex = ProcIndex.WriteEepAll) Then
 
             ' On an aborted write, nothing is reported and the run is left as it is; any other
             ' failure ends the run, and a NAK is shown once as an invalid operation.
@@ -411,7 +411,7 @@ Partial Public Class frm89Inspection
             Else
 
                 Select Case _Dialog.ProcIndex
-                    Case ProcIndex.WriteEep
+                    Case ProcIndex.WriteEepAll
                         ' Update progress value
                         UI.Obj.UpdateProgressValue(tspbProg, -1, -1, True)
 
@@ -435,8 +435,8 @@ Partial Public Class frm89Inspection
                         End If
                     ' The default writes are single requests, so one successful write ends the
                     ' run.
-                    Case ProcIndex.WritePmmDef
-                    Case ProcIndex.WriteModDef
+                    Case ProcIndex.WriteEepId
+                    Case ProcIndex.WriteEepClr
                 End Select
                 EndCommProc(True)
             End If
@@ -448,7 +448,7 @@ Partial Public Class frm89Inspection
     ''' was aborted.
     ''' </summary>
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N3.AmbTuningCommand)
-        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.InitTunPrm Then
+        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.WriteTunCmd Then
             If Not Comm.IsWriteSucceeded Then
                 If _Stp.IsAborted Then
                     Return
@@ -490,7 +490,7 @@ Partial Public Class frm89Inspection
     End Sub
 
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N9.RemoteOutputTest)
-        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.OutputTest Then
+        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.WriteRemOut Then
             If Not Comm.IsWriteSucceeded Then
                 If _Stp.IsAborted Then
                     Return
@@ -511,7 +511,7 @@ Partial Public Class frm89Inspection
     End Sub
 
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N9.LedOutputTest)
-        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.OutputTestLed Then
+        If _Dialog.Activated AndAlso _Dialog.ProcIndex = ProcIndex.WriteLedOut Then
             If Not Comm.IsWriteSucceeded Then
                 If _Stp.IsAborted Then
                     Return

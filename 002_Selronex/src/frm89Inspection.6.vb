@@ -43,11 +43,11 @@ Partial Public Class frm89Inspection
                     If (val >> col And &H1) = 1 Then
                         ' Cells 2 and 3 are the StOn and StOff columns of HeaderStateIndex. A set
                         ' input bit colours On and greys Off.
-                        dgv(2, row).Style.BackColor = ColorStateNormal(False)
-                        dgv(3, row).Style.BackColor = ColorStateOff
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateOff
                     Else
-                        dgv(2, row).Style.BackColor = ColorStateOff
-                        dgv(3, row).Style.BackColor = ColorStateNormal(False)
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateOff
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
                     End If
                 Next row
                 dgv = Nothing
@@ -58,11 +58,11 @@ Partial Public Class frm89Inspection
                 For row As Integer = 0 To dgv.RowCount - 1
                     col = Convert.ToInt32(dgv(0, row).Value)
                     If (val >> col And &H1) = 1 Then
-                        dgv(2, row).Style.BackColor = ColorStateNormal(False)
-                        dgv(3, row).Style.BackColor = ColorStateOff
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateOff
                     Else
-                        dgv(2, row).Style.BackColor = ColorStateOff
-                        dgv(3, row).Style.BackColor = ColorStateNormal(False)
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateOff
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
                     End If
                 Next row
                 dgv = Nothing
@@ -77,11 +77,11 @@ Partial Public Class frm89Inspection
                     ' Unlike the inputs, a cleared output bit lights the On column and a set bit
                     ' lights the Off column.
                     If (val >> col And &H1) = 0 Then
-                        dgv(2, row).Style.BackColor = ColorStateNormal(False)
-                        dgv(3, row).Style.BackColor = ColorStateOff
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateOff
                     Else
-                        dgv(2, row).Style.BackColor = ColorStateOff
-                        dgv(3, row).Style.BackColor = ColorStateNormal(False)
+                        dgv(2, row).Style.BackColor = UI.Defined.ColorStateOff
+                        dgv(3, row).Style.BackColor = UI.Defined.ColorStateNormal(False)
                     End If
                 Next row
                 dgv = Nothing
@@ -328,26 +328,26 @@ Partial Public Class frm89Inspection
         Friend Shared ReadOnly Property LedColor(Index As Integer, LedValue As Integer) As Color
             Get
                 Select Case Index
-                    Case LedOutputIndex.Ctrl
+                    Case LedOutputIndex.Power
                         Select Case LedValue
-                            Case 1 To 5 : Return ColorStateNormal(False)
-                            Case Else : Return ColorStateOff
+                            Case 1 To 5 : Return UI.Defined.ColorStateNormal(False)
+                            Case Else : Return UI.Defined.ColorStateOff
                         End Select
-                    Case LedOutputIndex.Cmd
+                    Case LedOutputIndex.Failure
                         Select Case LedValue
-                            Case 1 To 5 : Return ColorStateWarning(False)
-                            Case 6 To 10 : Return ColorStateFailure(False)
-                            Case 11 To 15 : Return ColorStateNormal(False)
-                            Case Else : Return ColorStateOff
+                            Case 1 To 5 : Return UI.Defined.ColorStateWarning(False)
+                            Case 6 To 10 : Return UI.Defined.ColorStateFailure(False)
+                            Case 11 To 15 : Return UI.Defined.ColorStateNormal(False)
+                            Case Else : Return UI.Defined.ColorStateOff
                         End Select
-                    Case LedOutputIndex.Com
+                    Case LedOutputIndex.Rotation
                         Select Case LedValue
-                            Case 1, 4, 7, 10, 13 : Return ColorStateNormal(False)
-                            Case 2, 5, 8, 11, 14 : Return ColorStateFailure(False)
-                            Case 3, 6, 9, 12, 15 : Return ColorStateWarning(False)
-                            Case Else : Return ColorStateOff
+                            Case 1, 4, 7, 10, 13 : Return UI.Defined.ColorStateNormal(False)
+                            Case 2, 5, 8, 11, 14 : Return UI.Defined.ColorStateFailure(False)
+                            Case 3, 6, 9, 12, 15 : Return UI.Defined.ColorStateWarning(False)
+                            Case Else : Return UI.Defined.ColorStateOff
                         End Select
-                    Case Else : Return ColorStateOff
+                    Case Else : Return UI.Defined.ColorStateOff
                 End Select
             End Get
         End Property
@@ -359,7 +359,7 @@ Partial Public Class frm89Inspection
         Friend Shared ReadOnly Property LedText(Index As Integer, LedValue As Integer) As String
             Get
                 Select Case Index
-                    Case LedOutputIndex.Ctrl
+                    Case LedOutputIndex.Power
                         Select Case LedValue
                             Case 1 : Return "1"
                             Case 2 : Return "2"
@@ -368,7 +368,7 @@ Partial Public Class frm89Inspection
                             Case 5 : Return Stp.Defined.Text.On
                             Case Else : Return Stp.Defined.Text.Off
                         End Select
-                    Case LedOutputIndex.Cmd
+                    Case LedOutputIndex.Failure
                         Select Case LedValue
                             Case 1, 6, 11 : Return "1"
                             Case 2, 7, 12 : Return "2"
@@ -377,7 +377,7 @@ Partial Public Class frm89Inspection
                             Case 5, 10, 15 : Return Stp.Defined.Text.On
                             Case Else : Return Stp.Defined.Text.Off
                         End Select
-                    Case LedOutputIndex.Com
+                    Case LedOutputIndex.Rotation
                         Select Case LedValue
                             Case 1 To 3 : Return "1"
                             Case 4 To 6 : Return "2"
@@ -396,9 +396,9 @@ Partial Public Class frm89Inspection
         Friend Shared ReadOnly Property LedMask(Index As Integer) As Integer
             Get
                 Select Case Index
-                    Case LedOutputIndex.Ctrl : Return &HFF
-                    Case LedOutputIndex.Cmd : Return &HF0F
-                    Case LedOutputIndex.Com : Return &HFF0
+                    Case LedOutputIndex.Power : Return &HFF
+                    Case LedOutputIndex.Failure : Return &HF0F
+                    Case LedOutputIndex.Rotation : Return &HFF0
                 End Select
             End Get
         End Property
@@ -433,6 +433,19 @@ Partial Public Class frm89Inspection
     Private Enum HeaderVersionIndex
         Type
         Ver
+    End Enum
+    ''' <summary>
+    ''' Rows of dgvVer, in the order of the row captions: loader, supervisor, EEPROM format, EEPROM
+    ''' ID, motor driver, AMB control, AMB parameter.
+    ''' </summary>
+    Private Enum VersionIndex
+        Loader
+        Cpu
+        EepFormat
+        EepId
+        ServoDrive
+        AmbCtrl
+        AmbPrm
     End Enum
     Private Enum IdIndex
         File

@@ -105,7 +105,7 @@ Public Class frm89Logging
         MyBase.AcceptButton = btnApply
         MyBase.CancelButton = btnQuit
         MyBase.CausesValidation = False
-        MyBase.Font = UI.Font(9)
+        MyBase.Font = UI.Defined.Font(9)
         MyBase.KeyPreview = True
         MyBase.Icon = frm89Main.Icon
         MyBase.MaximizedBounds = New Rectangle(0, 0, MyBase.Width, MyBase.Height)
@@ -122,16 +122,16 @@ Public Class frm89Logging
         End With
 
         With lblItemNum
-            tmp = Log.MinimumLogNum
-            Value = Log.MaximumLogNum
+            tmp = Log.Defined.MinimumLogNum
+            Value = Log.Defined.MaximumLogNum
             .Parent = Me
             .Location = New System.Drawing.Point(10, 37)
             .Text = String.Format("&Number of Logging Data Per File ({0}-{1}) :", tmp.ToString, Value.ToString)
         End With
 
         With lblItemInt
-            tmp = Log.MinimumLogInterval
-            Value = Log.MaximumLogInterval
+            tmp = Log.Defined.MinimumLogInterval
+            Value = Log.Defined.MaximumLogInterval
             .Parent = Me
             .Location = New System.Drawing.Point(10, 67)
             .Text = String.Format("&Interval ({0}-{1}) :", tmp.ToString, Value.ToString)
@@ -191,8 +191,8 @@ Public Class frm89Logging
         '数値入力欄の設定
         With nudNum
             Value = lblItemNum.Left + lblItemNum.Width + 15
-            tmp = Log.MinimumLogNum
-            LocY = Log.MaximumLogNum
+            tmp = Log.Defined.MinimumLogNum
+            LocY = Log.Defined.MaximumLogNum
             .Parent = Me
             .Location = New System.Drawing.Point(Value, 34)
             .Size = New System.Drawing.Size(75, 23)
@@ -206,8 +206,8 @@ Public Class frm89Logging
 
         With nudInt
             Value = lblItemInt.Left + lblItemInt.Width + 15
-            tmp = Log.MinimumLogInterval
-            LocY = Log.MaximumLogInterval
+            tmp = Log.Defined.MinimumLogInterval
+            LocY = Log.Defined.MaximumLogInterval
             .Parent = Me
             .Location = New System.Drawing.Point(Value, 64)
             .Size = New System.Drawing.Size(50, 23)
@@ -290,7 +290,7 @@ Public Class frm89Logging
         '現在の設定をセット
         Dim Config As Log.UserConfig = New Log.UserConfig
 
-        ' Any other value, including Unspecified, uses the User settings.
+        ' Any other value, including MeasurementUser, uses the User settings.
         Select Case _LogTypeIndex
             Case Log.TypeIndex.AmbControl
                 Config = _Log.Amb.UserConfig
@@ -302,8 +302,8 @@ Public Class frm89Logging
                 Config = _Log.User.UserConfig
         End Select
 
-        ' For Unspecified the box stays unchecked, so the interval controls stay enabled.
-        If Not _LogTypeIndex = Log.TypeIndex.Unspecified Then chkSync.Checked = Config.IsManually
+        ' For MeasurementUser the box stays unchecked, so the interval controls stay enabled.
+        If Not _LogTypeIndex = Log.TypeIndex.MeasurementUser Then chkSync.Checked = Config.IsManually
 
         Try
             ' A stored value outside Minimum..Maximum throws and is ignored, so the default set
@@ -428,10 +428,10 @@ Public Class frm89Logging
             For Each o As ListViewItem In .Items
                 If String.IsNullOrEmpty(o.Text) Then
                     '空文字の場合
-                    o.ForeColor = UI.ColorReserved
+                    o.ForeColor = UI.Defined.ColorReserved
                 ElseIf o.Text.StartsWith("*") Then
                     '*(予約項目)である場合
-                    o.ForeColor = UI.ColorReserved
+                    o.ForeColor = UI.Defined.ColorReserved
                     ' The leading "*" is removed from the shown text. After this, ForeColor is the
                     ' only sign that an item is reserved, and SelectItem relies on it. Empty names
                     ' get the same color, so they are treated as reserved too.
@@ -463,7 +463,7 @@ Public Class frm89Logging
                 .Add(tsmiSelAll)
 
                 'プログラムによって設定を変える
-                If _LogTypeIndex <> Log.TypeIndex.Unspecified Then
+                If _LogTypeIndex <> Log.TypeIndex.MeasurementUser Then
                     ' "Select All Except Reserved" and the separator are added only when a log
                     ' type is given.
                     .AddRange(New ToolStripItem() {tsmiSelExcept, New ToolStripSeparator})
@@ -476,7 +476,7 @@ Public Class frm89Logging
             With .DropDownItems
                 For Each i As ToolStripItem In .Cast(Of ToolStripItem)
                     i.AutoToolTip = False
-                    i.BackColor = UI.ColorStatusStrip
+                    i.BackColor = UI.Defined.ColorStatusStrip
                 Next
             End With
         End With
@@ -487,8 +487,8 @@ Public Class frm89Logging
 
             'ステータスバーのデフォルト設定を適用する
             .AutoSize = False
-            .BackColor = UI.ColorStatusStrip
-            .Font = UI.Font(8)
+            .BackColor = UI.Defined.ColorStatusStrip
+            .Font = UI.Defined.Font(8)
             .SizingGrip = False
             .ShowItemToolTips = True
             .Text = String.Empty
@@ -502,7 +502,7 @@ Public Class frm89Logging
             End With
             For Each i As ToolStripItem In .Items.Cast(Of ToolStripItem)
                 i.AutoToolTip = False
-                i.BackColor = UI.ColorStatusStrip
+                i.BackColor = UI.Defined.ColorStatusStrip
             Next
         End With
     End Sub
@@ -519,13 +519,13 @@ Public Class frm89Logging
         '結果オブジェクトを設定する
         lblItemFile.Text = "File Type :"
         rbtFileCsv.Checked = True
-        MinValue = Log.MinimumLogNum
-        MaxValue = Log.MaximumLogNum
+        MinValue = Log.Defined.MinimumLogNum
+        MaxValue = Log.Defined.MaximumLogNum
         lblItemNum.Text = String.Format("Number of Logging Data Per File ({0}-{1}) :", MinValue.ToString, MaxValue.ToString)
         nudNum.Value = System.Convert.ToDecimal(MaxValue)
 
-        MinValue = Log.MinimumLogInterval
-        MaxValue = Log.MaximumLogInterval
+        MinValue = Log.Defined.MinimumLogInterval
+        MaxValue = Log.Defined.MaximumLogInterval
         lblItemInt.Text = String.Format("Interval ({0}-{1}) :", MinValue.ToString, MaxValue.ToString)
         nudInt.Value = System.Convert.ToDecimal(MinValue)
         rbtUnitSec.Checked = True
@@ -560,10 +560,10 @@ Public Class frm89Logging
                 If ExceptReserved Then
                     '予約後を抜いてすべて選択する場合
                     For i As Integer = 0 To (.Items.Count - 1)
-                        ' Reserved items are recognised only by UI.ColorReserved, as set in
+                        ' Reserved items are recognised only by UI.Defined.ColorReserved, as set in
                         ' InitializeListViewItems. Items are explicitly unchecked, not just
                         ' skipped.
-                        If .Items(i).ForeColor = UI.ColorReserved Then .Items(i).Checked = False Else .Items(i).Checked = True
+                        If .Items(i).ForeColor = UI.Defined.ColorReserved Then .Items(i).Checked = False Else .Items(i).Checked = True
                     Next
                 Else
                     'すべて選択する場合

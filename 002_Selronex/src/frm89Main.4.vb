@@ -43,7 +43,7 @@ Partial Public Class frm89Main
             While (Not _Stp.IsAborted)
 
                 Thread.Sleep(1)
-                Application.DoEvents()
+                Windows.Forms.Application.DoEvents()
 
             End While
 
@@ -115,7 +115,7 @@ Partial Public Class frm89Main
                         ' Display error log to user
                         '-----------------------------------------------------------------------
                         System.Windows.Forms.MessageBox.Show(_Stp.FailureMessage,
-                                Application.ProductName,
+                                Windows.Forms.Application.ProductName,
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Error)
 
@@ -137,7 +137,7 @@ Partial Public Class frm89Main
                         While (Not _Stp.IsAborted)
 
                             Thread.Sleep(1)
-                            Application.DoEvents()
+                            Windows.Forms.Application.DoEvents()
 
                         End While
 
@@ -181,7 +181,7 @@ Partial Public Class frm89Main
             '-----------------------------------------------------------------------------
             With _Stp.TransSettings
                 ' Adjust tx/rx frame timeout
-                .TimeoutComm = Defined.Timeout.Adjustment(.UserCommTimeout, _Config.Link.BaudRate)
+                .TimeoutComm = Stp.Defined.Timeout.Adjustment(.UserCommTimeout, _Config.Link.BaudRate)
             End With
 
             ' The frame timeout must be adjusted to the linked baud rate before Start.
@@ -198,7 +198,7 @@ Partial Public Class frm89Main
             _Dialog.ProcCount = 0
 
             '-------------------------------------------------------------------------------------
-            ' Run read RestrictedPar03 and RestrictedPar04 communication after BaudRate linked
+            ' Run read pump status (ModFonctWithWarning) and run info (RunInfo89) after BaudRate linked
             '-------------------------------------------------------------------------------------
             _Dialog.ProcIndex = 1
             SetBaseCommFlag(True)
@@ -207,7 +207,7 @@ Partial Public Class frm89Main
             ' and both show the AppLinked indication.
             While (Not _Stp.IsAborted)
 
-                Application.DoEvents()
+                Windows.Forms.Application.DoEvents()
                 If (_Stp.IsCommFailed OrElse _Stp.IsAppLinked) Then
                     UpdateIndication(UpdateIndex.AppLinked)
                     Exit While
@@ -230,7 +230,7 @@ Partial Public Class frm89Main
             While (True)
 
                 Thread.Sleep(1)
-                Application.DoEvents()
+                Windows.Forms.Application.DoEvents()
 
                 If (_Stp.IsAborted) Then
                     Exit While
@@ -333,8 +333,8 @@ Partial Public Class frm89Main
     End Sub
 
     ''' <summary>
-    ''' True turns on repeated reads of pump status and run info and queues the two restricted
-    ''' parameter reads once. False only turns off the repeats and leaves the queue untouched here.
+    ''' True turns on repeated reads of pump status and run info and queues the first read of each
+    ''' once. False only turns off the repeats and leaves the queue untouched here.
     ''' </summary>
     Private Sub SetBaseCommFlag(ByVal Cmd As Boolean)
 
@@ -342,8 +342,8 @@ Partial Public Class frm89Main
         _Stp.Data.RunInfo89.IsReadRepeated = Cmd
 
         If (Cmd) Then
-            _Stp.Enqueue(ProcessIndex.ReadRestrictedPar03, False)
-            _Stp.Enqueue(ProcessIndex.ReadRestrictedPar04, False)
+            _Stp.Enqueue(ProcessIndex.ReadModFonctWithWarning, False)
+            _Stp.Enqueue(ProcessIndex.ReadRunInfo89, False)
         End If
 
     End Sub
@@ -448,11 +448,11 @@ Partial Public Class frm89Main
 
                 Case SwitchIndex.Start
                     _Stp.Data.PumpOperation.SetWriteParamCommandStart()
-                    _Stp.SendOnce(ProcessIndex.WritePumpOperation, 10)
+                    _Stp.SendOnce(ProcessIndex.WritePumpOperationCommand, 10)
 
                 Case SwitchIndex.Stop
                     _Stp.Data.PumpOperation.SetWriteParamCommandStop()
-                    _Stp.SendOnce(ProcessIndex.WritePumpOperation, 10)
+                    _Stp.SendOnce(ProcessIndex.WritePumpOperationCommand, 10)
 
             End Select
 
@@ -533,8 +533,8 @@ Partial Public Class frm89Main
             Exit Sub
         End If
 
-        Dim HelpFile As String = Path.Combine(Application.StartupPath, Def.FileHelpUser)
-        Dim HelpServFile As String = Path.Combine(Application.StartupPath, Def.FileHelpServ)
+        Dim HelpFile As String = Path.Combine(Windows.Forms.Application.StartupPath, Def.FileHelpUser)
+        Dim HelpServFile As String = Path.Combine(Windows.Forms.Application.StartupPath, Def.FileHelpServ)
 
         Dim Act As String = HelpFile
         If (_IsServiceMode AndAlso File.Exists(HelpServFile)) Then
@@ -614,19 +614,19 @@ Partial Public Class frm89Main
             Case ProcIndex.WritePumpStart
                 'Enqueue N7 WriteParam Pump Start Command
                 _Stp.Data.PumpOperation.SetWriteParamCommandStart()
-                _Stp.Enqueue(ProcessIndex.WritePumpOperation, True)
+                _Stp.Enqueue(ProcessIndex.WritePumpOperationCommand, True)
 
             ' Write pump operation stop command
             Case ProcIndex.WritePumpStop
                 'Enqueue N7 WriteParam Pump Stop Command
                 _Stp.Data.PumpOperation.SetWriteParamCommandStop()
-                _Stp.Enqueue(ProcessIndex.WritePumpOperation, True)
+                _Stp.Enqueue(ProcessIndex.WritePumpOperationCommand, True)
 
             ' Write pump operation reset command
             Case ProcIndex.WritePumpReset
                 'Enqueue N7 WritePram Pump Reset Command
                 _Stp.Data.PumpOperation.SetWriteParamCommandReset()
-                _Stp.Enqueue(ProcessIndex.WritePumpOperation, True)
+                _Stp.Enqueue(ProcessIndex.WritePumpOperationCommand, True)
 
             ' Write 2nd speed active command
             Case ProcIndex.WriteSpd2nd
@@ -700,7 +700,7 @@ Partial Public Class frm89Main
             Select Case _Dialog.ProcIndex
 
                 ' Initial read pump operation status
-                Case ProcIndex.ReadInitial
+                Case ProcIndex.Init
                     UpdateIndication(UpdateIndex.Normal)
 
             End Select
@@ -709,7 +709,7 @@ Partial Public Class frm89Main
         '-----------------------------------------------------------------------------
         ' Reset communication process
         '-----------------------------------------------------------------------------
-        _Dialog.ProcIndex = ProcIndex.Initial
+        _Dialog.ProcIndex = ProcIndex.None
         ' Restore deafult cursor icon
         Me.Cursor = Cursors.Default
 
@@ -750,7 +750,7 @@ Partial Public Class frm89Main
             End If
 
             ' Set Relevant Dialog Unavailable
-            _Crnt.Unavailable(Values.ConIndex.PumpSt) = Comm.IsNakResponse
+            _Crnt.Unavailable(ValueIndex.PumpSt) = Comm.IsNakResponse
 
             '---------------------------------------------------------------------------------
             ' Handle NAK error
@@ -758,7 +758,7 @@ Partial Public Class frm89Main
             If (Comm.IsNakResponse) Then
 
                 '-----------------------------------------------------------------------------
-                If (_Crnt.Initialized(Values.ConIndex.PumpSt)) Then
+                If (_Crnt.Initialized(ValueIndex.PumpSt)) Then
                     ' Set display message to Invalid Operation Message
                     _Dialog.ShownOnce = True
                     ' After initialization, a NAK shows InvalidOperation once and keeps the
@@ -772,7 +772,7 @@ Partial Public Class frm89Main
                 '-----------------------------------------------------------------------------
                 ' Number of retries reached
                 '-----------------------------------------------------------------------------
-                If (_Crnt.Initialized(Values.ConIndex.PumpSt)) Then
+                If (_Crnt.Initialized(ValueIndex.PumpSt)) Then
                     ' Set display message to Communication Failure Message
                     _Dialog.Message = ShortMessage.CommunicationFailure
                     Exit Sub
@@ -797,16 +797,16 @@ Partial Public Class frm89Main
         '-------------------------------------------------------------------------------------
         ' Evaluate message received
         '-------------------------------------------------------------------------------------
-        If (_Dialog.ProcIndex = ProcIndex.ReadInitial) Then
+        If (_Dialog.ProcIndex = ProcIndex.Init) Then
 
             '---------------------------------------------------------------------------------
             ' Communication procedure for Initialization
             '---------------------------------------------------------------------------------
-            If (_Crnt.Initialized(Values.ConIndex.PumpSt) = False) Then
+            If (_Crnt.Initialized(ValueIndex.PumpSt) = False) Then
 
                 ' During ReadInitial only the first response is stored. EndCommProc runs once both
                 ' pump status and run info are in, as reported by Completed.
-                _Crnt.Initialized(Values.ConIndex.PumpSt) = True
+                _Crnt.Initialized(ValueIndex.PumpSt) = True
 
                 If (Comm.IsNakResponse = False) Then
                     _Crnt.PumpSt.SetReadReceived(Comm.ReadReceived, False)
@@ -865,7 +865,7 @@ Partial Public Class frm89Main
             End If
 
             ' Set Relevant Dialog Unavailable
-            _Crnt.Unavailable(Values.ConIndex.RunInfo) = Comm.IsNakResponse
+            _Crnt.Unavailable(ValueIndex.RunInfo) = Comm.IsNakResponse
 
             '---------------------------------------------------------------------------------
             ' Handle NAK error
@@ -873,7 +873,7 @@ Partial Public Class frm89Main
             If (Comm.IsNakResponse) Then
 
                 '-----------------------------------------------------------------------------
-                If (_Crnt.Initialized(Values.ConIndex.RunInfo)) Then
+                If (_Crnt.Initialized(ValueIndex.RunInfo)) Then
                     ' Set display message to Invalid Operation Message
                     _Dialog.ShownOnce = True
                     _Dialog.Message = ShortMessage.InvalidOperation
@@ -885,7 +885,7 @@ Partial Public Class frm89Main
                 '-----------------------------------------------------------------------------
                 ' Number of retries reached
                 '-----------------------------------------------------------------------------
-                If (_Crnt.Initialized(Values.ConIndex.RunInfo)) Then
+                If (_Crnt.Initialized(ValueIndex.RunInfo)) Then
                     ' Set display message to Communication Failure Message
                     _Dialog.Message = ShortMessage.CommunicationFailure
                     Exit Sub
@@ -908,14 +908,14 @@ Partial Public Class frm89Main
         '-------------------------------------------------------------------------------------
         ' Evaluate message received
         '-------------------------------------------------------------------------------------
-        If (_Dialog.ProcIndex = ProcIndex.ReadInitial) Then
+        If (_Dialog.ProcIndex = ProcIndex.Init) Then
 
             '---------------------------------------------------------------------------------
             ' Communication procedure for Initialization
             '---------------------------------------------------------------------------------
-            If (_Crnt.Initialized(Values.ConIndex.RunInfo) = False) Then
+            If (_Crnt.Initialized(ValueIndex.RunInfo) = False) Then
 
-                _Crnt.Initialized(Values.ConIndex.RunInfo) = True
+                _Crnt.Initialized(ValueIndex.RunInfo) = True
 
                 If (Comm.IsNakResponse = False) Then
                     _Crnt.RunInfo.SetReadReceived(Comm.ReadReceived, False)
@@ -1103,7 +1103,7 @@ Partial Public Class frm89Main
     ''' A rejected speed change shows InvalidOperation with the same timed hold. Any other failure
     ''' ends without a message.
     ''' </summary>
-    Private Sub CheckCommWrite(ByVal Comm As SpeedSelection)
+    Private Sub CheckCommWrite(ByVal Comm As Protocol.N0.SpeedSelection)
 
         '-------------------------------------------------------------------------------------
         ' Exit if porting process is requested to abort

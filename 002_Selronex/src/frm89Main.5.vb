@@ -373,7 +373,7 @@ Partial Public Class frm89Main
     UI.Obj.ShowDialog(Targe)
   End Sub
   Private Sub LoadOwnerDialog()
-    With _Config.Forms.Form(Config.DialogIndex.AmbMonitor)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbMonitor)
       If .IsAutoOpened Then
         ' Each flag is cleared as its window opens, so it acts only once. The next
         ' SaveDialogOpenedFlag sets it again only for windows still open then.
@@ -381,138 +381,138 @@ Partial Public Class frm89Main
         frm89AmbMonitor.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.AmbControl)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbControl)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89AmbControl.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.AmbScopeOsc)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbScopeOsc)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89AmbScopeOsc.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.AmbScopefft)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbScopeFft)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89AmbScopefft.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.AmbMemory)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbMemory)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89AmbMemory.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.AmbHandle)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.AmbHandle)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89AmbHandle.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.MtrMonitor)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvMonitor)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89MtrMonitor.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.MtrMemory)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvMemory)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89MtrMemory.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.MtrChart)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvChart)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89MtrChart.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.Eeprom)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Eeprom)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Eeprom.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.Sequence)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Sequence)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Sequence.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.Diagnostic)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Diagnostic)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Diagnostic.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.Inspection)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Inspection)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Inspection.Show()
       End If
     End With
 
-    With _Config.Forms.Form(Config.DialogIndex.Autotest)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Autotest)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Autotest.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.MessageList)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MessageList)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89MessageList.Show()
       End If
     End With
 
-    With _Config.Forms.Form(Config.DialogIndex.DebugValue)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.DebugValue)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89DebugValue.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.DebugParam)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.DebugParam)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89DebugParam.Show()
       End If
     End With
 
-    With _Config.Forms.Form(Config.DialogIndex.Protocol)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Protocol)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Protocol.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.Camera)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.Camera)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Camera.Show()
       End If
     End With
 
-    With _Config.Forms.Form(Config.DialogIndex.Information)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.StpInfo)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Info.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.UserOption)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.UserOption)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89UserOption.Show()
       End If
     End With
 
-    With _Config.Forms.Form(Config.DialogIndex.Measure)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MeasUser)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89Measure.Show()
       End If
     End With
-    With _Config.Forms.Form(Config.DialogIndex.MeasureServ)
+    With _Config.Forms.Form(Stp.Defined.FormIndex.MeasServ)
       If .IsAutoOpened Then
         .IsAutoOpened = False
         frm89MeasureServ.Show()
@@ -530,55 +530,55 @@ Partial Public Class frm89Main
       Select Case True
 
         Case frm Is frm89Info
-          _Config.Forms.Form(Config.DialogIndex.Information).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.StpInfo).IsAutoOpened = True
         Case frm Is frm89UserOption
-          _Config.Forms.Form(Config.DialogIndex.UserOption).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.UserOption).IsAutoOpened = True
 
         Case frm Is frm89Measure
-          _Config.Forms.Form(Config.DialogIndex.Measure).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MeasUser).IsAutoOpened = True
         Case frm Is frm89MeasureServ
-          _Config.Forms.Form(Config.DialogIndex.MeasureServ).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MeasServ).IsAutoOpened = True
           '-----------------------------------------------------------------
         Case frm Is frm89Autotest
-          _Config.Forms.Form(Config.DialogIndex.Autotest).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Autotest).IsAutoOpened = True
         Case frm Is frm89MessageList
-          _Config.Forms.Form(Config.DialogIndex.MessageList).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MessageList).IsAutoOpened = True
         Case frm Is frm89DebugValue
-          _Config.Forms.Form(Config.DialogIndex.DebugValue).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.DebugValue).IsAutoOpened = True
         Case frm Is frm89DebugParam
-          _Config.Forms.Form(Config.DialogIndex.DebugParam).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.DebugParam).IsAutoOpened = True
         Case frm Is frm89Protocol
-          _Config.Forms.Form(Config.DialogIndex.Protocol).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Protocol).IsAutoOpened = True
         Case frm Is frm89Camera
-          _Config.Forms.Form(Config.DialogIndex.Camera).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Camera).IsAutoOpened = True
           '-----------------------------------------------------------------
         Case frm Is frm89AmbMonitor
-          _Config.Forms.Form(Config.DialogIndex.AmbMonitor).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbMonitor).IsAutoOpened = True
         Case frm Is frm89AmbControl
-          _Config.Forms.Form(Config.DialogIndex.AmbControl).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbControl).IsAutoOpened = True
         Case frm Is frm89AmbScopeOsc
-          _Config.Forms.Form(Config.DialogIndex.AmbScopeOsc).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbScopeOsc).IsAutoOpened = True
         Case frm Is frm89AmbScopefft
-          _Config.Forms.Form(Config.DialogIndex.AmbScopefft).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbScopeFft).IsAutoOpened = True
         Case frm Is frm89AmbMemory
-          _Config.Forms.Form(Config.DialogIndex.AmbMemory).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbMemory).IsAutoOpened = True
         Case frm Is frm89AmbHandle
-          _Config.Forms.Form(Config.DialogIndex.AmbHandle).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.AmbHandle).IsAutoOpened = True
           '-----------------------------------------------------------------
         Case frm Is frm89MtrMonitor
-          _Config.Forms.Form(Config.DialogIndex.MtrMonitor).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvMonitor).IsAutoOpened = True
         Case frm Is frm89MtrMemory
-          _Config.Forms.Form(Config.DialogIndex.MtrMemory).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvMemory).IsAutoOpened = True
         Case frm Is frm89MtrChart
-          _Config.Forms.Form(Config.DialogIndex.MtrChart).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.MtrDrvChart).IsAutoOpened = True
         Case frm Is frm89Eeprom
-          _Config.Forms.Form(Config.DialogIndex.Eeprom).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Eeprom).IsAutoOpened = True
         Case frm Is frm89Sequence
-          _Config.Forms.Form(Config.DialogIndex.Sequence).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Sequence).IsAutoOpened = True
         Case frm Is frm89Diagnostic
-          _Config.Forms.Form(Config.DialogIndex.Diagnostic).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Diagnostic).IsAutoOpened = True
         Case frm Is frm89Inspection
-          _Config.Forms.Form(Config.DialogIndex.Inspection).IsAutoOpened = True
+          _Config.Forms.Form(Stp.Defined.FormIndex.Inspection).IsAutoOpened = True
       End Select
     Next
   End Sub
@@ -630,9 +630,9 @@ StartLoop:
       _Stp.Open(True)
       Do
         Select Case Index
-          Case 1 : _Stp.Data.Manual(1).SetReadParamDirect(txtManu01.Text) : _Stp.SendOnce(ProcessIndex.Manual01, -1)
-          Case 2 : _Stp.Data.Manual(2).SetReadParamDirect(txtManu02.Text) : _Stp.SendOnce(ProcessIndex.Manual02, -1)
-          Case Else : _Stp.Data.Manual(0).SetReadParamDirect(txtManu00.Text) : _Stp.SendOnce(ProcessIndex.Manual00, -1)
+          Case 1 : _Stp.Data.Manual(1).SetReadParamDirect(txtManu01.Text) : _Stp.SendOnce(Protocol.ProcessIndex.Manual1, -1)
+          Case 2 : _Stp.Data.Manual(2).SetReadParamDirect(txtManu02.Text) : _Stp.SendOnce(Protocol.ProcessIndex.Manual2, -1)
+          Case Else : _Stp.Data.Manual(0).SetReadParamDirect(txtManu00.Text) : _Stp.SendOnce(Protocol.ProcessIndex.Manual0, -1)
         End Select
       Loop While _chkManu(Index).Checked
       _Stp.Close()
@@ -641,9 +641,9 @@ StartLoop:
       ' While the link runs, the command is queued. Repeats are queued again from UpdateIndication
       ' after each reply.
       Select Case Index
-        Case 1 : _Stp.Enqueue(ProcessIndex.Manual01, True)
-        Case 2 : _Stp.Enqueue(ProcessIndex.Manual02, True)
-        Case Else : _Stp.Enqueue(ProcessIndex.Manual00, True)
+        Case 1 : _Stp.Enqueue(Protocol.ProcessIndex.Manual1, True)
+        Case 2 : _Stp.Enqueue(Protocol.ProcessIndex.Manual2, True)
+        Case Else : _Stp.Enqueue(Protocol.ProcessIndex.Manual0, True)
       End Select
     End If
   End Sub
@@ -690,9 +690,9 @@ StartLoop:
     ' aborted, the loop in SendManual does the repeating.
     If _Stp.IsAborted = False AndAlso _chkManu(Index).Checked Then
       Select Case Index
-        Case 1 : _Stp.Enqueue(ProcessIndex.Manual01, False)
-        Case 2 : _Stp.Enqueue(ProcessIndex.Manual02, False)
-        Case Else : _Stp.Enqueue(ProcessIndex.Manual00, False)
+        Case 1 : _Stp.Enqueue(Protocol.ProcessIndex.Manual1, False)
+        Case 2 : _Stp.Enqueue(Protocol.ProcessIndex.Manual2, False)
+        Case Else : _Stp.Enqueue(Protocol.ProcessIndex.Manual0, False)
       End Select
     End If
   End Sub

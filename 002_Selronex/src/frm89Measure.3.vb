@@ -88,7 +88,7 @@ Partial Public Class frm89Measure
                 ' It is set before Enqueue so a reply arriving during the call sees it.
                 If Not _Stp.Data.Threshold89.IsReadProcessing Then
                     _Stp.Data.Threshold89.IsReadProcessing = True
-                    _Stp.Enqueue(Protocol.ProcessIndex.Threshold89, True)
+                    _Stp.Enqueue(Protocol.ProcessIndex.ReadThreshold89, True)
                 End If
             Case Else : Return False
         End Select
@@ -207,7 +207,7 @@ Partial Public Class frm89Measure
                         ' is queued again here.
                         _Crnt.Retry += 1
                         If Not _Crnt.IsRetryFailed Then
-                            _Stp.Enqueue(Protocol.ProcessIndex.Threshold89, False)
+                            _Stp.Enqueue(Protocol.ProcessIndex.ReadThreshold89, False)
                             Return
                         End If
                         _Dialog.Message = ShortMessage.InitializationFailure

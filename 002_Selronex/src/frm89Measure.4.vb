@@ -21,7 +21,7 @@ Partial Public Class frm89Measure
     ''' </summary>
     Private Sub UpdateIndication(ByVal Value As RunInfo89)
         If _Dialog.Activated = False Then Exit Sub
-        If _Crnt.Unavailable(ModeMeasure.Wheater) = True Then Exit Sub
+        If _Crnt.Unavailable(ValueIndex.RunInfo) = True Then Exit Sub
         With Value
             Dim Idx As ItemIndex
             Dim Pwr As Double = 0
@@ -171,8 +171,8 @@ Partial Public Class frm89Measure
             End With
 
             For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
-                ' The axis items must be consecutive in ItemIndex, starting at PumpVibX.
-                Idx = ItemIndex.PumpVibX + i
+                ' The axis items must be consecutive in ItemIndex, starting at AmbPeakXh.
+                Idx = ItemIndex.AmbPeakXh + i
                 With .AmbPeak(i)
                     ' Indication keeps the magnitude, so the bar and its color ignore the sign,
                     ' while the label keeps the sign. For example, -3.2 gives an indication of 3.2
@@ -191,8 +191,8 @@ Partial Public Class frm89Measure
             Next
 
             For i As Integer = 0 To Item.Amb.Defined.NumVib - 1
-                ' The vibration items must be consecutive in ItemIndex, starting at PumpVibT1.
-                Idx = ItemIndex.PumpVibT1 + i
+                ' The vibration items must be consecutive in ItemIndex, starting at AmbVibH.
+                Idx = ItemIndex.AmbVibH + i
                 _Crnt.Indication(Idx) = .AmbVibration(i)
                 _lblValue(Idx).Text = .AmbVibration(i).ToString("F1")
                 If _IsServiceMode = True Then
@@ -205,8 +205,8 @@ Partial Public Class frm89Measure
             For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
                 ' Each axis steps the index by 2, so in ItemIndex the plus and minus items of one
                 ' axis must sit 2 apart from those of the next axis. The minus items use
-                ' PumpCrntMX as their base.
-                Idx = ItemIndex.PumpCrntPX + i * 2
+                ' AmbCrntXhM as their base.
+                Idx = ItemIndex.AmbCrntXhP + i * 2
                 With .AmbCurrentPlus(i)
                     ' Spd is reused here as a running sum of the signed plus and minus currents of
                     ' every axis. For example, plus 1.20 and minus 1.15 on one axis add 2.35.
@@ -224,7 +224,7 @@ Partial Public Class frm89Measure
                     End If
                 End With
 
-                Idx = ItemIndex.PumpCrntMX + i * 2
+                Idx = ItemIndex.AmbCrntXhM + i * 2
                 With .AmbCurrentMinus(i)
                     Spd += .SignedDivided
                     _Crnt.Indication(Idx) = .SignedDivided

@@ -100,6 +100,51 @@ Partial Public Class frm89MeasureServ
     Friend RunInfo As Stp.Protocol.N1.RunInfo89
     Friend Indication() As Double
 
+    ''' <summary>
+    ''' The drawing configuration of each graph, by the ItemIndex of the label it colours. Position
+    ''' and peak of one axis share the thresholds of that axis.
+    ''' </summary>
+    Friend Enum ValuesType
+      SpeedHz = ItemIndex.SpdMtr
+      SpeedDrv = ItemIndex.SpdAmb
+      VoltageDC = ItemIndex.LinkVoltMtr
+      VoltageDCAvg = ItemIndex.LinkVoltAmb
+      CurrentDCAvg = ItemIndex.LinkCrnt
+      Power = ItemIndex.LinkPwr
+      Current24V = ItemIndex.PhCrntU
+      Current30V = ItemIndex.PhCrntV
+      Current48V = ItemIndex.PhCrntW
+      TempMotr = ItemIndex.TempMtr
+      TempVoCt = ItemIndex.TempCtrl
+      TempBase = ItemIndex.TempBase
+      DspXAvg = ItemIndex.AmbVibH
+      DspYAvg = ItemIndex.AmbVibB
+      DspZAvg = ItemIndex.AmbVibZ
+      CurMagRadX1a = ItemIndex.AmbCrntXhP
+      CurMagRadX1b = ItemIndex.AmbCrntXhM
+      CurMagRadX2a = ItemIndex.AmbCrntYhP
+      CurMagRadX2b = ItemIndex.AmbCrntYhM
+      CurMagRadYa = ItemIndex.AmbCrntXbP
+      CurMagRadYb = ItemIndex.AmbCrntXbM
+      CurMagRadZa = ItemIndex.AmbCrntYbP
+      CurMagRadZb = ItemIndex.AmbCrntYbM
+      CurMagAxai = ItemIndex.AmbCrntZP
+      CurMagAxab = ItemIndex.AmbCrntZM
+      PosXAvg = ItemIndex.AmbPosXh
+      PosYAvg = ItemIndex.AmbPeakXh
+      SenBitXa = ItemIndex.AmbPosYh
+      SenBitXb = ItemIndex.AmbPeakYh
+      SenBitYa = ItemIndex.AmbPosXb
+      SenBitYb = ItemIndex.AmbPeakXb
+      SenBitZa = ItemIndex.AmbPosYb
+      SenBitZb = ItemIndex.AmbPeakYb
+      SenBitAxai = ItemIndex.AmbPosZ
+      SenBitAxab = ItemIndex.AmbPeakZ
+      BrnTempZero = ItemIndex.DmgTd
+      BrnTempPara = ItemIndex.DmgAir
+      RemCntDsp = ItemIndex.RunPump
+    End Enum
+
     Friend Sub New()
       ' The base is sized by ValueIndex, and Indication holds one slot per ItemIndex member, so
       ' adding an item grows it without other changes.

@@ -759,7 +759,7 @@ Public Class frm89MessageList
             ' ã‚¢ã‚¤ã‚³ãƒ³ã§è¦‹ã¦ã„ã‚‹ã ã‘ã ã¨å¤‰åŒ–ç‚¹ã¯è¦‹ãˆãªã„ã®ã§
             ' ã‚¢ã‚¤ã‚³ãƒ³å€¤ã®å¤‰æ›´ã‚’è¦‹ã‚‹æ™‚é–“ã™ã‚‰å¾—ã‚‰ã‚Œãªã„ã®ã§å³åº§ã«æ¬¡ã®èª­ã¿å–ã‚Šã¸ç§»ã‚‹
             ' ã‚’é˜²ãã«ã¯æ›´æ–°æ™‚é–“ã‚ˆã‚Šå°ã•ÁC,ã‹ã¤ã€€èª­ã¿ã·ã‚Œãªã„ç¨‹åº¦ã®å€¤ã‚’æŒ‡å®šã™ã‚‹ã—ã‹ãªã„ã‹
-            Call Wait(50)
+            Call _Dialog.Wait(50)
             ' The normal icon set at the top of this block lasts only until here, so it marks each
             ' received update rather than a lasting state.
             Me.tsslCycle.Image = My.Resources.icon_st_off_black

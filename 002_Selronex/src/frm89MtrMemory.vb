@@ -2202,7 +2202,7 @@ Partial Public Class frm89MtrMemory
             With GlobalVariable._Stp.Data.MemSharedMemory
                .SetReadParamSize(Size)
                .SetReadParamAddress(Address)
-               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.Char_Memory_Read, True)
+               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadMemSharedMemory, True)
             End With
 
          Else
@@ -2210,7 +2210,7 @@ Partial Public Class frm89MtrMemory
             With GlobalVariable._Stp.Data.RamSharedMemory
                .SetReadParamSize(Size)
                .SetReadParamAddress(Address)
-               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.N9_RamImage_Read, True)
+               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadRamSharedMemory, True)
             End With
 
          End If
@@ -2222,7 +2222,7 @@ Partial Public Class frm89MtrMemory
                .SetWriteParamSize(Size)
                .SetWriteParamAddress(Address)
                .SetWriteParamData(StrBldData.ToString)
-               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.Char_Memory_Write, True)
+               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteMemSharedMemory, True)
             End With
 
          Else
@@ -2230,7 +2230,7 @@ Partial Public Class frm89MtrMemory
             With GlobalVariable._Stp.Data.RamSharedMemory
                .SetWriteParamAddress(Address)
                .SetWriteParamData(StrBldData.ToString)
-               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.N9_RamImage_Write, True)
+               GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteRamSharedMemory, True)
             End With
 
          End If
@@ -2799,8 +2799,8 @@ Partial Public Class frm89MtrMemory
 
          End If
 
-         ' Items with conversion type ND get a tooltip without Min and Max.
-         If Info(True) = Conv.TypeIndex.ND Then
+         ' Items with conversion type None get a tooltip without Min and Max.
+         If Info.ConvType(True) = Conv.TypeIndex.None Then
             .Item(HeaderIndex.Item, RowIndex).ToolTipText = TempStr
 
          Else
@@ -2846,18 +2846,18 @@ Partial Public Class frm89MtrMemory
 
                'Dec値を文字列で取得する
                If Info.IsSigned Then
-                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Conv.TypeIndex.Dec, -1)
-                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Conv.TypeIndex.Dec, -1)
+                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Conv.TypeIndex.Int16, -1)
+                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Conv.TypeIndex.Int16, -1)
 
                Else
-                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Conv.TypeIndex.Udc, -1)
-                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Conv.TypeIndex.Udc, -1)
+                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Conv.TypeIndex.UInt16, -1)
+                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Conv.TypeIndex.UInt16, -1)
 
                End If
 
                '変換値を文字列で取得する
-               .Item(HeaderIndex.RomConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Info(True), -1)
-               .Item(HeaderIndex.RamConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Info(True), -1)
+               .Item(HeaderIndex.RomConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRom)(Index), Info.ConvType(True), -1)
+               .Item(HeaderIndex.RamConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.FileRam)(Index), Info.ConvType(True), -1)
 
             Case Else
                'IndicationデータがCommの場合
@@ -2866,18 +2866,18 @@ Partial Public Class frm89MtrMemory
 
                'Dec値を文字列で取得する
                If Info.IsSigned Then
-                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Conv.TypeIndex.Dec, -1)
-                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Conv.TypeIndex.Dec, -1)
+                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Conv.TypeIndex.Int16, -1)
+                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Conv.TypeIndex.Int16, -1)
 
                Else
-                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Conv.TypeIndex.Udc, -1)
-                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Conv.TypeIndex.Udc, -1)
+                  .Item(HeaderIndex.RomDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Conv.TypeIndex.UInt16, -1)
+                  .Item(HeaderIndex.RamDec, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Conv.TypeIndex.UInt16, -1)
 
                End If
 
                '変換値を文字列で取得する
-               .Item(HeaderIndex.RomConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Info(True), -1)
-               .Item(HeaderIndex.RamConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Info(True), -1)
+               .Item(HeaderIndex.RomConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRom)(Index), Info.ConvType(True), -1)
+               .Item(HeaderIndex.RamConv, RowIndex).Value = Conv.Display.Convert16(_Data(SharedMemory.DataIndex.CommRam)(Index), Info.ConvType(True), -1)
 
          End Select
 

@@ -22,23 +22,23 @@ Partial Public Class frm89MtrMonitor
 
 #Region " Form Control Event "
 
-    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Initialize()
     End Sub
 
-    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObj_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Polling starts in Shown rather than Load, so the first results arrive after the window
         ' is on screen.
         BeginDialogProc()
     End Sub
 
-    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmObj_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is vetoed while CheckDialogClosable returns False. FormClosed, and with it
         ' EndDialogProc, runs only for a close that was not cancelled.
         e.Cancel = Not CheckDialogClosable()
     End Sub
 
-    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         EndDialogProc()
     End Sub
 

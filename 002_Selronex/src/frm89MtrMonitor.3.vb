@@ -709,25 +709,25 @@ Partial Public Class frm89MtrMonitor
                     If (.IsReadProcessing) Then
                     Else
                         .IsReadProcessing = True
-                        Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.MemMtrDrvPolling_Read, True)
+                        Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadMemMtrDrvPolling, True)
                     End If
                 End With
 
             Case ProcIndex.CmdPump
                 ' The pump command is built from the checked state of word 0 in list order, bit 0
                 ' first.
-                Dim HexData As String = Stp.UI.Obj.GetCheckedHex(_chkCmd.Item(0), -1, False)
+                Dim HexData As String = Stp.UI.Obj.GetCheckedHex(_chkCmd(0), -1, False)
                 With _Stp.Data.MemMtrDrvPolling
                     Call .PrepareWritePumpCommand(HexData)
-                    Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.MemMtrDrvPolling_Write, False)
+                    Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteMemMtrDrvPolling, False)
                 End With
 
             Case ProcIndex.CmdTest
                 ' The test command is built from the word 1 checkboxes in the same way.
-                Dim HexData As String = Stp.UI.Obj.GetCheckedHex(_chkCmd.Item(1), -1, False)
+                Dim HexData As String = Stp.UI.Obj.GetCheckedHex(_chkCmd(1), -1, False)
                 With _Stp.Data.MemMtrDrvPolling
                     Call .PrepareWriteTestCommand(HexData)
-                    Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.MemMtrDrvPolling_Write, False)
+                    Call _Stp.Enqueue(Stp.Protocol.ProcessIndex.WriteMemMtrDrvPolling, False)
                 End With
 
             Case Else

@@ -144,18 +144,18 @@ Partial Public Class frm89MtrMonitor
 
         Select Case Index
 
-            Case MenuOptCommIndex.Only, MenuOptCommIndex.GetItem, MenuOptCommIndex.Add
+            Case MenuOptCommIndex.Only, MenuOptCommIndex.Replace, MenuOptCommIndex.Add
 
                 Dim IsSelectedOnly As Boolean = Index = MenuOptCommIndex.Only
                 Dim IsAdd As Boolean = Index = MenuOptCommIndex.Add
 
-                ' Only pauses the ModFonctWithWarning reads. Only and GetItem also pause
+                ' Only pauses the ModFonctWithWarning reads. Only and Replace also pause
                 ' RunInfo89, while Add keeps it running.
                 _Stp.Data.ModFonctWithWarning.IsReadPaused = IsSelectedOnly
                 _Stp.Data.RunInfo89.IsReadPaused = Not IsAdd
 
                 ' The alternative read is enqueued only when switching from a normal command.
-                ' Moving between Only, GetItem and Add does not enqueue it again.
+                ' Moving between Only, Replace and Add does not enqueue it again.
                 If Not _Crnt.IsUsedAltCmd Then
 
                     _Crnt.IsUsedAltCmd = True
@@ -483,7 +483,7 @@ Partial Public Class frm89MtrMonitor
                 UpdateIndicationStatusBit(i, .MtrStatus(i))
             Next
 
-            lblMdSt.Text = Item.IntItem.ToMdStValueName(.MtrStatus(0).Int32)
+            lblMdSt.Text = Stp.SharedMemory.Item.MdStValueName(.MtrStatus(0).Int32)
 
             Index = 0
 
@@ -492,7 +492,7 @@ Partial Public Class frm89MtrMonitor
                 ' currents, 7 to 9 temperatures, 10 pump ID and 11 to 23 reserved. _lblValue and
                 ' Indication need at least 24 entries.
                 _Crnt.Indication(Index) = .Hz
-                _lblValue(Index).Text = .HzRpm()
+                _lblValue(Index).Text = .HzRpm("{0:F1}/{1:F0}")
 
                 tipComm.SetToolTip(_lblValue(Index), .Info)
             End With
@@ -502,7 +502,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrLinkCurrent
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
             End With
 
             Index = 2
@@ -510,7 +510,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrLinkVoltage
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
             End With
 
             Index = 3
@@ -520,7 +520,7 @@ Partial Public Class frm89MtrMonitor
                 ' The label shows the raw signed value, while Indication stores the divided one.
                 ' The two are not on the same scale.
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             For i As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
@@ -531,7 +531,7 @@ Partial Public Class frm89MtrMonitor
                 With .MtrPhaseCurrent(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .SignedDivided.ToString("F1")
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, , True))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, True, False))
                 End With
             Next
 
@@ -540,7 +540,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrMotorTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 8
@@ -548,7 +548,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrCtrlTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 9
@@ -556,7 +556,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrBaseTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 10
@@ -568,10 +568,10 @@ Partial Public Class frm89MtrMonitor
                 _lblValue(Index).Text = .Unsigned.ToString()
 
                 Text.Clear()
-                Text.AppendLine(.InfoUnsigned(True, True))
+                Text.AppendLine(.InfoUnsigned(True, True, False, False, False))
                 Text.AppendLine($"Recognized: {Stp.Defined.PumpIdResistor.DecodeRecognized(.Hex)}")
                 Text.AppendLine($"Pump Type: {Stp.Defined.PumpIdResistor.DecodeDrawing(.Hex)}")
-                Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex)}")
+                Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex, True)}")
                 tipComm.SetToolTip(_lblValue(Index), Text.ToString())
             End With
 
@@ -582,7 +582,7 @@ Partial Public Class frm89MtrMonitor
                 With .MtrReserved(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .Signed.ToString()
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
                 End With
             Next
         End With
@@ -602,13 +602,13 @@ Partial Public Class frm89MtrMonitor
                 UpdateIndicationStatusBit(i, .Status(i))
             Next
 
-            lblMdSt.Text = Item.IntItem.ToMdStValueName(.Status(0).Int32)
+            lblMdSt.Text = Stp.SharedMemory.Item.MdStValueName(.Status(0).Int32)
 
             Index = 0
 
             With .Speed
                 _Crnt.Indication(Index) = .Hz
-                _lblValue(Index).Text = .HzRpm()
+                _lblValue(Index).Text = .HzRpm("{0:F1}/{1:F0}")
 
                 tipComm.SetToolTip(_lblValue(Index), .Info)
             End With
@@ -618,7 +618,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkCurrent
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
             End With
 
             Index = 2
@@ -626,7 +626,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkVoltage
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
             End With
 
             Index = 3
@@ -634,7 +634,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkPower
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             For i As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
@@ -643,7 +643,7 @@ Partial Public Class frm89MtrMonitor
                 With .PhaseCurrent(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .SignedDivided.ToString("F1")
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, , True))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, True, False))
                 End With
             Next
 
@@ -652,7 +652,7 @@ Partial Public Class frm89MtrMonitor
             With .MotorTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 8
@@ -660,7 +660,7 @@ Partial Public Class frm89MtrMonitor
             With .CtrlTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 9
@@ -668,7 +668,7 @@ Partial Public Class frm89MtrMonitor
             With .BaseTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
             End With
 
             Index = 10
@@ -678,10 +678,10 @@ Partial Public Class frm89MtrMonitor
                 _lblValue(Index).Text = .Unsigned.ToString()
 
                 Text.Clear()
-                Text.AppendLine(.InfoUnsigned(True, True))
+                Text.AppendLine(.InfoUnsigned(True, True, False, False, False))
                 Text.AppendLine($"Recognized: {Stp.Defined.PumpIdResistor.DecodeRecognized(.Hex)}")
                 Text.AppendLine($"Pump Type: {Stp.Defined.PumpIdResistor.DecodeDrawing(.Hex)}")
-                Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex)}")
+                Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex, True)}")
                 tipComm.SetToolTip(_lblValue(Index), Text.ToString())
             End With
 
@@ -691,13 +691,13 @@ Partial Public Class frm89MtrMonitor
                 With .Reserved(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .Signed.ToString()
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
                 End With
             Next
         End With
     End Sub
 
-    Private Sub UpdateIndicationStatusBit(ByVal Index As Integer, ByVal Value As Item.Int16Item)
+    Private Sub UpdateIndicationStatusBit(ByVal Index As Integer, ByVal Value As Stp.Item.Int16Item)
 
         ' Each group lights its bits in its own color. The number of labels sets how many bits are
         ' drawn.
@@ -706,7 +706,7 @@ Partial Public Class frm89MtrMonitor
 
         With Value
             Obj.UpdateBitList(_lblSt(Index), _lblSt(Index).Count, .Int32, CurrentBC, CurrentFC)
-            tipComm.SetToolTip(_gbxSt(Index), .InfoUnsigned(True, True, True))
+            tipComm.SetToolTip(_gbxSt(Index), .InfoUnsigned(True, True, True, False, False))
         End With
     End Sub
 End Class

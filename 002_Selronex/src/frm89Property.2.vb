@@ -90,6 +90,9 @@ Partial Public Class frm89Property
             Case Stp.Defined.FormIndex.MTRDRVChart
                 GlobalVariable._Config.MTRDRVChart.SetDefault()
                 PropertyGrid.SelectedObject = GlobalVariable._Config.MTRDRVChart
+            Case Stp.Defined.FormIndex.Eeprom
+                GlobalVariable._Config.Eeprom.SetDefault()
+                PropertyGrid.SelectedObject = GlobalVariable._Config.Eeprom
         End Select
     End Sub
 
@@ -97,11 +100,13 @@ Partial Public Class frm89Property
     Private Sub SaveUserConfig(ByVal Index As Stp.Defined.FormIndex)
         Select Case Index
             Case Stp.Defined.FormIndex.AmbMonitor
-
+                GlobalVariable._Config.AmbMonitor.SaveXml(GlobalVariable._Config.AmbMonitor)
             Case Stp.Defined.FormIndex.MTRDRVMonitor
-
+                GlobalVariable._Config.MTRDRVMonitor.SaveXml(GlobalVariable._Config.MTRDRVMonitor)
             Case Stp.Defined.FormIndex.MTRDRVChart
-
+                GlobalVariable._Config.MTRDRVChart.SaveXml(GlobalVariable._Config.MTRDRVChart)
+            Case Stp.Defined.FormIndex.Eeprom
+                GlobalVariable._Config.Eeprom.SaveXml(GlobalVariable._Config.Eeprom)
 
             Case Stp.Defined.FormIndex.MTRDRVControl
 

@@ -19,7 +19,7 @@ Partial Public Class frm89Protocol
 
 #Region "Event Handler"
 
-    Private Sub frm89Protocol_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm89Protocol_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Initialize()
     End Sub
 
@@ -27,7 +27,7 @@ Partial Public Class frm89Protocol
     ''' Clears the cancel flag only once the form is on screen, after Initialize has hidden it and
     ''' finished setup.
     ''' </summary>
-    Private Sub frm89Protocol_Shown(sender As Object, e As EventArgs)
+    Private Sub frm89Protocol_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         _IsUpdateCanceled = False
     End Sub
 
@@ -35,7 +35,7 @@ Partial Public Class frm89Protocol
     ''' Raised before FormClosed, so the flag is set before handlers are removed and the form
     ''' disposed.
     ''' </summary>
-    Private Sub frm89Protocol_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm89Protocol_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         _IsUpdateCanceled = True
     End Sub
 
@@ -43,7 +43,7 @@ Partial Public Class frm89Protocol
     ''' Order matters: handlers come off the _Stp data events before Dispose. Otherwise the
     ''' delegates keep this form referenced and later completions would run on a disposed form.
     ''' </summary>
-    Private Sub frm89Protocol_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm89Protocol_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         _Config.Forms.Form(28).SaveFormProperty(Me)
         InitializeEventHandler(False)
         MyBase.Dispose()
@@ -82,7 +82,7 @@ Partial Public Class frm89Protocol
         ' Cleared before queueing so an earlier value is not left showing while the read is
         ' pending.
         lblLedVal.Text = String.Empty
-        _Stp.Enqueue(ProcessIndex.LedOutput, True)
+        _Stp.Enqueue(ProcessIndex.ReadLedOutput, True)
     End Sub
 
     Private Sub btnSpdLmtR_Click(sender As Object, e As EventArgs) Handles btnSpdLmtR.Click

@@ -356,14 +356,14 @@ Partial Public Class frm89Protocol
                 ' read request
                 _IsProc(0) = True
                 Me.lblSpeedSetPoint.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedSetPoint_R, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSpeedSetPoint, False)
             Case CommonIndex.Write
                 ' write request
                 _IsProc(1) = True
                 ' The set point is stored before the enqueue so that the queued write frame
                 ' carries it. The range 0..1000 of the NumericUpDown always fits in CInt.
                 GlobalVariable._Stp.Data.SpeedSetPoint.SetWriteParamSetPoint(CInt(Me.nudSpeedSetPoint.Value))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedSetPoint_W, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedSetPoint, False)
             Case Else
                 ' finish / no process
                 SetObjectEnabledSpeedSetPoint(True)
@@ -469,12 +469,12 @@ Partial Public Class frm89Protocol
                 Me.lblSpdLmtSet.Text = String.Empty
                 Me.lblSpdLmtMax.Text = String.Empty
                 Me.lblSpdLmtMin.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedWithLimit_R, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSpeedWithLimit, False)
             Case CommonIndex.Write
                 ' write request
                 _IsProc(3) = True
                 GlobalVariable._Stp.Data.SpeedWithLimit.SetWriteParamSetting(CInt(Me.nudSpdLmtSet.Value))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedWithLimit_W, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedWithLimit, False)
             Case Else
                 ' finish / no process
                 SetObjectEnabledSpeedWithLimit(True)
@@ -573,12 +573,12 @@ Partial Public Class frm89Protocol
                 Me.lblSpdLmtSet.Text = String.Empty
                 Me.lblSpdLmtMax.Text = String.Empty
                 Me.lblSpdLmtMin.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedWithLimit_R, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSpeedWithLimit, False)
             Case CommonIndex.Write
                 ' write request
                 _IsProc(3) = True
                 GlobalVariable._Stp.Data.SpeedWithLimit.SetWriteParamSetting(CInt(Me.nudSpdLmtSet.Value))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.SpeedWithLimit_W, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedWithLimit, False)
             Case Else
                 ' finish / no process
                 SetObjectEnabledSpeedWithLimit(True)
@@ -673,7 +673,7 @@ Partial Public Class frm89Protocol
                 ' read request
                 _IsProc(4) = True
                 Me.lblProfAddr.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ProfibusAddress_R, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadProfibusAddress, False)
             Case CommonIndex.Write
                 ' write request
                 _IsProc(5) = True
@@ -681,14 +681,14 @@ Partial Public Class frm89Protocol
                 ' OverflowException outside the Int32 range. Either one is raised before the frame
                 ' is queued.
                 GlobalVariable._Stp.Data.ProfibusAddress.SetWriteParamSetting(Convert.ToInt32(Me.txtProfAddr.Text))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ProfibusAddress_W, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteProfibusAddress, False)
             ' The List path sends the same write frame as Write, but it takes the address from
             ' nudProfAddr instead of the text box.
             Case CommonIndex.List
                 ' write request from NumericUpDown ChangedValue
                 _IsProc(5) = True
                 GlobalVariable._Stp.Data.ProfibusAddress.SetWriteParamSetting(CInt(Me.nudProfAddr.Value))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ProfibusAddress_W, False)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteProfibusAddress, False)
             Case Else
                 ' finish / no process
                 SetObjectEnabledProfAddr(True)

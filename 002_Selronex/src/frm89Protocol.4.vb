@@ -59,7 +59,7 @@ Partial Public Class frm89Protocol
                 lbl2ndSpdSet.Text = String.Empty
                 lbl2ndSpdOpt.Text = String.Empty
                 lbl2ndSpdCrnt.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F83_2ndSpeedOption_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadSecondSpeedOption, False)
             Case CommonIndex.Write
                 _IsProc(7) = True
 
@@ -67,7 +67,7 @@ Partial Public Class frm89Protocol
                 ' Int32 range. This path therefore expects numeric text in both boxes.
                 GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamSetting(Convert.ToInt32(txt2ndSpdSet.Text))
                 GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamOption(Convert.ToInt32(txt2ndSpdOpt.Text))
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F83_2ndSpeedOption_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSecondSpeedOption, False)
             ' The list path writes the same request as Write. It takes its values from the numeric
             ' box and the combo box instead of the free text boxes, so it uses the same flag 7.
             Case CommonIndex.List
@@ -77,7 +77,7 @@ Partial Public Class frm89Protocol
                 ' becomes 2.
                 GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamSetting(Convert.ToInt32(nud2ndSpdSet.Value))
                 GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamOption(CType(cbo2ndSpdOpt.SelectedValue, Defined.DisableEnableIndex))
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F83_2ndSpeedOption_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSecondSpeedOption, False)
             ' Nothing was queued, so restore the controls at once. No after-process handler will
             ' run to do it.
             Case Else
@@ -163,18 +163,18 @@ Partial Public Class frm89Protocol
                 _IsProc(8) = True
 
                 lblSpdSel.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F85_SpeedSelection_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadSpeedSelection, False)
             Case CommonIndex.Write
                 _IsProc(9) = True
 
                 ' Like the second speed write, non-numeric text makes Convert.ToInt32 throw.
                 GlobalVariable._Stp.Data.SpeedSelection.SetWriteParamIndex(Convert.ToInt32(txtSpdSel.Text))
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F85_SpeedSelection_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSpeedSelection, False)
             Case CommonIndex.List
                 _IsProc(9) = True
 
                 GlobalVariable._Stp.Data.SpeedSelection.SetWriteParamIndex(CType(cboSpdSel.SelectedValue, Defined.SpeedSelectionIndex))
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F85_SpeedSelection_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSpeedSelection, False)
             Case Else
                 SetObjectEnabledSpeedSelection(True)
                 Me.Cursor = Cursors.Default
@@ -253,12 +253,12 @@ Partial Public Class frm89Protocol
                         lbl.Text = String.Empty
                     Next
                 Next
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F8A_PeakHold_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadAmbPeakHold, False)
             Case CommonIndex.Write
                 _IsProc(11) = True
 
                 ' The write sends no parameters set from the form.
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F8A_PeakHold_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteAmbPeakHold, False)
             Case Else
                 SetObjectEnabledServiceKey(True)
                 Me.Cursor = Cursors.Default
@@ -381,7 +381,7 @@ Partial Public Class frm89Protocol
                         GlobalVariable._Stp.Data.CommCount.SetReadParamChAskAll()
                 End Select
 
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F89_CommCount_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadCommCount, False)
             Case Else
                 SetObjectEnabledCommCnt(True)
                 Me.Cursor = Cursors.Default
@@ -469,20 +469,20 @@ Partial Public Class frm89Protocol
                 _IsProc(12) = True
 
                 lblOpPort.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F91_OperationPortSwitch_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadOperationPort, False)
             Case CommonIndex.Write
                 _IsProc(13) = True
 
                 ' The write passes the raw text and leaves its conversion to the data object.
                 GlobalVariable._Stp.Data.OperationPort.SetWriteParamPort(txtOpPort.Text)
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F91_OperationPortSwitch_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteOperationPort, False)
             Case CommonIndex.List
                 _IsProc(13) = True
 
                 ' The list path passes the selected value as an integer through a different
                 ' overload.
                 GlobalVariable._Stp.Data.OperationPort.SetWriteParamPort(Convert.ToInt32(cboOpPort.SelectedValue), False)
-                GlobalVariable._Stp.Enqueue(ProcessIndex.F91_OperationPortSwitch_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteOperationPort, False)
             Case Else
                 SetObjectEnabledOpPort(True)
                 Me.Cursor = Cursors.Default
@@ -561,29 +561,29 @@ Partial Public Class frm89Protocol
                 _IsProc(15) = True
 
                 lblServKey.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE4_ServiceKey_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadServiceKey, False)
             Case ServiceKeyIndex.Write
                 _IsProc(16) = True
 
                 ' The text goes to the data object unparsed. Any validation of the code happens
                 ' there.
                 GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCode(txtServKey.Text)
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE4_ServiceKey_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServiceKey, False)
             Case ServiceKeyIndex.My
                 _IsProc(16) = True
 
                 GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCodeMyself()
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE4_ServiceKey_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServiceKey, False)
             Case ServiceKeyIndex.Hardware
                 _IsProc(16) = True
 
                 GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCodeHardware()
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE4_ServiceKey_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServiceKey, False)
             Case ServiceKeyIndex.Exit
                 _IsProc(16) = True
 
                 GlobalVariable._Stp.Data.ServiceKey.SetWriteParamCodeExit()
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE4_ServiceKey_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteServiceKey, False)
             Case Else
                 SetObjectEnabledServiceKey(True)
                 Me.Cursor = Cursors.Default
@@ -663,24 +663,24 @@ Partial Public Class frm89Protocol
                 _IsProc(17) = True
 
                 lblDebugMode.Text = String.Empty
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE7_DebugModeSwitch_R, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.ReadDebugMode, False)
             Case DebugModeIndex.Write
                 _IsProc(18) = True
 
                 ' The typed text is handed over unparsed. Disable and Enable use preset modes
                 ' instead.
                 GlobalVariable._Stp.Data.DebugModeSwitch.SetWriteParamMode(txtDebugMode.Text)
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE7_DebugModeSwitch_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteDebugMode, False)
             Case DebugModeIndex.Disable
                 _IsProc(18) = True
 
                 GlobalVariable._Stp.Data.DebugModeSwitch.SetWriteParamModeDisable()
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE7_DebugModeSwitch_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteDebugMode, False)
             Case DebugModeIndex.Enable
                 _IsProc(18) = True
 
                 GlobalVariable._Stp.Data.DebugModeSwitch.SetWriteParamModeEnable()
-                GlobalVariable._Stp.Enqueue(ProcessIndex.FE7_DebugModeSwitch_W, False)
+                GlobalVariable._Stp.Enqueue(ProcessIndex.WriteDebugMode, False)
             Case Else
                 SetObjectEnabledDebugMode(True)
                 Me.Cursor = Cursors.Default

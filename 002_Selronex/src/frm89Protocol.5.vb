@@ -515,7 +515,7 @@ Partial Public Class frm89Protocol
                 lblWatchDog.Text = String.Empty
 
                 'デバッグ ： ウォッチドッグ コントロール／リード
-                _Stp.Enqueue(ProcessIndex.ReadWatchDog, False)
+                _Stp.Enqueue(ProcessIndex.ReadDebugWatchDog, False)
 
             Case WatchDogIndex.Write
                 'デバッグ ： ウォッチドッグ コントロール／ライト
@@ -524,7 +524,7 @@ Partial Public Class frm89Protocol
                 _Stp.Data.DebugWatchDog.SetWriteParamMode(txtWatchDog.Text)
 
                 'デバッグ ： ウォッチドッグ コントロール／ライト
-                _Stp.Enqueue(ProcessIndex.WriteWatchDog, False)
+                _Stp.Enqueue(ProcessIndex.WriteDebugWatchDog, False)
 
             Case WatchDogIndex.Disable
                 'デバッグ ： ウォッチドッグ コントロール／ライト(無効化)
@@ -532,7 +532,7 @@ Partial Public Class frm89Protocol
                 _Stp.Data.DebugWatchDog.SetWriteParamModeDisable()
 
                 'デバッグ ： ウォッチドッグ コントロール／ライト
-                _Stp.Enqueue(ProcessIndex.WriteWatchDog, False)
+                _Stp.Enqueue(ProcessIndex.WriteDebugWatchDog, False)
 
             Case WatchDogIndex.Enable
                 'デバッグ ： ウォッチドッグ コントロール／ライト(有効化)
@@ -540,7 +540,7 @@ Partial Public Class frm89Protocol
                 _Stp.Data.DebugWatchDog.SetWriteParamModeEnable()
 
                 'デバッグ ： ウォッチドッグ コントロール／ライト
-                _Stp.Enqueue(ProcessIndex.WriteWatchDog, False)
+                _Stp.Enqueue(ProcessIndex.WriteDebugWatchDog, False)
 
             ' Reboot is sent as a watchdog write and tracked under WriteWatchDog. Unlike
             ' WriteForcedReboot, a read follows it on success.
@@ -550,7 +550,7 @@ Partial Public Class frm89Protocol
                 _Stp.Data.DebugWatchDog.SetWriteParamModeReboot()
 
                 'デバッグ ： ウォッチドッグ コントロール／ライト
-                _Stp.Enqueue(ProcessIndex.WriteWatchDog, False)
+                _Stp.Enqueue(ProcessIndex.WriteDebugWatchDog, False)
 
             ' Every WatchDogIndex member has a branch above, so only a value outside the enum
             ' reaches this point.

@@ -74,11 +74,13 @@ Public Class frm89Sequence
             ByVal Index As Sequence.SystemUpdatedIndex)
 
         Select Case Index
-            Case Sequence.SystemUpdatedIndex.Error
+            Case Sequence.SystemUpdatedIndex.SyntaxError
+                ' The run ends at the row that failed; the row number is shown.
+                Me.tsslInfo.Text = String.Format("Error: row {0}", Me._Seq.Row)
 
-            Case Sequence.SystemUpdatedIndex.SeqGroup
+            Case Sequence.SystemUpdatedIndex.SystemInitialized
 
-            Case Sequence.SystemUpdatedIndex.SeqItem
+            Case Sequence.SystemUpdatedIndex.IndexUpdated
                 ' Row - 1 maps Row onto the zero-based list, so Row 1 selects the first entry. A
                 ' result of -1 clears the selection.
                 Me.lstSeq.SelectedIndex = Me._Seq.Row - 1
@@ -90,48 +92,49 @@ Public Class frm89Sequence
             ByVal Index As Sequence.ProcessRequiredIndex)
 
         Select Case Index
-            Case Sequence.ProcessRequiredIndex.RunInfoReadCyclic
+            Case Sequence.ProcessRequiredIndex.LogStart
                 GlobalVariable._Log.Serv.PumpSt = GlobalVariable._Stp.Data.ModFonctWithWarning
                 GlobalVariable._Log.Serv.RunInfo = GlobalVariable._Stp.Data.RunInfo89
                 GlobalVariable._Log.Serv.Start()
+                ' The logger starts at once, so the row is released here.
+                Me._Seq.SetExternalProcessCompleted()
 
-            Case Sequence.ProcessRequiredIndex.RunInfoReadCyclicStop
+            Case Sequence.ProcessRequiredIndex.LogStop
                 GlobalVariable._Log.Serv.Stop()
+                Me._Seq.SetExternalProcessCompleted()
 
-            Case Sequence.ProcessRequiredIndex.WriteManualCommandFreeCmd1
+            Case Sequence.ProcessRequiredIndex.Manual0
                 ' The item is filled before the request is queued.
                 GlobalVariable._Stp.Data.Manual(0).SetCommSent(Me._Seq.ManualSent(0))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteManualCommandFreeCmd1, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.Manual0, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteManualCommandFreeCmd2
+            Case Sequence.ProcessRequiredIndex.Manual1
                 GlobalVariable._Stp.Data.Manual(1).SetCommSent(Me._Seq.ManualSent(1))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteManualCommandFreeCmd2, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.Manual1, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteManualCommandFreeCmd3
+            Case Sequence.ProcessRequiredIndex.Manual2
                 GlobalVariable._Stp.Data.Manual(2).SetCommSent(Me._Seq.ManualSent(2))
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteManualCommandFreeCmd3, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.Manual2, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteParamNoAckReset
+            Case Sequence.ProcessRequiredIndex.PumpReset
                 GlobalVariable._Stp.Data.PumpOperation.SetWriteParamCommandReset()
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteParamNoAck, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WritePumpOperationCommand, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteParamNoAckStart
+            Case Sequence.ProcessRequiredIndex.PumpStart
                 GlobalVariable._Stp.Data.PumpOperation.SetWriteParamCommandStart()
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteParamNoAck, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WritePumpOperationCommand, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteParamNoAckStop
+            Case Sequence.ProcessRequiredIndex.PumpStop
                 GlobalVariable._Stp.Data.PumpOperation.SetWriteParamCommandStop()
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteParamNoAck, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WritePumpOperationCommand, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteParamNoAckSpeedSelection
+            Case Sequence.ProcessRequiredIndex.SetSpeedSelection
                 GlobalVariable._Stp.Data.SpeedSelection.SetWriteParamIndex(Me._Seq.Speed.SpeedSelectionSetting)
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteParamNoAck_135_Value, True)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedSelection, True)
 
-            Case Sequence.ProcessRequiredIndex.WriteParamNoAckSpeedSetPointValue
+            Case Sequence.ProcessRequiredIndex.SetSpeedValue
                 GlobalVariable._Stp.Data.SpeedSetPoint.SetWriteParam(0, Me._Seq.Speed.SpeedSetting, 4)
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteParamNoAck_47_Value, True)
-
-            Case Sequence.ProcessRequiredIndex.WaitForSeconds
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedSetPoint, True)
 
         End Select
     End Sub
@@ -170,6 +173,13 @@ Public Class frm89Sequence
         Me._Seq.SetExternalProcessCompleted()
     End Sub
 
+    Private Sub Manual_CommProcCompleted(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' The reply goes to the channel of the manual item that answered, and releases the row.
+        Dim Index As Integer = Array.IndexOf(GlobalVariable._Stp.Data.Manual, sender)
+        Me._Seq.SetManualReceived(DirectCast(sender, Protocol.Base.Manual).ReadReceived, Index)
+        Me._Seq.SetExternalProcessCompleted()
+    End Sub
+
 #End Region
 
 #Region "Initialize/Terminate such objects as Windows and others"
@@ -203,6 +213,9 @@ Public Class frm89Sequence
             AddHandler GlobalVariable._Stp.Data.SpeedSetPoint.WriteProcCompleted, AddressOf Me.SpeedSetPoint_WriteProcessCompleted
             AddHandler GlobalVariable._Stp.Data.SecondSpeedOption.WriteProcCompleted, AddressOf Me.SecondSpeedSetPoint_WriteProcessCompleted
             AddHandler GlobalVariable._Stp.Data.SpeedSelection.WriteProcCompleted, AddressOf Me.SpeedSelection_WriteProcessCompleted
+            For Each Item As Protocol.Base.Manual In GlobalVariable._Stp.Data.Manual
+                AddHandler Item.CommProcCompleted, AddressOf Me.Manual_CommProcCompleted
+            Next
         Else
             RemoveHandler Me._Seq.SystemUpdated, AddressOf Me.Seq_SystemUpdated
             RemoveHandler Me._Seq.ProcessRequired, AddressOf Me.Seq_ProcessRequired
@@ -214,6 +227,9 @@ Public Class frm89Sequence
             RemoveHandler GlobalVariable._Stp.Data.SpeedSetPoint.WriteProcCompleted, AddressOf Me.SpeedSetPoint_WriteProcessCompleted
             RemoveHandler GlobalVariable._Stp.Data.SecondSpeedOption.WriteProcCompleted, AddressOf Me.SecondSpeedSetPoint_WriteProcessCompleted
             RemoveHandler GlobalVariable._Stp.Data.SpeedSelection.WriteProcCompleted, AddressOf Me.SpeedSelection_WriteProcessCompleted
+            For Each Item As Protocol.Base.Manual In GlobalVariable._Stp.Data.Manual
+                RemoveHandler Item.CommProcCompleted, AddressOf Me.Manual_CommProcCompleted
+            Next
 
         End If
 

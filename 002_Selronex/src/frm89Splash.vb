@@ -99,7 +99,7 @@ Public NotInheritable Class frm89Splash
                 .Text = Stp.Defined.Misc.Version(_IsServiceMode, "Version ")
             Else
                 .BackColor = Color.Transparent
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.Cyan2)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Font = New System.Drawing.Font("Arial", _
                             9.0!, Drawing.FontStyle.Bold)
                 .Text = Stp.Defined.Misc.Version(_IsServiceMode, "Version ")
@@ -113,7 +113,7 @@ Public NotInheritable Class frm89Splash
                 .Text = Selronex.Identity.Legal.Copyright(Stp.Defined.AppInfo.ReleaseYear)
             Else
                 .BackColor = Color.Transparent
-                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.Cyan2)
+                .ForeColor = Tellerix.Identity.Visual.CustomColor.Text(Tellerix.Identity.Visual.AlphaTextIndex.P080)
                 .Text = Tellerix.Identity.Legal.Copyright(Stp.Defined.AppInfo.ReleaseYear)
             End If
 

@@ -1070,35 +1070,35 @@ Public Class frm89UserOption
                 If GlobalVariable._Stp.Data.OperationPort.IsReadProcessing Then Exit Select
 
                 GlobalVariable._Stp.Data.OperationPort.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpR9, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadOperationPort, IsInterrupted)
 
             Case ProcIndex.ReadSpdOrg
                 _Crnt.Initialized(ValueIndex.SpdOrg) = False
                 If GlobalVariable._Stp.Data.SpeedWithLimit.IsReadProcessing Then Exit Select
 
                 GlobalVariable._Stp.Data.SpeedWithLimit.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpR0_SpeedWithLimit, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSpeedWithLimit, IsInterrupted)
 
             Case ProcIndex.ReadSpd2nd
                 _Crnt.Initialized(ValueIndex.Spd2nd) = False
                 If GlobalVariable._Stp.Data.SecondSpeedOption.IsReadProcessing Then Exit Select
 
                 GlobalVariable._Stp.Data.SecondSpeedOption.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpR0_SecondSpeedOption, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadSecondSpeedOption, IsInterrupted)
 
             Case ProcIndex.ReadWarnSet
                 _Crnt.Initialized(ValueIndex.WarnSet) = False
                 If GlobalVariable._Stp.Data.WarningSetting.IsReadProcessing Then Exit Select
 
                 GlobalVariable._Stp.Data.WarningSetting.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpR7, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadWarningSetting, IsInterrupted)
 
             Case ProcIndex.ReadComSet
                 _Crnt.Initialized(ValueIndex.ComSet) = False
                 If GlobalVariable._Stp.Data.ComPortSettingFull.IsReadProcessing Then Exit Select
 
                 GlobalVariable._Stp.Data.ComPortSettingFull.IsReadProcessing = True
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpR7_ComPortSettingFull, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.ReadComPortSettingFull, IsInterrupted)
 
 
             Case ProcIndex.WriteOpPort
@@ -1118,7 +1118,7 @@ Public Class frm89UserOption
                     .IsWriteProcessing = True
                     .SetWriteParamPort(_Edit.OpPort.Port.Int32, False)
                 End With
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpW9, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteOperationPort, IsInterrupted)
 
             Case ProcIndex.WriteSpdOrg
                 Do While GlobalVariable._Stp.Data.SpeedWithLimit.IsWriteProcessing
@@ -1134,7 +1134,7 @@ Public Class frm89UserOption
                     .IsWriteProcessing = True
                     .SetWriteParamSetting(_Edit.SpdOrg.Setting.Int32)
                 End With
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpW0_SpeedWithLimit, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSpeedWithLimit, IsInterrupted)
 
             Case ProcIndex.WriteSpd2nd
                 Do While GlobalVariable._Stp.Data.SecondSpeedOption.IsWriteProcessing
@@ -1151,7 +1151,7 @@ Public Class frm89UserOption
                     .SetWriteParamOption(_Edit.Spd2nd.Option.Int32)
                     .SetWriteParamSetting(_Edit.Spd2nd.Setting.Int32)
                 End With
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpW0_SecondSpeedOption, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteSecondSpeedOption, IsInterrupted)
 
             Case ProcIndex.WriteWarnSet
                 Do While GlobalVariable._Stp.Data.WarningSetting.IsWriteProcessing
@@ -1180,7 +1180,7 @@ Public Class frm89UserOption
                     .SetWriteParamSpeedContinuousTime(_Crnt.WarnSet.SpeedContinuousTime.Int32)
                     .SetWriteParamDamageLimitOption(_Edit.WarnSet.DamageLimitFailureOption.Hex)
                 End With
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpW7, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteWarningSetting, IsInterrupted)
 
             Case ProcIndex.WriteComSet
                 Do While GlobalVariable._Stp.Data.ComPortSettingFull.IsWriteProcessing
@@ -1201,7 +1201,7 @@ Public Class frm89UserOption
                     .SetWriteParamPort(2, _Crnt.ComSet.Ports(2).CombinedData)
                     .SetWriteParamPort(3, _Crnt.ComSet.Ports(3).CombinedData)
                 End With
-                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.NstpW7_ComPortSettingFull, IsInterrupted)
+                GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteComPortSettingFull, IsInterrupted)
 
             ' ProcIndex.None and any value not listed end up here. The caller then ends the
             ' procedure as a failure.
@@ -2267,15 +2267,15 @@ Public Class frm89UserOption
 
             '項目
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.OpPort.Port.InfoUnsigned(True, True))
+            sbInfo.AppendLine(_Crnt.OpPort.Port.InfoUnsigned(True, True, False, False, False))
             tipComm.SetToolTip(_lblValue(0), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).Timeout.InfoUnsigned(True, True))
+            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).Timeout.InfoUnsigned(True, True, False, False, False))
             tipComm.SetToolTip(_lblValue(2), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).ProfibusAddress.InfoUnsigned(True, True))
+            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).ProfibusAddress.InfoUnsigned(True, True, False, False, False))
             tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
         End If
 
@@ -2398,7 +2398,7 @@ Public Class frm89UserOption
 
         With _lblValue(0)
             If IsUpdated Then
-                .Text = _Crnt.SpdOrg.Setting.HzRpm
+                .Text = _Crnt.SpdOrg.Setting.HzRpm("{0:F1}/{1:F0}")
             End If
             .Visible = True
         End With
@@ -2410,7 +2410,7 @@ Public Class frm89UserOption
         End With
         With _lblValue(3)
             If IsUpdated Then
-                .Text = _Crnt.Spd2nd.Setting.HzRpm
+                .Text = _Crnt.Spd2nd.Setting.HzRpm("{0:F1}/{1:F0}")
             End If
             .Visible = True
         End With
@@ -2532,12 +2532,12 @@ Public Class frm89UserOption
             ' Both flags are read from WarningFunction0; the tooltip adds their bit numbers from
             ' Def.
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
             sbInfo.AppendLine(Def.BitInfo1stDmg)
             tipComm.SetToolTip(_lblValue(2), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
             sbInfo.AppendLine(Def.BitInfoImb)
             tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
         End If
@@ -2648,7 +2648,7 @@ Public Class frm89UserOption
             Dim sbInfo As New Text.StringBuilder
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
             sbInfo.AppendLine(Def.BitInfoRuntime)
             tipComm.SetToolTip(_lblValue(0), sbInfo.ToString)
 
@@ -2657,20 +2657,20 @@ Public Class frm89UserOption
             tipComm.SetToolTip(_lblValue(1), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
             sbInfo.AppendLine(Def.BitInfoOverload)
             tipComm.SetToolTip(_lblValue(3), sbInfo.ToString)
 
             With _Crnt.WarnSet.CurrentCeilingRate
                 sbInfo.Clear()
-                sbInfo.AppendLine(.InfoUnsigned(True, True))
+                sbInfo.AppendLine(.InfoUnsigned(True, True, False, False, False))
                 sbInfo.AppendLine(String.Format("%: {0}", _
                                                 .UnsignedDivided.ToString("F1")))
                 tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
             End With
             With _Crnt.WarnSet.SpeedFloorRate
                 sbInfo.Clear()
-                sbInfo.AppendLine(.InfoUnsigned(True, True))
+                sbInfo.AppendLine(.InfoUnsigned(True, True, False, False, False))
                 sbInfo.AppendLine(String.Format("%: {0}", _
                                                 .UnsignedDivided.ToString("F1")))
                 tipComm.SetToolTip(_lblValue(5), sbInfo.ToString)
@@ -2870,12 +2870,12 @@ Public Class frm89UserOption
 
         If IsUpdated AndAlso GlobalVariable._IsServiceMode Then
             With _Crnt.ComSet.Ports(Index)
-                tipComm.SetToolTip(_lblValue(0), .BaudRate.InfoUnsigned(True, True))
-                tipComm.SetToolTip(_lblValue(1), .DataBits.InfoUnsigned(True, True))
-                tipComm.SetToolTip(_lblValue(2), .StopBits.InfoUnsigned(True, True))
-                tipComm.SetToolTip(_lblValue(3), .Parity.InfoUnsigned(True, True))
-                tipComm.SetToolTip(_lblValue(4), .DriverType.InfoUnsigned(True, True))
-                tipComm.SetToolTip(_lblValue(5), .RS485Id.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(0), .BaudRate.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(1), .DataBits.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(2), .StopBits.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(3), .Parity.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(4), .DriverType.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(5), .RS485Id.InfoUnsigned(True, True, False, False, False))
                 tipComm.SetToolTip(_lblValue(6), .Terminator.Info)
             End With
         End If
@@ -2889,7 +2889,7 @@ Public Class frm89UserOption
             If IsUpdated Then
                 .SelectedValue = _Edit.ComSet.Ports(Index).BaudRate.Int32
                 If .SelectedValue Is Nothing Then
-                    .SelectedValue = Defined.BaudRateIndex.B9600
+                    .SelectedValue = Defined.BaudRateIndex.Br9600
                 End If
             End If
             .Visible = True
@@ -2940,7 +2940,7 @@ Public Class frm89UserOption
             If IsUpdated Then
                 .SelectedValue = _Edit.ComSet.Ports(Index).DriverType.Int32
                 If .SelectedValue Is Nothing Then
-                    .SelectedValue = Defined.DriverType.Values(Defined.DriverTypeIndex.RS485X2)
+                    .SelectedValue = Defined.DriverType.Values(Defined.DriverTypeBit.RS485Multi)
                 End If
             End If
             .Visible = True

@@ -55,5 +55,21 @@ Namespace Conv
         HexBin
         BinByte
         BinHex
+        ''' <summary>
+        ''' Word types of the program's EEPROM and shared-memory item tables that no member above
+        ''' describes: value ranges (Byte30_120: 30 to 120), range checks and fixed-point gains.
+        ''' </summary>
+        BoundCheck26
+        Byte30_120
+        ByteP100_P400_DEF0
+        ByteM50_P50_DEF100
+        PeakFrequencyDB0_100
+        PeakFrequencyDB14_218
+        UnsignedFx1314
+        UnsignedFx0214
+        UnsignedFx1501
+        UnsignedFx1000
+        UnsignedFx1100
+        SignedFx1000
     End Enum
 End Namespace

@@ -11,13 +11,13 @@ Public Class EtmsInDevFunction
             Dim Number As String = If(WithIndex = True, Index.ToString("00  "), String.Empty)
 
             Select Case Index
-                Case EtmsInDevFunctionBit.Reserved_07 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_06 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_05 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_04 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_03 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_02 : Value = "*{0}Reserved"
-                Case EtmsInDevFunctionBit.Reserved_01 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved07 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved06 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved05 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved04 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved03 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved02 : Value = "*{0}Reserved"
+                Case EtmsInDevFunctionBit.Reserved01 : Value = "*{0}Reserved"
                 Case EtmsInDevFunctionBit.Invisible : Value = "{0}Invisible"
                 Case Else : Value = Text.Undefined(True)
             End Select
@@ -43,13 +43,13 @@ Public Class EtmsInDevFunction
                 Case EtmsInDevFunctionBit.Invisible : Value = "Invisible Flag  (1:Invisible, 0:Visible)"
                 ' Reserved bits land in these empty branches and return String.Empty. Only indexes
                 ' that match no case get Text.Undefined(True).
-                Case EtmsInDevFunctionBit.Reserved_07
-                Case EtmsInDevFunctionBit.Reserved_06
-                Case EtmsInDevFunctionBit.Reserved_05
-                Case EtmsInDevFunctionBit.Reserved_04
-                Case EtmsInDevFunctionBit.Reserved_03
-                Case EtmsInDevFunctionBit.Reserved_02
-                Case EtmsInDevFunctionBit.Reserved_01
+                Case EtmsInDevFunctionBit.Reserved07
+                Case EtmsInDevFunctionBit.Reserved06
+                Case EtmsInDevFunctionBit.Reserved05
+                Case EtmsInDevFunctionBit.Reserved04
+                Case EtmsInDevFunctionBit.Reserved03
+                Case EtmsInDevFunctionBit.Reserved02
+                Case EtmsInDevFunctionBit.Reserved01
                 Case Else : Value = Text.Undefined(True)
             End Select
 

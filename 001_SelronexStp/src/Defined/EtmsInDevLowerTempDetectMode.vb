@@ -14,7 +14,7 @@ Public Class EtmsInDevLowerTempDetectMode
             Dim Number As String = If(WithIndex = True, Index.ToString("00  "), String.Empty)
 
             Select Case Index
-                Case EtmsInDevLowerTempDetectModeBit.Other : Value = "{0}Other"
+                Case EtmsInDevLowerTempDetectModeBit.Others : Value = "{0}Other"
                 Case EtmsInDevLowerTempDetectModeBit.Tuning : Value = "{0}Tuning"
                 Case EtmsInDevLowerTempDetectModeBit.Autotest : Value = "{0}Autotest"
                 Case EtmsInDevLowerTempDetectModeBit.Brake : Value = "{0}Brake"
@@ -40,7 +40,7 @@ Public Class EtmsInDevLowerTempDetectMode
         Get
             Dim Value As String = String.Empty
             Select Case Index
-                Case EtmsInDevLowerTempDetectModeBit.Other
+                Case EtmsInDevLowerTempDetectModeBit.Others
                     ' Tuning Completed has no bit of its own and is reported under Other, so only
                     ' this description carries the note.
                     Dim Mode As String = "(Tuning Completed belongs this bit.)"

@@ -14,23 +14,23 @@ Public Class EtmsInDevState
 
             Select Case Index
                 Case EtmsInDevStateBit.UnavailableConfig : Value = "Unavailable Config"
-                Case EtmsInDevStateBit.UnavailableHard : Value = "Unavailable Hardware"
+                Case EtmsInDevStateBit.UnavailableHardware : Value = "Unavailable Hardware"
                 ' The asterisk comes before the number, so this gives "*13  Reserved" with the
                 ' index and "*Reserved" without it.
-                Case EtmsInDevStateBit.Reserved_13 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_12 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_11 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_10 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_09 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_08 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_07 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_06 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_05 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_04 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_03 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_02 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.Reserved_01 : Value = "*{0}Reserved"
-                Case EtmsInDevStateBit.AutoTest : Value = "{0}AT-TEMP"
+                Case EtmsInDevStateBit.Reserved13 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved12 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved11 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved10 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved09 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved08 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved07 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved06 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved05 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved04 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved03 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved02 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.Reserved01 : Value = "*{0}Reserved"
+                Case EtmsInDevStateBit.AtTemp : Value = "{0}AT-TEMP"
                 Case Else : Value = Text.Undefined(True)
             End Select
 
@@ -53,25 +53,25 @@ Public Class EtmsInDevState
             Dim Value As String = String.Empty
             Select Case Index
                 Case EtmsInDevStateBit.UnavailableConfig : Value = "Unavailable Device Stete: Config  (1:Unavailable, 0:Available)"
-                Case EtmsInDevStateBit.UnavailableHard : Value = "Unavailable Device Stete: Hardware Control  (1:Unavailable, 0:Available)"
+                Case EtmsInDevStateBit.UnavailableHardware : Value = "Unavailable Device Stete: Hardware Control  (1:Unavailable, 0:Available)"
 
                 ' VB cases do not fall through. These empty branches return String.Empty for
                 ' reserved bits instead of reaching Case Else.
-                Case EtmsInDevStateBit.Reserved_13
-                Case EtmsInDevStateBit.Reserved_12
-                Case EtmsInDevStateBit.Reserved_11
-                Case EtmsInDevStateBit.Reserved_10
-                Case EtmsInDevStateBit.Reserved_09
-                Case EtmsInDevStateBit.Reserved_08
-                Case EtmsInDevStateBit.Reserved_07
-                Case EtmsInDevStateBit.Reserved_06
-                Case EtmsInDevStateBit.Reserved_05
-                Case EtmsInDevStateBit.Reserved_04
-                Case EtmsInDevStateBit.Reserved_03
-                Case EtmsInDevStateBit.Reserved_02
-                Case EtmsInDevStateBit.Reserved_01
+                Case EtmsInDevStateBit.Reserved13
+                Case EtmsInDevStateBit.Reserved12
+                Case EtmsInDevStateBit.Reserved11
+                Case EtmsInDevStateBit.Reserved10
+                Case EtmsInDevStateBit.Reserved09
+                Case EtmsInDevStateBit.Reserved08
+                Case EtmsInDevStateBit.Reserved07
+                Case EtmsInDevStateBit.Reserved06
+                Case EtmsInDevStateBit.Reserved05
+                Case EtmsInDevStateBit.Reserved04
+                Case EtmsInDevStateBit.Reserved03
+                Case EtmsInDevStateBit.Reserved02
+                Case EtmsInDevStateBit.Reserved01
 
-                Case EtmsInDevStateBit.AutoTest : Value = "AT-TEMP State (1:ON, 0:OFF)"
+                Case EtmsInDevStateBit.AtTemp : Value = "AT-TEMP State (1:ON, 0:OFF)"
                 Case Else : Value = Text.Undefined(True)
             End Select
 

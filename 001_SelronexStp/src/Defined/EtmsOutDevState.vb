@@ -17,12 +17,12 @@ Public Class EtmsOutDevState
             Select Case Index
                 Case EtmsOutDevStateBit.UnavailableConfig : Value = "{0}Unavailable Config"
                 Case EtmsOutDevStateBit.UnavailableInDev : Value = "{0}Unavailable Input Device"
-                Case EtmsOutDevStateBit.Reserved_05 : Value = "*{0}Reserved"
+                Case EtmsOutDevStateBit.Reserved05 : Value = "*{0}Reserved"
                 Case EtmsOutDevStateBit.ForcedManual : Value = "{0}Forced Manual"
                 Case EtmsOutDevStateBit.ForcedInhibit : Value = "{0}Forced Inhibit"
                 Case EtmsOutDevStateBit.ForcedOverheat : Value = "{0}Forced Overheat"
                 Case EtmsOutDevStateBit.ForcedMotorTemp : Value = "{0}Forced Motor Temp"
-                Case EtmsOutDevStateBit.OutputCommand : Value = "{0}Output Command"
+                Case EtmsOutDevStateBit.Output : Value = "{0}Output Command"
                 Case Else : Value = Text.Undefined(True)
             End Select
 
@@ -50,10 +50,10 @@ Public Class EtmsOutDevState
                 Case EtmsOutDevStateBit.ForcedInhibit : Value = "Forced Output State: Inhibit Error Control  (1:Forced, 0:Not Forced)"
                 Case EtmsOutDevStateBit.ForcedOverheat : Value = "Forced Output State: Overheat Error Control  (1:Forced, 0:Not Forced)"
                 Case EtmsOutDevStateBit.ForcedMotorTemp : Value = "Forced Output State: Motor Temp Control  (1:Forced, 0:Not Forced)"
-                Case EtmsOutDevStateBit.OutputCommand : Value = "Output Command State (1:ON, 0:OFF)"
+                Case EtmsOutDevStateBit.Output : Value = "Output Command State (1:ON, 0:OFF)"
                 ' This empty branch must stay above Case Else. The reserved bit then shows a blank
                 ' description, while indexes that match no bit show the undefined text.
-                Case EtmsOutDevStateBit.Reserved_05
+                Case EtmsOutDevStateBit.Reserved05
                 Case Else : Value = Text.Undefined(True)
             End Select
 

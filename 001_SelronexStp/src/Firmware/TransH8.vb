@@ -334,7 +334,7 @@ Namespace Firmware
                     End Using
                     SFormatLines = Lines.ToArray()
                 Case Else
-                    SFormatLines = IO.File.ReadAllLines(Path, New Text.UTF8Encoding(False))
+                    SFormatLines = IO.File.ReadAllLines(Path, New System.Text.UTF8Encoding(False))
             End Select
             If Not DecodeSformatFile(SFormatLines) Then Return False
             _Log.AppendLine(Def.ProcLoadDataCrc)
@@ -618,7 +618,7 @@ Namespace Firmware
             ' Every frame is logged as one hex line of 1052 characters, so the log grows with the
             ' block count.
             For i As Integer = 0 To _TransData.Count - 1 Step 1
-                Dim Str As New Text.StringBuilder
+                Dim Str As New System.Text.StringBuilder
                 For s As Integer = 0 To 525 Step 1 : Str.Append(_TransData(i)(s).ToString("X2")) : Next s
                 _Log.AppendLine(Str.ToString)
             Next i

@@ -415,7 +415,7 @@ Namespace Firmware
             ''' negative values.
             ''' </summary>
             Private Function Combinate4ByteArrayData(ByVal Index As PacketDataIndex) As Integer
-                Dim sbTemp As New Text.StringBuilder
+                Dim sbTemp As New System.Text.StringBuilder
                 For i As Integer = 0 To 3
                     sbTemp.Append(Convert.ToString(_b(Index + i), 16).PadLeft(2, "0"c))
                 Next
@@ -1045,10 +1045,10 @@ Namespace Firmware
             Dim WaitTime As Long = Config.WaitTimeTestCommandReply
             Dim Proc As String = String.Empty
 
-            ' Via the display unit, the rate written is always the Br614k4 table entry, whatever
+            ' Via the display unit, the rate written is always the Br38k4 table entry, whatever
             ' Config.LoaderBaudRate holds.
             If _ViaDpu = True Then
-                BaudRate = Defined.BaudRate.Values(BaudRateIndex.Br614k4)
+                BaudRate = Defined.BaudRate.Values(BaudRateIndex.Br38k4)
             End If
 
             ' No switch is sent when the target equals the loader base rate; three skip lines keep

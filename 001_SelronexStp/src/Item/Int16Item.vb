@@ -237,9 +237,9 @@ Namespace Item
         Default Public ReadOnly Property InfoSigned( _
             ByVal Hex As Boolean, _
             ByVal Int As Boolean, _
-            ByVal Bin As Boolean, _
-            ByVal Mag As Boolean, _
-            ByVal Text As Boolean _
+            Optional ByVal Bin As Boolean = False, _
+            Optional ByVal Mag As Boolean = False, _
+            Optional ByVal Text As Boolean = False _
        ) As String
             Get
                 ' True maps to 1 and False to 0, so the Boolean form gives the same output as the
@@ -302,9 +302,9 @@ Namespace Item
         Public ReadOnly Property InfoUnsigned( _
             ByVal Hex As Boolean, _
             ByVal UInt As Boolean, _
-            ByVal Bin As Boolean, _
-            ByVal UMag As Boolean, _
-            ByVal Text As Boolean _
+            Optional ByVal Bin As Boolean = False, _
+            Optional ByVal UMag As Boolean = False, _
+            Optional ByVal Text As Boolean = False _
         ) As String
             Get
                 ' The Boolean form maps each flag to 1 or 0 and reuses the Integer form.

@@ -452,6 +452,8 @@ Public Class Control
                     Exit Sub
                 Else
                     _SeqLabel(i) = Cmd
+                    ' The label token is no command: the row runs what follows it, or nothing.
+                    _SeqOrder(i) = _SeqOrder(i).Substring(Args(0).Length).Trim
                 End If
             End If
         Next i

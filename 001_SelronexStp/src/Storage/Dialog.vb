@@ -46,7 +46,7 @@ Public Class Dialog
                         Dim ChoiceDir As String = System.IO.Path.GetDirectoryName(Path)
                         ' An existing file is preselected. For a missing one only its folder is
                         ' kept as the start point and the name is dropped.
-                        If File.Exists(Path) Then
+                        If System.IO.File.Exists(Path) Then
                             .FileName = Path
                             .InitialDirectory = ChoiceDir
                         Else
@@ -81,7 +81,7 @@ Public Class Dialog
                 If Not String.IsNullOrEmpty(Path) Then
                     If System.IO.Path.HasExtension(Path) Then
                         Dim ChoiceDir As String = System.IO.Path.GetDirectoryName(Path)
-                        If File.Exists(Path) Then
+                        If System.IO.File.Exists(Path) Then
                             .FileName = Path
                             .InitialDirectory = ChoiceDir
                         Else

@@ -192,7 +192,7 @@ Public Class Position
         ' Zero selects the default, so a stored full-scale is never zero.
         If (Fsv = 0) Then
             Fsv = _
-                Selronex.Stp.Conv.Scale.DefaultFsvPositionRadial
+                Scale.DefaultFsvPositionRadial
         End If
 
         _FsvPosRa = _
@@ -229,7 +229,7 @@ Public Class Position
     Public Sub SetFsvPositionAxial(Optional ByVal Fsv As Short = 0)
         If (Fsv = 0) Then
             Fsv = _
-                Selronex.Stp.Conv.Scale.DefaultFsvPositionAxial
+                Scale.DefaultFsvPositionAxial
         End If
 
         _FsvPosAx = _

@@ -1100,9 +1100,9 @@ Public Class Layer
             Case ProcessIndex.WriteSpeedSelection : Return ProcCommWrite(Index, _Data.SpeedSelection)
             Case ProcessIndex.ReadRuntimeSpeed : Return ProcCommRead(Index, _Data.RuntimeSpeed)
             Case ProcessIndex.WriteRuntimeSpeed : Return ProcCommWrite(Index, _Data.RuntimeSpeed)
-            Case ProcessIndex.ReadVibrationWithPeak : Return ProcCommWrite(Index, _Data.VibrationWithPeak)
-            Case ProcessIndex.ReadEtmsOutDevConfig : Return ProcCommWrite(Index, _Data.EtmsOutDevConfig)
-            Case ProcessIndex.ReadEtmsMeasure : Return ProcCommWrite(Index, _Data.EtmsMeasure)
+            Case ProcessIndex.ReadVibrationWithPeak : Return ProcCommRead(Index, _Data.VibrationWithPeak)
+            Case ProcessIndex.ReadEtmsOutDevConfig : Return ProcCommRead(Index, _Data.EtmsOutDevConfig)
+            Case ProcessIndex.ReadEtmsMeasure : Return ProcCommRead(Index, _Data.EtmsMeasure)
 
             Case ProcessIndex.ReadComPortSettingN0 : Return ProcCommRead(Index, _Data.ComPortSettingN0)
             Case ProcessIndex.WriteComPortSettingN0 : Return ProcCommWrite(Index, _Data.ComPortSettingN0)

@@ -323,7 +323,7 @@ Public MustInherit Class Frame
 #Region "Initialize Procedures"
     'Clear strings.
     Public Overridable Sub Initialize()
-        ' Public reset between uses. Clear is private and not overridable, so the constructor
+        ' Public reset between uses. Clear is not overridable, so the constructor
         ' always runs this base version.
         Clear()
     End Sub
@@ -370,7 +370,7 @@ Public MustInherit Class Frame
     ''' emptied; a Nothing parameter array is skipped. _CommCmd is not touched, so the command set
     ''' by InitializeCommand survives Initialize.
     ''' </summary>
-    Private Sub Clear()
+    Protected Sub Clear()
         Dim Lng As Integer
         'Initialize strings.
         Lng = _CommParamDirect.Length

@@ -660,8 +660,8 @@ Namespace Protocol.Char
       Me._GainZ    = New Int16Item(1, CalcIndex.None)
       Me._GainMinPos = New Int16Item(1, CalcIndex.None)
       Me._GainMaxPos = New Int16Item(1, CalcIndex.None)
-      Me._SnPump  = New AsciiItem(_LEN_SN, ControlChars.Space)
-      Me._SnCtrl = New AsciiItem(_LEN_SN, ControlChars.Space)
+      Me._SnPump  = New AsciiItem(_LEN_SN, Defined.CharCode.Space)
+      Me._SnCtrl = New AsciiItem(_LEN_SN, Defined.CharCode.Space)
 
       ' The option items take different constructor arguments. Opt(0) and Opt(4) are built apart
       ' from these three.
@@ -710,7 +710,7 @@ Namespace Protocol.Char
       ' The raw reply is stored before validation, so a null, empty or rejected reply is still
       ' recorded.
       If IsSetCommReceived Then
-        Me._CommRecv.Item(0) = Value
+        Me._CommRecv(0) = Value
       End If
     
       If String.IsNullOrEmpty(Value) Then

@@ -62,12 +62,12 @@ Namespace Protocol.N1
             ' The arrays must be sized before Initialize, which fills them by looping over their
             ' Length. Array.Resize on an array that is still Nothing creates a new one of the
             ' given size.
-            Call System.Array.Resize(Of Int16Item)(_AmbPeak, NumAxis)
-            Call System.Array.Resize(Of Int16Item)(_AmbVib, NumVib)
+            Call System.Array.Resize(Of Int16Item)(_AmbPeak, Item.Amb.Defined.NumAxis)
+            Call System.Array.Resize(Of Int16Item)(_AmbVib, Item.Amb.Defined.NumVib)
             ' Currents hold one plus and one minus entry per axis, so both arrays share NumAxis
             ' and are indexed together.
-            Call System.Array.Resize(Of Int16Item)(_AmbCrntP, NumAxis)
-            Call System.Array.Resize(Of Int16Item)(_AmbCrntM, NumAxis)
+            Call System.Array.Resize(Of Int16Item)(_AmbCrntP, Item.Amb.Defined.NumAxis)
+            Call System.Array.Resize(Of Int16Item)(_AmbCrntM, Item.Amb.Defined.NumAxis)
 
             Call Initialize()
 
@@ -125,7 +125,7 @@ Namespace Protocol.N1
                 Next
                 ' Plus and minus alternate per axis, matching the order Set reads, so each Hex
                 ' lands at its record position.
-                For i As Integer = 0 To NumAxis - 1
+                For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
                     retvalue.Append(_AmbCrntP(i).Hex)
                     retvalue.Append(_AmbCrntM(i).Hex)
                 Next
@@ -311,7 +311,7 @@ Namespace Protocol.N1
             Next
 
             'AMB Current
-            For i As Integer = 0 To NumAxis - 1
+            For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
                 _AmbCrntP(i) = New Int16Item(1000, CalcIndex.Divide)
                 _AmbCrntM(i) = New Int16Item(1000, CalcIndex.Divide)
             Next
@@ -385,7 +385,7 @@ Namespace Protocol.N1
             Next
 
             'AMB Current
-            For i As Integer = 0 To NumAxis - 1
+            For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
                 ' The record interleaves the currents, plus then minus for each axis, rather than
                 ' listing all plus values before all minus values.
                 _AmbCrntP(i).Set(Value.Substring(ptr, Int16Item.Length), True)
@@ -637,7 +637,7 @@ Namespace Protocol.N1
                 idx += 1
             Next
 
-            For i As Integer = 0 To NumAxis - 1
+            For i As Integer = 0 To Item.Amb.Defined.NumAxis - 1
                 Value(idx) = _AmbCrntP(i).SignedDivided.ToString("F2")
                 idx += 1
                 Value(idx) = _AmbCrntM(i).SignedDivided.ToString("F2")

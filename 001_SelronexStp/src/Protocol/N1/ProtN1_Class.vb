@@ -51,7 +51,7 @@ Namespace Protocol.N1
             Get
                 Dim Num As Integer = 0
                 Select Case Index
-                    Case Defined.FailRecFormatIndex.Fmt32R8, Defined.FailRecFormatIndex.Fmt24R8, Defined.FailRecFormatIndex.Fmt16R8, Defined.FailRecFormatIndex.Fmt8
+                    Case Defined.FailRecFormatIndex.Sec48xData15, Defined.FailRecFormatIndex.Sec32xData24, Defined.FailRecFormatIndex.Sec24xData30, Defined.FailRecFormatIndex.Sec16xData50
                         Num = Defined.FailRecFormat.ValuesSec(CInt(Index))
                 End Select
                 Return Num
@@ -73,7 +73,7 @@ Namespace Protocol.N1
             Get
                 Dim Num As Integer = 0
                 Select Case Index
-                    Case Defined.FailRecFormatIndex.Fmt32R8, Defined.FailRecFormatIndex.Fmt24R8, Defined.FailRecFormatIndex.Fmt16R8, Defined.FailRecFormatIndex.Fmt8
+                    Case Defined.FailRecFormatIndex.Sec48xData15, Defined.FailRecFormatIndex.Sec32xData24, Defined.FailRecFormatIndex.Sec24xData30, Defined.FailRecFormatIndex.Sec16xData50
                         Num = Defined.FailRecFormat.ValuesSec(CInt(Index))
                 End Select
                 Return FailRec91DataItem.Length * Num + 24
@@ -393,7 +393,7 @@ Namespace Protocol.N1
 
             ' The NAK test comes before the length test so that a short negative reply is still
             ' flagged. Checksum values stay as they were.
-            If Value.StartsWith(CharCode.Nak) = True Then
+            If Value.StartsWith(Base.CharCode.Nak) = True Then
 
                 _IsNakRes = True
 

@@ -1,4 +1,4 @@
-Option Strict On
+﻿Option Strict On
 Option Explicit On
 Imports System.Text
 Imports Selronex.Stp.Item
@@ -450,6 +450,60 @@ Public Class AmbTuningParameter
 
 #End Region ' Set Write Parameter
 
+#Region " Set Received "
+
+    ''' <summary>
+    ''' 受信データを項目に設定します。
+    ''' </summary>
+    Public Overrides Function SetReadReceived(ByVal Value As String, Optional ByVal IsSetCommReceived As Boolean = False) As Boolean
+
+        If IsSetCommReceived = True Then Me._CommRecv(0) = Value
+
+        ' 無応答
+        If String.IsNullOrEmpty(Value) = True Then Return False
+
+        ' 0x15(NAK; Negative Acknowledge)
+        If Value.StartsWith(Base.CharCode.Nak) = True Then
+            Me._IsNakRes = True
+            Return False
+        End If
+
+        Dim pos As Integer = Me.WriteCommand.Length
+        If Value.Length < pos + _LEN_READ Then Return False
+        If Value.StartsWith(Me.StartWithReadCheck) = False Then Return False
+
+        Me._CommData(0) = Value.Substring(pos)
+
+        ' Target, gains, adjusts, movable ranges, then the radial and axial full scales.
+        Me._Target.Set(Value.Substring(pos, Int16Item.Length), True)
+        pos += Int16Item.Length
+        For i As Integer = 0 To Me._Gain.Length - 1
+            Me._Gain(i).Set(Value.Substring(pos, Int16Item.Length), True)
+            pos += Int16Item.Length
+        Next
+        For i As Integer = 0 To Me._Adj.Length - 1
+            Me._Adj(i).Set(Value.Substring(pos, Int16Item.Length), True)
+            pos += Int16Item.Length
+        Next
+        For i As Integer = 0 To Me._Mr.Length - 1
+            Me._Mr(i).Set(Value.Substring(pos, Int16Item.Length), True)
+            pos += Int16Item.Length
+        Next
+        Me._FsvRa.Set(Value.Substring(pos, Int16Item.Length), True)
+        pos += Int16Item.Length
+        Me._FsvAx.Set(Value.Substring(pos, Int16Item.Length), True)
+
+        ' Movable ranges scale with the full scale of their axis: Xh, Yh, Xb and Yb radial, Z axial.
+        For i As Integer = 0 To Me._Mr.Length - 1
+            Me._Mr(i).Fsv = If(i = Amb.Axis.Z, Me._FsvAx.Signed, Me._FsvRa.Signed)
+        Next
+
+        Return True
+
+    End Function
+
+#End Region ' Set Received
+
 End Class
 
 #End Region ' Command 30015 AmbTuningParameter
@@ -744,7 +798,7 @@ Public Class AmbScope89
         End If
 
         ' 0x15(NAK; Negative Acknowledge)
-        If Value.StartsWith(CType(CharCode.Nak, String)) = True Then
+        If Value.StartsWith(CType(Base.CharCode.Nak, String)) = True Then
             ' #8666
             Me._IsNakRes = True
             Return False

@@ -1074,7 +1074,7 @@ Namespace Protocol.N6
             If IsSetCommReceived Then _CommRecv(0) = Value
             If String.IsNullOrEmpty(Value) Then Return False
             '-- ＮＡＫコチェック
-            If Value.StartsWith(CharCode.Nak) Then
+            If Value.StartsWith(Base.CharCode.Nak) Then
                 ' The NAK flag is only ever set here, not cleared, and the parsed records keep
                 ' their previous values.
                 _IsNakRes = True

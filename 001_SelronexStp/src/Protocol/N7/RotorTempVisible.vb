@@ -130,7 +130,7 @@ Namespace Protocol.N7
             '
             If (String.IsNullOrEmpty(Value)) Then
                 Return False
-            ElseIf (Value.StartsWith(CharCode.Nak)) Then
+            ElseIf (Value.StartsWith(Base.CharCode.Nak)) Then
                 ' This method never clears the flag.
                 _IsNakRes = True
                 Return False

@@ -265,7 +265,7 @@ Namespace Protocol.N9
             '
             If (String.IsNullOrEmpty(Value)) Then
                 Return False
-            ElseIf (Value.StartsWith(CharCode.Nak)) Then
+            ElseIf (Value.StartsWith(Base.CharCode.Nak)) Then
                 ' This method sets the flag but never clears it.
                 _IsNakRes = True
                 Return False

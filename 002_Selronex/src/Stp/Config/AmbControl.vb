@@ -115,7 +115,7 @@ Namespace Stp.Config
     End Sub
 
     Public Sub SetDefault()
-      _PathMy = Storage.Path.PathAmbControl
+      _PathMy = Config.Path.PathAmbControl
       _PathTestBox = Nothing
       _Visible(CInt(ItemIndex.Cmd)) = False
       _Visible(CInt(ItemIndex.TestCrnt)) = False

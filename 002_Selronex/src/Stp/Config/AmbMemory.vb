@@ -260,7 +260,7 @@ Namespace Stp.Config
     Public Sub SetDefault()
 
       ' Resets the file path as well as the values.
-      _PathMy = Selronex.Stp.Path.PathAmbMemory
+      _PathMy = Config.Path.PathAmbMemory
 
       _Values(ItemIndex.DumpAddr) = _DEF_ADDR
       _Values(ItemIndex.DumpInc) = _DEF_INC

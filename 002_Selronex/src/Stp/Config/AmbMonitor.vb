@@ -601,11 +601,11 @@ Namespace Stp.Config
     ''' </summary>
     Public Sub SetDefault()
 
-      _PathMy = Storage.Path.PathAmbMonitor
+      _PathMy = Config.Path.PathAmbMonitor
 
       With _DrawingConf(CInt(ItemIndex.Pos))
-        .ColorNormal = Defined.ColorDefaultBack
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorNormal = UI.Defined.ColorDefaultBack
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -616,7 +616,7 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Vib))
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -627,7 +627,7 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Crnt))
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -638,7 +638,7 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Spd))
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -649,7 +649,7 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Volt))
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -660,8 +660,8 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Rsrvd0))
-        .ColorNormal = Defined.ColorDefaultBack
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorNormal = UI.Defined.ColorDefaultBack
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN
@@ -672,8 +672,8 @@ Namespace Stp.Config
       End With
 
       With _DrawingConf(CInt(ItemIndex.Rsrvd1))
-        .ColorNormal = Defined.ColorDefaultBack
-        .ColorUpperFailure = Defined.ColorUpperFailure(False)
+        .ColorNormal = UI.Defined.ColorDefaultBack
+        .ColorUpperFailure = UI.Defined.ColorUpperFailure(False)
         .ScaleMinimum = _DEF_MIN
         .ThresholdLowerWarning = _DEF_MIN
         .ThresholdLowerFailure = _DEF_MIN

@@ -684,8 +684,8 @@ Namespace Stp.Config
 
         Public ReadOnly Property ChannelConfig() As AmbHandle.ChannelConfigIndex
             Get
-                ' This is always Fft for this settings class.
-                Return AmbHandle.ChannelConfigIndex.Fft
+                ' This is always the two-channel FFT configuration (Ch2Data06) for this settings class.
+                Return AmbHandle.ChannelConfigIndex.Ch2Data06
             End Get
         End Property
 
@@ -817,7 +817,7 @@ Namespace Stp.Config
 
         Public Sub SetDefault()
 
-            _PathMy = Storage.Path.PathAmbScopeFft
+            _PathMy = Config.Path.PathAmbScopeFft
 
             'Output data save address setting
             _PathTestBox = _DEF_PATH_TEST_BOX

@@ -488,7 +488,7 @@ Namespace Stp.Config
             ' Writes items 4 through 4 + NumPhase - 1, starting at
             ' MeasurementItemIndex.PhaseCurrentU; with three phases that is 4, 5 and 6. Saving
             ' writes one element for all of them, so on load every phase receives the U value.
-            For Ph As Integer = 0 To Defined.NumPhase - 1
+            For Ph As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
                _Item(Idx + Ph).ScaleMaximum = value
             Next Ph
          End Set
@@ -508,7 +508,7 @@ Namespace Stp.Config
          End Get
          Set(ByVal value As Double)
             Dim Idx As Integer = 4
-            For Ph As Integer = 0 To Defined.NumPhase - 1
+            For Ph As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
                _Item(Idx + Ph).ThresholdUpperFailure = value
             Next Ph
          End Set
@@ -528,7 +528,7 @@ Namespace Stp.Config
          End Get
          Set(ByVal value As Double)
             Dim Idx As Integer = 4
-            For Ph As Integer = 0 To Defined.NumPhase - 1
+            For Ph As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
                _Item(Idx + Ph).ThresholdUpperWarning = value
             Next Ph
          End Set
@@ -550,7 +550,7 @@ Namespace Stp.Config
          End Get
          Set(ByVal value As Integer)
             Dim Idx As Integer = 4
-            For Ph As Integer = 0 To Defined.NumPhase - 1
+            For Ph As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
                _Item(Idx + Ph).ScaleSmallDivided = CDbl(value)
             Next Ph
          End Set
@@ -1945,8 +1945,8 @@ Namespace Stp.Config
             ' the attribute are skipped on save and come back as these.
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -1957,8 +1957,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -1969,8 +1969,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -1981,8 +1981,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -1990,7 +1990,7 @@ Namespace Stp.Config
          Md = MeasurementItemIndex.PhaseCurrentU
          ' Md stays at PhaseCurrentU, so every phase takes the U defaults. This matches the phase
          ' setters, which write one value to every phase.
-         For Ph As Integer = 0 To Defined.NumPhase - 1
+         For Ph As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
             ' Md + Ph gives an Integer index, so the phases must be consecutive enum members
             ' starting at PhaseCurrentU.
             With _Item(Md + Ph)
@@ -1998,8 +1998,8 @@ Namespace Stp.Config
                .ScaleMinimum = 0
                .ScaleMaximum = MtrDrvDefault.Maximum(Md)
                .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-               .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-               .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+               .ThresholdLowerFailure = MtrDrvDefault.Disable
+               .ThresholdLowerWarning = MtrDrvDefault.Disable
                .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
                .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
             End With
@@ -2011,8 +2011,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -2023,8 +2023,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -2035,8 +2035,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -2047,8 +2047,8 @@ Namespace Stp.Config
             .ScaleMinimum = 0
             .ScaleMaximum = MtrDrvDefault.Maximum(Md)
             .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-            .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-            .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+            .ThresholdLowerFailure = MtrDrvDefault.Disable
+            .ThresholdLowerWarning = MtrDrvDefault.Disable
             .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
             .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
          End With
@@ -2066,8 +2066,8 @@ Namespace Stp.Config
                ' MtrDrvDefault entries.
                .ScaleMaximum = MtrDrvDefault.Maximum(Md)
                .ScaleSmallDivided = MtrDrvDefault.Division(Md)
-               .ThresholdLowerFailure = TrfDrv.ThresholdDefault
-               .ThresholdLowerWarning = TrfDrv.ThresholdDefault
+               .ThresholdLowerFailure = MtrDrvDefault.Disable
+               .ThresholdLowerWarning = MtrDrvDefault.Disable
                .ThresholdUpperWarning = MtrDrvDefault.Warning(Md)
                .ThresholdUpperFailure = MtrDrvDefault.Failure(Md)
             End With

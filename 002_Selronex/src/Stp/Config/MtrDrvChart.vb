@@ -266,11 +266,11 @@ Namespace Stp.Config
             Get
                 ' The enum value is used directly as the array index, so it must stay within 0 to
                 ' 15.
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -278,11 +278,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_CRNT), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorLinkCrnt() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -290,11 +290,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_VOLT), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorLinkVolt() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -302,11 +302,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_PWR), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorLinkPwr() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -314,11 +314,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_U), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorPhCrntU() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -326,11 +326,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_V), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorPhCrntV() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -338,11 +338,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_W), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorPhCrntW() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -350,11 +350,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_MTR), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorTempMtr() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -362,11 +362,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_CTRL), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorTempCtrl() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -374,11 +374,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_BASE), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorTemp() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -386,11 +386,11 @@ Namespace Stp.Config
         <Category(_CAT_PUMP_ID), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorPumpID() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -398,11 +398,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_11), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorRsrvd11() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -410,11 +410,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_12), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorRsrvd12() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -422,11 +422,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_13), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorRsrvd13() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -434,11 +434,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_14), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorRsrvd14() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -446,11 +446,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_15), PropertyDisplayName(_NAME_COLOR), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property ColorRsrvd15() As Color
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 Return _Settings(Index).DrawingColor
             End Get
             Set(ByVal value As Color)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 _Settings(Index).DrawingColor = value
             End Set
         End Property
@@ -463,11 +463,11 @@ Namespace Stp.Config
         <Category(_CAT_SPD), PropertyDisplayName(_NAME_MAX), DefaultValue(700.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxSpd() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -475,11 +475,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_CRNT), PropertyDisplayName(_NAME_MAX), DefaultValue(25.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxLinkCrnt() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -487,11 +487,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_VOLT), PropertyDisplayName(_NAME_MAX), DefaultValue(70.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxLinkVolt() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -499,11 +499,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_PWR), PropertyDisplayName(_NAME_MAX), DefaultValue(1000.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxLinkPwr() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -511,11 +511,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_U), PropertyDisplayName(_NAME_MAX), DefaultValue(25.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxPhCrntU() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -523,11 +523,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_V), PropertyDisplayName(_NAME_MAX), DefaultValue(25.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxPhCrntV() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -535,11 +535,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_W), PropertyDisplayName(_NAME_MAX), DefaultValue(25.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxPhCrntW() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -547,11 +547,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_MTR), PropertyDisplayName(_NAME_MAX), DefaultValue(150.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxTempMtr() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -559,11 +559,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_CTRL), PropertyDisplayName(_NAME_MAX), DefaultValue(150.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxTempCtrl() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -571,11 +571,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_BASE), PropertyDisplayName(_NAME_MAX), DefaultValue(150.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxTemp() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -583,11 +583,11 @@ Namespace Stp.Config
         <Category(_CAT_PUMP_ID), PropertyDisplayName(_NAME_MAX), DefaultValue(1023.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxPumpID() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -595,11 +595,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_11), PropertyDisplayName(_NAME_MAX), DefaultValue(100.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxRsrvd11() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -607,11 +607,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_12), PropertyDisplayName(_NAME_MAX), DefaultValue(100.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxRsrvd12() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -619,11 +619,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_13), PropertyDisplayName(_NAME_MAX), DefaultValue(100.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxRsrvd13() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -631,11 +631,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_14), PropertyDisplayName(_NAME_MAX), DefaultValue(100.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxRsrvd14() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -643,11 +643,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_15), PropertyDisplayName(_NAME_MAX), DefaultValue(100.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MaxRsrvd15() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 Return _Settings(Index).MaximumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 _Settings(Index).MaximumScale = value
             End Set
         End Property
@@ -659,11 +659,11 @@ Namespace Stp.Config
         <Category(_CAT_SPD), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinSpd() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Spd
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.DriverSpeed
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -671,11 +671,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_CRNT), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinLinkCrnt() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCrnt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkCurrent
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -683,11 +683,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_VOLT), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinLinkVolt() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVolt
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkVoltage
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -695,11 +695,11 @@ Namespace Stp.Config
         <Category(_CAT_LINK_PWR), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinLinkPwr() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPwr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.LinkPower
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -707,11 +707,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_U), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinPhCrntU() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntU
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentU
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -719,11 +719,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_V), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinPhCrntV() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntV
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentV
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -731,11 +731,11 @@ Namespace Stp.Config
         <Category(_CAT_PH_CRNT_W), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinPhCrntW() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhCrntW
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PhaseCurrentW
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -743,11 +743,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_MTR), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinTempMtr() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempMtr
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.MotorTemp
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -755,11 +755,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_CTRL), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinTempCtrl() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.TempCtrl
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.CtrlTemp
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -767,11 +767,11 @@ Namespace Stp.Config
         <Category(_CAT_TEMP_BASE), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinTemp() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Temp
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.BaseTemp
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -779,11 +779,11 @@ Namespace Stp.Config
         <Category(_CAT_PUMP_ID), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinPumpID() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpID
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.PumpIdResistor
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -791,11 +791,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_11), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinRsrvd11() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd11
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved11
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -803,11 +803,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_12), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinRsrvd12() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd12
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved12
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -815,11 +815,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_13), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinRsrvd13() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd13
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved13
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -827,11 +827,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_14), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinRsrvd14() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd14
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved14
                 _Settings(Index).MinimumScale = value
             End Set
         End Property
@@ -839,11 +839,11 @@ Namespace Stp.Config
         <Category(_CAT_RSRVD_15), PropertyDisplayName(_NAME_MIN), DefaultValue(0.0), EditorBrowsable(EditorBrowsableState.Never)>
         Public Property MinRsrvd15() As Double
             Get
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 Return _Settings(Index).MinimumScale
             End Get
             Set(ByVal value As Double)
-                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Rsrvd15
+                Dim Index As MeasurementItemIndex = MeasurementItemIndex.Reserved15
                 _Settings(Index).MinimumScale = value
             End Set
         End Property

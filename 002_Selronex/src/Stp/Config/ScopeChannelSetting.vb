@@ -256,7 +256,7 @@ Namespace Stp.Config
             End Get
         End Property
         <Xml.Serialization.XmlIgnore()> _
-        Public ReadOnly Property DivUnitStrings(Optional ByVal WithDiv As Boolean = False) As String
+        Default Public ReadOnly Property DivUnitStrings(ByVal WithDiv As Boolean) As String
             Get
                 Return GetDivUnitStrings(WithDiv)
             End Get
@@ -359,15 +359,15 @@ Namespace Stp.Config
         Private Function AdjustMagIndex(ByVal Index As Integer) As Integer
             Dim Result As Integer = 0
             Select Case _ScopeTypeIndex
-                Case Defined.ScopeTypeIndex.RadialPos, Defined.ScopeTypeIndex.AxialPos
+                Case Defined.ScopeTypeIndex.PositionRadial, Defined.ScopeTypeIndex.PositionAxial
                     Result = Defined.Method.AdjustMinMax(Index, 0, Defined.ScopeType.MagnitudePosition.Length - 1, False)
-                Case Defined.ScopeTypeIndex.Curr
+                Case Defined.ScopeTypeIndex.Current
                     Result = Defined.Method.AdjustMinMax(Index, 0, Defined.ScopeType.MagnitudeCurrent.Length - 1, False)
-                Case Defined.ScopeTypeIndex.Phas
+                Case Defined.ScopeTypeIndex.Angle
                     Result = Defined.Method.AdjustMinMax(Index, 0, Defined.ScopeType.MagnitudeAngle.Length - 1, False)
-                Case Defined.ScopeTypeIndex.Rot
+                Case Defined.ScopeTypeIndex.Speed
                     Result = Defined.Method.AdjustMinMax(Index, 0, Defined.ScopeType.MagnitudeSpeed.Length - 1, False)
-                Case Defined.ScopeTypeIndex.Volt
+                Case Defined.ScopeTypeIndex.Voltage
                     Result = Defined.Method.AdjustMinMax(Index, 0, Defined.ScopeType.MagnitudeVolage.Length - 1, False)
             End Select
             Return Result
@@ -376,15 +376,15 @@ Namespace Stp.Config
         Private Function GetDivUnitValue() As Double
             Dim Result As Double = 1.0
             Select Case _ScopeTypeIndex
-                Case Defined.ScopeTypeIndex.RadialPos, Defined.ScopeTypeIndex.AxialPos
+                Case Defined.ScopeTypeIndex.PositionRadial, Defined.ScopeTypeIndex.PositionAxial
                     Result = Defined.ScopeType.MagnitudePosition(_MagIndex)
-                Case Defined.ScopeTypeIndex.Curr
+                Case Defined.ScopeTypeIndex.Current
                     Result = Defined.ScopeType.MagnitudeCurrent(_MagIndex)
-                Case Defined.ScopeTypeIndex.Phas
+                Case Defined.ScopeTypeIndex.Angle
                     Result = Defined.ScopeType.MagnitudeAngle(_MagIndex)
-                Case Defined.ScopeTypeIndex.Rot
+                Case Defined.ScopeTypeIndex.Speed
                     Result = Defined.ScopeType.MagnitudeSpeed(_MagIndex)
-                Case Defined.ScopeTypeIndex.Volt
+                Case Defined.ScopeTypeIndex.Voltage
                     Result = Defined.ScopeType.MagnitudeVolage(_MagIndex)
             End Select
             Return Result
@@ -401,15 +401,15 @@ Namespace Stp.Config
             End If
 
             Select Case _ScopeTypeIndex
-                Case Defined.ScopeTypeIndex.RadialPos, Defined.ScopeTypeIndex.AxialPos
+                Case Defined.ScopeTypeIndex.PositionRadial, Defined.ScopeTypeIndex.PositionAxial
                     Result = Defined.ScopeType.MagnitudePosition(_MagIndex).ToString("F0")
-                Case Defined.ScopeTypeIndex.Curr
+                Case Defined.ScopeTypeIndex.Current
                     Result = Defined.ScopeType.MagnitudeCurrent(_MagIndex).ToString("F1")
-                Case Defined.ScopeTypeIndex.Phas
+                Case Defined.ScopeTypeIndex.Angle
                     Result = Defined.ScopeType.MagnitudeAngle(_MagIndex).ToString("F0")
-                Case Defined.ScopeTypeIndex.Rot
+                Case Defined.ScopeTypeIndex.Speed
                     Result = Defined.ScopeType.MagnitudeSpeed(_MagIndex).ToString("F0")
-                Case Defined.ScopeTypeIndex.Volt
+                Case Defined.ScopeTypeIndex.Voltage
                     Result = Defined.ScopeType.MagnitudeVolage(_MagIndex).ToString("F0")
             End Select
             Return String.Format("{0}{1}", Result, UnitString)
@@ -420,52 +420,48 @@ Namespace Stp.Config
             _ChIndex = Index
 
             Select Case Index
-                Case Protocol.AmbHandle.ChannelAddressIndex.Invalid
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Invalid
+                Case Protocol.AmbHandle.ChannelAddressIndex.None
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.None
                     _Fsv = _FsvDef(0)
                     _Visible = False
-                Case Protocol.AmbHandle.ChannelAddressIndex.RadBAsum, Protocol.AmbHandle.ChannelAddressIndex.RadBA, _
-                     Protocol.AmbHandle.ChannelAddressIndex.RadBBsum, Protocol.AmbHandle.ChannelAddressIndex.RadBB
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.RadialPos
+                Case Protocol.AmbHandle.ChannelAddressIndex.PositionXh, Protocol.AmbHandle.ChannelAddressIndex.PositionYh, _
+                     Protocol.AmbHandle.ChannelAddressIndex.PositionXb, Protocol.AmbHandle.ChannelAddressIndex.PositionYb
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.PositionRadial
                     _Fsv = _FsvDef(1)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.AxBZsum
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.AxialPos
+                Case Protocol.AmbHandle.ChannelAddressIndex.PositionZ
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.PositionAxial
                     _Fsv = _FsvDef(2)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.CurrBA_A, Protocol.AmbHandle.ChannelAddressIndex.CurrBA_B, Protocol.AmbHandle.ChannelAddressIndex.CurrBA_C, _
-                     Protocol.AmbHandle.ChannelAddressIndex.CurrBB_A, Protocol.AmbHandle.ChannelAddressIndex.CurrBB_B, Protocol.AmbHandle.ChannelAddressIndex.CurrBB_C, _
-                     Protocol.AmbHandle.ChannelAddressIndex.CurrBZ_A, Protocol.AmbHandle.ChannelAddressIndex.CurrBZ_B, Protocol.AmbHandle.ChannelAddressIndex.CurrBZ_C, _
-                     Protocol.AmbHandle.ChannelAddressIndex.CurrSx_A
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Curr
+                Case Protocol.AmbHandle.ChannelAddressIndex.CurrntXhP, Protocol.AmbHandle.ChannelAddressIndex.CurrntXhM, Protocol.AmbHandle.ChannelAddressIndex.CurrntYhP, _
+                     Protocol.AmbHandle.ChannelAddressIndex.CurrntYhM, Protocol.AmbHandle.ChannelAddressIndex.CurrntXbP, Protocol.AmbHandle.ChannelAddressIndex.CurrntXbM, _
+                     Protocol.AmbHandle.ChannelAddressIndex.CurrntYbP, Protocol.AmbHandle.ChannelAddressIndex.CurrntYbM, Protocol.AmbHandle.ChannelAddressIndex.CurrntZP, _
+                     Protocol.AmbHandle.ChannelAddressIndex.CurrntZM
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Current
                     _Fsv = _FsvDef(3)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.PhasAngle
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Phas
+                Case Protocol.AmbHandle.ChannelAddressIndex.Angle
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Angle
                     _Fsv = _FsvDef(4)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.SpeedRPM
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Rot
+                Case Protocol.AmbHandle.ChannelAddressIndex.Speed
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Speed
                     _Fsv = _FsvDef(5)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.VoltMotManA
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Volt
+                Case Protocol.AmbHandle.ChannelAddressIndex.Voltage
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Voltage
                     _Fsv = _FsvDef(6)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.ActuTgtRBA, Protocol.AmbHandle.ChannelAddressIndex.ActuTgtRBB, Protocol.AmbHandle.ChannelAddressIndex.ActuTgtRMV
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.RadialPos
+                Case Protocol.AmbHandle.ChannelAddressIndex.ChAUniversalPosition, Protocol.AmbHandle.ChannelAddressIndex.ChBUniversalPosition
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.PositionRadial
                     _Fsv = _FsvDef(1)
                     _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.ActuTgtAZ, Protocol.AmbHandle.ChannelAddressIndex.ActuTgtAR
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.RadialPos
-                    _Fsv = _FsvDef(1)
-                    _Visible = True
-                Case Protocol.AmbHandle.ChannelAddressIndex.PhasICurrTgtACC, Protocol.AmbHandle.ChannelAddressIndex.PhasICurrTgtACR
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Curr
+                Case Protocol.AmbHandle.ChannelAddressIndex.ChAUniversalCurrent, Protocol.AmbHandle.ChannelAddressIndex.ChBUniversalCurrent
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Current
                     _Fsv = _FsvDef(3)
                     _Visible = True
                 Case Else
-                    _ScopeTypeIndex = Defined.ScopeTypeIndex.Invalid
+                    _ScopeTypeIndex = Defined.ScopeTypeIndex.None
                     _Fsv = _FsvDef(0)
                     _Visible = False
             End Select

@@ -21,9 +21,9 @@ Namespace Stp.Config
         Private Const _DEF_MULTI As Integer = 1
         Private Const _DEF_TRG_PERCENT As Integer = 0
         Private Const _DEF_TRG_SRC As AmbHandle.TriggerSourceIndex = AmbHandle.TriggerSourceIndex.Start
-        Private Const _DEF_TRG_POL As AmbHandle.TriggerPolarityIndex = AmbHandle.TriggerPolarityIndex.Rising
-        Private Const _DEF_CH_CONF As AmbHandle.ChannelConfigIndex = AmbHandle.ChannelConfigIndex.OnePv
-        Private Const _DEF_PKT_QTY As AmbHandle.PacketQtyIndex = AmbHandle.PacketQtyIndex.x1024
+        Private Const _DEF_TRG_POL As AmbHandle.TriggerPolarityIndex = AmbHandle.TriggerPolarityIndex.Plus
+        Private Const _DEF_CH_CONF As AmbHandle.ChannelConfigIndex = AmbHandle.ChannelConfigIndex.Ch1Data12
+        Private Const _DEF_PKT_QTY As AmbHandle.PacketQtyIndex = AmbHandle.PacketQtyIndex.P096
         Private Const _DEF_AVG_NUM As Integer = 1
         Private Const _DEF_MAX_DIV_FRQ As Integer = 10
 

@@ -100,7 +100,7 @@ Namespace Stp.Eeprom
 			'254 words.
 			For i As Integer = 0 To (254 - 1)
 				'要素チェック.
-				If String.IsNullOrEmpty(s(i)) OrElse s(i).Length <> Item.Int16Item.Length Then Return "No Data"
+				If String.IsNullOrEmpty(s(i)) OrElse s(i).Length <> Stp.Item.Int16Item.Length Then Return "No Data"
 				'Hex-String to Number.
 				If Int32.TryParse(s(i).Substring(0, 2), Globalization.NumberStyles.HexNumber, Nothing, _Low) = False Then Return "No Data"
 				' Substring(2, 2) needs each entry to have at least four characters.
@@ -225,7 +225,7 @@ Namespace Stp.Eeprom
 		''' <summary>
 		''' Convesion type. 
 		''' </summary>
-		Public Property ConvType(Optional ByVal IsSetAuto As Boolean = True) As Conv.TypeIndex
+		Default Public Property ConvType(ByVal IsSetAuto As Boolean) As Conv.TypeIndex
 			Get
 				Return _Conv
 			End Get
@@ -294,7 +294,7 @@ Namespace Stp.Eeprom
 			For i = 0 To _Addr.Length - 1
 				_Addr(i) = &H0
 			Next
-			_Name = Defined.Text.Undefined(False)
+			_Name = Stp.Defined.Text.Undefined(False)
 			_Unit = String.Empty
 			' These defaults match the signed 16-bit range that ConvType sets when IsSigned is
 			' True.

@@ -103,31 +103,31 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "Dummy_Word" : Info(True) = TypeIndex.Word0_65535
-				Case 1 : Info.Name = "Pump_ID" : Info(True) = TypeIndex.Word0_65535
+				Case 0 : Info.Name = "Dummy_Word" : Info(True) = TypeIndex.UInt16
+				Case 1 : Info.Name = "Pump_ID" : Info(True) = TypeIndex.UInt16
 				Case 2 : Info.Name = "*Over_Speed_Resistor" : Info.Unit = "(bit)"
 				Case 3, 4, 5, 6, 7, 8, 9, 10, 11, 12
 					' Pump_Model spans ten words, which is 20 ASCII characters. Each name shows
 					' the two character positions that word holds: Index 3 is "Pump_Model
 					' [00..01]" and Index 12 is "Pump_Model [18..19]".
-					Info.Name = String.Format("Pump_Model [{0}..{1}]", ((Index - 3) * 2 + 0).ToString("00"), ((Index - 3) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.StrAscii
+					Info.Name = String.Format("Pump_Model [{0}..{1}]", ((Index - 3) * 2 + 0).ToString("00"), ((Index - 3) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.Ascii
 				Case 13, 14, 15, 16, 17
 					' Five words, ten characters: Index 13 is "[00..01]" and Index 17 is
 					' "[08..09]".
-					Info.Name = String.Format("Pump_Serial_Number [{0}..{1}]", ((Index - 13) * 2 + 0).ToString("00"), ((Index - 13) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.StrAscii
+					Info.Name = String.Format("Pump_Serial_Number [{0}..{1}]", ((Index - 13) * 2 + 0).ToString("00"), ((Index - 13) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.Ascii
 				Case 18, 19, 20, 21, 22
 					' Same five-word layout as the pump serial number, counted from Index 18, so
 					' Index 22 is "[08..09]".
-					Info.Name = String.Format("Ctrl_Serial_Number [{0}..{1}]", ((Index - 18) * 2 + 0).ToString("00"), ((Index - 18) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.StrAscii
-				Case 23 : Info.Name = "Rating_Maxi_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
-				Case 24 : Info.Name = "Rating_Mini_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
-				Case 25 : Info.Name = "Speed_Set_Point" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
+					Info.Name = String.Format("Ctrl_Serial_Number [{0}..{1}]", ((Index - 18) * 2 + 0).ToString("00"), ((Index - 18) * 2 + 1).ToString("00")) : Info(True) = TypeIndex.Ascii
+				Case 23 : Info.Name = "Rating_Maxi_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
+				Case 24 : Info.Name = "Rating_Mini_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
+				Case 25 : Info.Name = "Speed_Set_Point" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
 				Case 26 : Info.Name = "*Speed_Normal_Ratio_Upper" : Info.Unit = "(%)"
 				Case 27 : Info.Name = "*Speed_Normal_Ratio_Lower" : Info.Unit = "(%)"
 				Case 28 : Info.Name = "*Motor_Current_Acc" : Info.Unit = "(A)"
 				Case 29 : Info.Name = "*Motor_Current_Nor" : Info.Unit = "(A)"
 				Case 30 : Info.Name = "*Motor_Current_Brk" : Info.Unit = "(A)"
-				Case 31 : Info.Name = "LED_Speed_1" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Word0_65535
+				Case 31 : Info.Name = "LED_Speed_1" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
 				Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -148,22 +148,22 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "LED_Speed_2" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
-				Case 1 : Info.Name = "LED_Speed_3" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
-				Case 2 : Info.Name = "Low_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
+				Case 0 : Info.Name = "LED_Speed_2" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
+				Case 1 : Info.Name = "LED_Speed_3" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
+				Case 2 : Info.Name = "Low_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
 				Case 3 : Info.Name = "*Speed_Adjust_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 4 : Info.Name = "*Speed_Adjust_Value" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.None
 				Case 5 : Info.Name = "*Compatibility_Pump_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 6 : Info.Name = "Operation_Input_Port_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.InputDigitalPort2
+				Case 6 : Info.Name = "Operation_Input_Port_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.OpPort
 				Case 7 : Info.Name = "*IO_Remote_Func_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 8 : Info.Name = "(Inhibit_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
-				Case 9 : Info.Name = "Serial_Com_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
+				Case 8 : Info.Name = "(Inhibit_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
+				Case 9 : Info.Name = "Serial_Com_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
 				Case 10 : Info.Name = "COM1_Baud_Rate_Select" : Info.Unit = "(bps)" : Info(True) = TypeIndex.BaudRate
-				Case 11 : Info.Name = "COM1_Bit_Length" : Info.Unit = "(bit)" : Info(True) = TypeIndex.Word0_65535
-				Case 12 : Info.Name = "COM1_Stop_Bit" : Info.Unit = "(bit)" : Info(True) = TypeIndex.Word0_65535
+				Case 11 : Info.Name = "COM1_Bit_Length" : Info.Unit = "(bit)" : Info(True) = TypeIndex.UInt16
+				Case 12 : Info.Name = "COM1_Stop_Bit" : Info.Unit = "(bit)" : Info(True) = TypeIndex.UInt16
 				Case 13 : Info.Name = "COM1_Parity" : Info.Unit = String.Empty : Info(True) = TypeIndex.Parity
 				Case 14 : Info.Name = "COM1_Driver_Type" : Info.Unit = String.Empty : Info(True) = TypeIndex.DriverType
-				Case 15 : Info.Name = "COM1_RS485ID" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 15 : Info.Name = "COM1_RS485ID" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 				Case 16 : Info.Name = "*COM2_Baud_Rate_Select" : Info.Unit = "(bps)" : Info(True) = TypeIndex.None
 				Case 17 : Info.Name = "*COM2_Bit_Length" : Info.Unit = "(bit)" : Info(True) = TypeIndex.None
 				Case 18 : Info.Name = "*COM2_Stop_Bit" : Info.Unit = "(bit)" : Info(True) = TypeIndex.None
@@ -172,14 +172,14 @@ Public Class Item
 				Case 21 : Info.Name = "*COM2_RS485ID" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 22 : Info.Name = "*COM3_Baud_Rate_Select" : Info.Unit = "(bps)" : Info(True) = TypeIndex.None
 				Case 23 : Info.Name = "*COM4_Baud_Rate_Select" : Info.Unit = "(bps)" : Info(True) = TypeIndex.None
-				Case 24 : Info.Name = "Profibus_Address" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 24 : Info.Name = "Profibus_Address" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 				Case 25 : Info.Name = "*Comm_Tx_Delay" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 26 : Info.Name = "Reply_Fail_Num" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 26 : Info.Name = "Reply_Fail_Num" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 				Case 27 : Info.Name = "*Motor_Overload_Current" : Info.Unit = "(A)" : Info(True) = TypeIndex.None
 				Case 28 : Info.Name = "Second_Damage_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.BoundCheck26
-				Case 29 : Info.Name = "(Vent_Valve_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
-				Case 30 : Info.Name = "(Vent_Valve_Speed_Ratio)" : Info.Unit = "(%)" : Info(True) = TypeIndex.Word0_65535
-				Case 31 : Info.Name = "(Vent_Valve_Period)" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
+				Case 29 : Info.Name = "(Vent_Valve_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
+				Case 30 : Info.Name = "(Vent_Valve_Speed_Ratio)" : Info.Unit = "(%)" : Info(True) = TypeIndex.UInt16
+				Case 31 : Info.Name = "(Vent_Valve_Period)" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -201,7 +201,7 @@ Public Class Item
 
 			Select Case Index
 				Case 0 : Info.Name = "*Cooling_Fan_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 1 : Info.Name = "(TMS_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
+				Case 1 : Info.Name = "(TMS_Option)" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
 				Case 2 : Info.Name = "*TMS_Function_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 3 : Info.Name = "(Rating_Maxi_TMS)" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.Byte30_120
 				Case 4 : Info.Name = "(Rating_Mini_TMS)" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.Byte30_120
@@ -256,15 +256,15 @@ Public Class Item
 				Case 4 : Info.Name = "*Over_Temp_Ctrl_3_Set" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.None
 				Case 5 : Info.Name = "*Over_Temp_Ctrl_3_Reset" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.None
 				Case 6 : Info.Name = "*Power_Fail_Detect_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.None
-				Case 7 : Info.Name = "Pump_Acc_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 8 : Info.Name = "Pump_Brk_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 9 : Info.Name = "AMB_Radial_OC_Threshold" : Info.Unit = "(A)" : Info(True) = TypeIndex.Single
-				Case 10 : Info.Name = "AMB_Axial_OC_Threshold" : Info.Unit = "(A)" : Info(True) = TypeIndex.Single
-				Case 11 : Info.Name = "AMB_Radial_OC_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 12 : Info.Name = "AMB_Axial_OC_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
+				Case 7 : Info.Name = "Pump_Acc_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 8 : Info.Name = "Pump_Brk_Timeout" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 9 : Info.Name = "AMB_Radial_OC_Threshold" : Info.Unit = "(A)" : Info(True) = TypeIndex.UInt16
+				Case 10 : Info.Name = "AMB_Axial_OC_Threshold" : Info.Unit = "(A)" : Info(True) = TypeIndex.UInt16
+				Case 11 : Info.Name = "AMB_Radial_OC_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 12 : Info.Name = "AMB_Axial_OC_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 13 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 14 : Info.Name = "2nd_Speed_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
-				Case 15 : Info.Name = "2nd_Speed_Set_Point" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
+				Case 14 : Info.Name = "2nd_Speed_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
+				Case 15 : Info.Name = "2nd_Speed_Set_Point" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
 				Case 16 : Info.Name = "*Prohibited_Speed_Upper_0" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.None
 				Case 17 : Info.Name = "*Prohibited_Speed_Lower_0" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.None
 				Case 18 : Info.Name = "*Prohibited_Speed_Upper_1" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.None
@@ -300,22 +300,22 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "Warning_Function_0" : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
-				Case 1 : Info.Name = "Warning_Function_1" : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
+				Case 0 : Info.Name = "Warning_Function_0" : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
+				Case 1 : Info.Name = "Warning_Function_1" : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
 				' Index Mod 2 numbers each pair from 0, so Index 2 gives "_0" and Index 3 gives
 				' "_1". The next line uses the same rule, giving "_0" and "_1" for Index 4 and 5.
 				Case 2, 3 : Info.Name = String.Format("*Warning_Latch_Option_{0}", Index Mod 2) : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 4, 5 : Info.Name = String.Format("Warning_Failure_Option_{0}", Index Mod 2) : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
-				Case 6 : Info.Name = "Warning_First_Damage_Limit" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 7 : Info.Name = "Warning_Second_Damage_Limit" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
+				Case 4, 5 : Info.Name = String.Format("Warning_Failure_Option_{0}", Index Mod 2) : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
+				Case 6 : Info.Name = "Warning_First_Damage_Limit" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 7 : Info.Name = "Warning_Second_Damage_Limit" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
 				' The run time spans two words with the high word first: Index 8 is "(high)" and
 				' Index 9 is "(low)". IIf returns Object, and String.Format turns it back into its
 				' text.
-				Case 8, 9 : Info.Name = String.Format("Warning_Pump_Run_Time ({0})", IIf(Index Mod 2 = 0, "high", "low")) : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 10 : Info.Name = "Warning_Normal_Current_Rate" : Info.Unit = "(%)" : Info(True) = TypeIndex.Single
-				Case 11 : Info.Name = "Warning_Normal_Current_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 12 : Info.Name = "Warning_Normal_Speed_Rate" : Info.Unit = "(%)" : Info(True) = TypeIndex.Single
-				Case 13 : Info.Name = "Warning_Normal_Speed_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
+				Case 8, 9 : Info.Name = String.Format("Warning_Pump_Run_Time ({0})", IIf(Index Mod 2 = 0, "high", "low")) : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 10 : Info.Name = "Warning_Normal_Current_Rate" : Info.Unit = "(%)" : Info(True) = TypeIndex.UInt16
+				Case 11 : Info.Name = "Warning_Normal_Current_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 12 : Info.Name = "Warning_Normal_Speed_Rate" : Info.Unit = "(%)" : Info(True) = TypeIndex.UInt16
+				Case 13 : Info.Name = "Warning_Normal_Speed_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 14 : Info.Name = "*Warning_OT_Ctrl_1_Threshold" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.None
 				Case 15 : Info.Name = "*Warning_OT_Ctrl_1_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.None
 				Case 16 : Info.Name = "*Warning_OT_Ctrl_2_Threshold" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.None
@@ -332,8 +332,8 @@ Public Class Item
 				Case 27 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 28 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 29 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 30 : Info.Name = "Damage_Limit_Power_Fail_Sub" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 31 : Info.Name = "Damage_Limit_Air" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
+				Case 30 : Info.Name = "Damage_Limit_Power_Fail_Sub" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 31 : Info.Name = "Damage_Limit_Air" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
 				Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -407,35 +407,35 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "Dist_Threshold_Xh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 1 : Info.Name = "Dist_Threshold_Yh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 2 : Info.Name = "Dist_Threshold_Xb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 3 : Info.Name = "Dist_Threshold_Yb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 4 : Info.Name = "Dist_Threshold_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 5 : Info.Name = "Dist_Mask_Time_Xh" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 6 : Info.Name = "Dist_Mask_Time_Yh" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 7 : Info.Name = "Dist_Mask_Time_Xb" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 8 : Info.Name = "Dist_Mask_Time_Yb" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 9 : Info.Name = "Dist_Mask_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 10 : Info.Name = "Dist_Win_Time_Xh" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 11 : Info.Name = "Dist_Win_Time_Yh" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 12 : Info.Name = "Dist_Win_Time_Xb" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 13 : Info.Name = "Dist_Win_Time_Yb" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 14 : Info.Name = "Dist_Win_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 15 : Info.Name = "Dist_Step_Num_Xh" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 16 : Info.Name = "Dist_Step_Num_Yh" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 17 : Info.Name = "Dist_Step_Num_Xb" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 18 : Info.Name = "Dist_Step_Num_Yb" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 19 : Info.Name = "Dist_Step_Num_Z" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
+				Case 0 : Info.Name = "Dist_Threshold_Xh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 1 : Info.Name = "Dist_Threshold_Yh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 2 : Info.Name = "Dist_Threshold_Xb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 3 : Info.Name = "Dist_Threshold_Yb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 4 : Info.Name = "Dist_Threshold_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 5 : Info.Name = "Dist_Mask_Time_Xh" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 6 : Info.Name = "Dist_Mask_Time_Yh" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 7 : Info.Name = "Dist_Mask_Time_Xb" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 8 : Info.Name = "Dist_Mask_Time_Yb" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 9 : Info.Name = "Dist_Mask_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 10 : Info.Name = "Dist_Win_Time_Xh" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 11 : Info.Name = "Dist_Win_Time_Yh" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 12 : Info.Name = "Dist_Win_Time_Xb" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 13 : Info.Name = "Dist_Win_Time_Yb" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 14 : Info.Name = "Dist_Win_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 15 : Info.Name = "Dist_Step_Num_Xh" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 16 : Info.Name = "Dist_Step_Num_Yh" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 17 : Info.Name = "Dist_Step_Num_Xb" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 18 : Info.Name = "Dist_Step_Num_Yb" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 19 : Info.Name = "Dist_Step_Num_Z" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
 				Case 20 : Info.Name = "Resonance_Dist_Avoid_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.BoundCheck26
-				Case 21 : Info.Name = "Resonance_Dist_Avoid_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
-				Case 22 : Info.Name = "Resonance_Dist_Avoid_Ratio" : Info.Unit = "(%)" : Info(True) = TypeIndex.Word0_65535
-				Case 23 : Info.Name = "Imbalance_Threshold_H" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 24 : Info.Name = "Imbalance_Threshold_B" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 25 : Info.Name = "Imbalance_Threshold_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 26 : Info.Name = "Imbalance_Continuous_Time_H" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 27 : Info.Name = "Imbalance_Continuous_Time_B" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 28 : Info.Name = "Imbalance_Continuous_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
+				Case 21 : Info.Name = "Resonance_Dist_Avoid_Speed" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
+				Case 22 : Info.Name = "Resonance_Dist_Avoid_Ratio" : Info.Unit = "(%)" : Info(True) = TypeIndex.UInt16
+				Case 23 : Info.Name = "Imbalance_Threshold_H" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 24 : Info.Name = "Imbalance_Threshold_B" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 25 : Info.Name = "Imbalance_Threshold_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 26 : Info.Name = "Imbalance_Continuous_Time_H" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 27 : Info.Name = "Imbalance_Continuous_Time_B" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 28 : Info.Name = "Imbalance_Continuous_Time_Z" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 29 : Info.Name = "*Wobble_Threshold_Xh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.None
 				Case 30 : Info.Name = "*Wobble_Threshold_Yh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.None
 				Case 31 : Info.Name = "*Wobble_Threshold_Xb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.None
@@ -468,12 +468,12 @@ Public Class Item
 				Case 6 : Info.Name = "*Wobble_Step_Num_Z" : Info.Unit = "(times)" : Info(True) = TypeIndex.None
 				Case 7 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 8 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 9 : Info.Name = "Fail_Rec_Func_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
-				Case 10 : Info.Name = "Fail_Rec_Stop_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
+				Case 9 : Info.Name = "Fail_Rec_Func_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
+				Case 10 : Info.Name = "Fail_Rec_Stop_Time" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 11 : Info.Name = "*Proc_Rec_Func_Select" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 12 : Info.Name = "*Proc_Rec_Interval" : Info.Unit = "(s)" : Info(True) = TypeIndex.None
 				Case 13 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 14 : Info.Name = "Tuning_Completed" : Info.Unit = String.Empty : Info(True) = TypeIndex.TuningFlag
+				Case 14 : Info.Name = "Tuning_Completed" : Info.Unit = String.Empty : Info(True) = TypeIndex.FlagTuning
 				Case 15 : Info.Name = "Gain_Xh" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteP100_P400_DEF0
 				Case 16 : Info.Name = "Gain_Yh" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteP100_P400_DEF0
 				Case 17 : Info.Name = "Gain_Xb" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteP100_P400_DEF0
@@ -484,15 +484,15 @@ Public Class Item
 				Case 22 : Info.Name = "Adjust_Xb" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteM50_P50_DEF100
 				Case 23 : Info.Name = "Adjust_Yb" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteM50_P50_DEF100
 				Case 24 : Info.Name = "Adjust_Z" : Info.Unit = "(%)" : Info(True) = TypeIndex.ByteM50_P50_DEF100
-				Case 25 : Info.Name = "Movable_Range_Xh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 26 : Info.Name = "Movable_Range_Yh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 27 : Info.Name = "Movable_Range_Xb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 28 : Info.Name = "Movable_Range_Yb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
-				Case 29 : Info.Name = "Movable_Range_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.Word0_65535
+				Case 25 : Info.Name = "Movable_Range_Xh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 26 : Info.Name = "Movable_Range_Yh" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 27 : Info.Name = "Movable_Range_Xb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 28 : Info.Name = "Movable_Range_Yb" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
+				Case 29 : Info.Name = "Movable_Range_Z" : Info.Unit = "(μm)" : Info(True) = TypeIndex.UInt16
 				' Checksum_0 takes the last two words of the block, offsets &H01FC (high) and
 				' &H01FE (low), just below &H0200 where the shared-map blocks begin.
-				Case 30 : Info.Name = "Checksum_0 (high)" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 31 : Info.Name = "Checksum_0 (low)" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 30 : Info.Name = "Checksum_0 (high)" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 31 : Info.Name = "Checksum_0 (low)" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -661,28 +661,28 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "Ack_Marker" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 1 : Info.Name = "Receive_Interval_Marker" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 2 : Info.Name = "Rx2TxWait_msec" : Info.Unit = "(ms)" : Info(True) = TypeIndex.Word0_65535
-				Case 3 : Info.Name = "RS485_Ack_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.Word0_65535
-				Case 4 : Info.Name = "RS485_Terminator_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
-				Case 5 : Info.Name = "Serial_Com_Timeout_Max" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
+				Case 0 : Info.Name = "Ack_Marker" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 1 : Info.Name = "Receive_Interval_Marker" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 2 : Info.Name = "Rx2TxWait_msec" : Info.Unit = "(ms)" : Info(True) = TypeIndex.UInt16
+				Case 3 : Info.Name = "RS485_Ack_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.UInt16
+				Case 4 : Info.Name = "RS485_Terminator_Option" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
+				Case 5 : Info.Name = "Serial_Com_Timeout_Max" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 6 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 7 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 8 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 9 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 10, 11, 12, 13 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 14 : Info.Name = "CMD_TRx_Retry_Num" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 15 : Info.Name = "Ack_Nak_Retry_Num" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 16 : Info.Name = "IO_Access_On_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.Word0_65535
-				Case 17 : Info.Name = "IO_Access_Off_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.Word0_65535
-				Case 18 : Info.Name = "Tuning_Start_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 19 : Info.Name = "Tuning_Complete_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
-				Case 20 : Info.Name = "AMB_Man_Cent_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.Single
+				Case 14 : Info.Name = "CMD_TRx_Retry_Num" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 15 : Info.Name = "Ack_Nak_Retry_Num" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 16 : Info.Name = "IO_Access_On_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.UInt16
+				Case 17 : Info.Name = "IO_Access_Off_Delay" : Info.Unit = "(ms)" : Info(True) = TypeIndex.UInt16
+				Case 18 : Info.Name = "Tuning_Start_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 19 : Info.Name = "Tuning_Complete_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 20 : Info.Name = "AMB_Man_Cent_Timeout" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
 				Case 21 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 22 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 23 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 24 : Info.Name = "CPU_Reboot_Speed_Threshold" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.Single
+				Case 24 : Info.Name = "CPU_Reboot_Speed_Threshold" : Info.Unit = "(Hz)" : Info(True) = TypeIndex.UInt16
 				Case 25, 26, 27, 28, 29, 30, 31 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
@@ -706,8 +706,8 @@ Public Class Item
 				Case 0 To 29 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				' Checksum_1 takes offsets &H03FC (high) and &H03FE (low), the last two words
 				' before &H0400, just as Checksum_0 ends before &H0200.
-				Case 30 : Info.Name = "Checksum_1 (high)" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 31 : Info.Name = "Checksum_1 (low)" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 30 : Info.Name = "Checksum_1 (high)" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 31 : Info.Name = "Checksum_1 (low)" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -838,9 +838,9 @@ Public Class Item
 				Case 12 : Info.Name = "*OP3_Temp_Ctrl_Hyst_Low" : Info.Unit = "(degree C)" : Info(True) = TypeIndex.None
 				Case 13 : Info.Name = "*OP3_Temp_Ctrl_Parameter" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 				Case 14 To 25 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
-				Case 26, 27, 28, 29 : Info.Name = String.Format("SV_Param_Version [{0}..{1}]", (Index - 26).ToString.PadLeft(2, "0"c), (Index - 26 + 1).ToString.PadLeft(2, "0"c)) : Info.Unit = String.Empty : Info(True) = TypeIndex.StrAscii
-				Case 30 : Info.Name = "Software_Switch_0" : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
-				Case 31 : Info.Name = "Software_Switch_1" : Info.Unit = String.Empty : Info(True) = TypeIndex.Warning01
+				Case 26, 27, 28, 29 : Info.Name = String.Format("SV_Param_Version [{0}..{1}]", (Index - 26).ToString.PadLeft(2, "0"c), (Index - 26 + 1).ToString.PadLeft(2, "0"c)) : Info.Unit = String.Empty : Info(True) = TypeIndex.Ascii
+				Case 30 : Info.Name = "Software_Switch_0" : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
+				Case 31 : Info.Name = "Software_Switch_1" : Info.Unit = String.Empty : Info(True) = TypeIndex.Bin
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info
@@ -862,33 +862,33 @@ Public Class Item
 			Info.AddressImage = Info.AddressEeprom + Eeprom.Address.ImageTop
 
 			Select Case Index
-				Case 0 : Info.Name = "Pump_Min_Counter (high)" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 1 : Info.Name = "Pump_Min_Counter (low)" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 2 : Info.Name = "Ctrl_Min_Counter (high)" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
-				Case 3 : Info.Name = "Ctrl_Min_Counter (low)" : Info.Unit = "(min)" : Info(True) = TypeIndex.Word0_65535
+				Case 0 : Info.Name = "Pump_Min_Counter (high)" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 1 : Info.Name = "Pump_Min_Counter (low)" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 2 : Info.Name = "Ctrl_Min_Counter (high)" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
+				Case 3 : Info.Name = "Ctrl_Min_Counter (low)" : Info.Unit = "(min)" : Info(True) = TypeIndex.UInt16
 				Case 4 : Info.Name = "*Motor_Overload_Min_Counter (high)" : Info.Unit = "(min)" : Info(True) = TypeIndex.None
 				Case 5 : Info.Name = "*Motor_Overload_Min_Counter (low)" : Info.Unit = "(min)" : Info(True) = TypeIndex.None
-				Case 6 : Info.Name = "Start_Counter (high)" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 7 : Info.Name = "Start_Counter (low)" : Info.Unit = "(times)" : Info(True) = TypeIndex.Word0_65535
-				Case 8 : Info.Name = "Power_Fail_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 9 : Info.Name = "Damage_Counter_1" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 10 : Info.Name = "Damage_Counter_2 (Air)" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 11 : Info.Name = "Dist_Counter_Xh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 12 : Info.Name = "Dist_Counter_Yh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 13 : Info.Name = "Dist_Counter_Xb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 14 : Info.Name = "Dist_Counter_Yb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 15 : Info.Name = "Dist_Counter_Z" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
+				Case 6 : Info.Name = "Start_Counter (high)" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 7 : Info.Name = "Start_Counter (low)" : Info.Unit = "(times)" : Info(True) = TypeIndex.UInt16
+				Case 8 : Info.Name = "Power_Fail_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 9 : Info.Name = "Damage_Counter_1" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 10 : Info.Name = "Damage_Counter_2 (Air)" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 11 : Info.Name = "Dist_Counter_Xh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 12 : Info.Name = "Dist_Counter_Yh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 13 : Info.Name = "Dist_Counter_Xb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 14 : Info.Name = "Dist_Counter_Yb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 15 : Info.Name = "Dist_Counter_Z" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
 				' The imbalance flags use UnbalanceState rather than a numeric type.
-				Case 16 : Info.Name = "Imbalance_Detected_H" : Info.Unit = String.Empty : Info(True) = TypeIndex.UnbalanceState
-				Case 17 : Info.Name = "Imbalance_Detected_B" : Info.Unit = String.Empty : Info(True) = TypeIndex.UnbalanceState
-				Case 18 : Info.Name = "Imbalance_Detected_Z" : Info.Unit = String.Empty : Info(True) = TypeIndex.UnbalanceState
-				Case 19 : Info.Name = "*Wobble_Counter_Xh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 20 : Info.Name = "*Wobble_Counter_Yh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 21 : Info.Name = "*Wobble_Counter_Xb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 22 : Info.Name = "*Wobble_Counter_Yb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 23 : Info.Name = "*Wobble_Counter_Z" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 24 : Info.Name = "Power_Fail_Touchdown_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
-				Case 25 : Info.Name = "Power_Fail_Sub_Damage_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.Word0_65535
+				Case 16 : Info.Name = "Imbalance_Detected_H" : Info.Unit = String.Empty : Info(True) = TypeIndex.FlagImbalance
+				Case 17 : Info.Name = "Imbalance_Detected_B" : Info.Unit = String.Empty : Info(True) = TypeIndex.FlagImbalance
+				Case 18 : Info.Name = "Imbalance_Detected_Z" : Info.Unit = String.Empty : Info(True) = TypeIndex.FlagImbalance
+				Case 19 : Info.Name = "*Wobble_Counter_Xh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 20 : Info.Name = "*Wobble_Counter_Yh" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 21 : Info.Name = "*Wobble_Counter_Xb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 22 : Info.Name = "*Wobble_Counter_Yb" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 23 : Info.Name = "*Wobble_Counter_Z" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 24 : Info.Name = "Power_Fail_Touchdown_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
+				Case 25 : Info.Name = "Power_Fail_Sub_Damage_Counter" : Info.Unit = "(pt)" : Info(True) = TypeIndex.UInt16
 				Case 26 To 31 : Info.Name = "*Reserved" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
@@ -913,40 +913,40 @@ Public Class Item
 				' Accel_Time_Pointer is limited to 0..2, one value per slot. The slots start at
 				' Index 1, 5 and 9 and are four words apart: a time, then a time stamp of three
 				' words.
-				Case 0 : Info.Name = "Accel_Time_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535 : Info.Maximum = 2 : Info.Minimum = 0
-				Case 1 : Info.Name = "Accel_Time_0" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 2 : Info.Name = "Accel_0_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 0 : Info.Name = "Accel_Time_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16 : Info.Maximum = 2 : Info.Minimum = 0
+				Case 1 : Info.Name = "Accel_Time_0" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 2 : Info.Name = "Accel_0_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 				' "^" names a word with no name of its own that continues the time stamp before
 				' it. Here Index 3 and 4 follow Accel_0_Time_Stamp at Index 2.
-				Case 3 To 4 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 5 : Info.Name = "Accel_Time_1" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 6 : Info.Name = "Accel_1_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 7 To 8 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 9 : Info.Name = "Accel_Time_2" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 10 : Info.Name = "Accel_2_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 11 To 12 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 3 To 4 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 5 : Info.Name = "Accel_Time_1" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 6 : Info.Name = "Accel_1_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 7 To 8 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 9 : Info.Name = "Accel_Time_2" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 10 : Info.Name = "Accel_2_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 11 To 12 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 				' The brake records repeat the accel layout from Index 13: a pointer limited to
 				' 0..2, then slots at 14, 18 and 22.
-				Case 13 : Info.Name = "Brake_Time_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535 : Info.Maximum = 2 : Info.Minimum = 0
-				Case 14 : Info.Name = "Brake_Time_0" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 15 : Info.Name = "Brake_0_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 16 To 17 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 18 : Info.Name = "Brake_Time_1" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 19 : Info.Name = "Brake_1_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 20 To 21 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 22 : Info.Name = "Brake_Time_2" : Info.Unit = "(s)" : Info(True) = TypeIndex.Word0_65535
-				Case 23 : Info.Name = "Brake_2_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 24 To 25 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 26 : Info.Name = "Start_Flag_For_CPU_Reboot" : Info.Unit = String.Empty : Info(True) = TypeIndex.OnOffSelect
+				Case 13 : Info.Name = "Brake_Time_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16 : Info.Maximum = 2 : Info.Minimum = 0
+				Case 14 : Info.Name = "Brake_Time_0" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 15 : Info.Name = "Brake_0_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 16 To 17 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 18 : Info.Name = "Brake_Time_1" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 19 : Info.Name = "Brake_1_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 20 To 21 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 22 : Info.Name = "Brake_Time_2" : Info.Unit = "(s)" : Info(True) = TypeIndex.UInt16
+				Case 23 : Info.Name = "Brake_2_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 24 To 25 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 26 : Info.Name = "Start_Flag_For_CPU_Reboot" : Info.Unit = String.Empty : Info(True) = TypeIndex.EnableActive
 				' Fail_Num 0..100 and Event_Pointer 0..99, together with the two pointers, are the
 				' only limits this class sets itself. Every other entry keeps ItemInfo's default
 				' limits unless they are copied from the shared map.
-				Case 27 : Info.Name = "Fail_Num" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535 : Info.Maximum = 100 : Info.Minimum = 0
-				Case 28 : Info.Name = "Event_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535 : Info.Maximum = 99 : Info.Minimum = 0
+				Case 27 : Info.Name = "Fail_Num" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16 : Info.Maximum = 100 : Info.Minimum = 0
+				Case 28 : Info.Name = "Event_Pointer" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16 : Info.Maximum = 99 : Info.Minimum = 0
 				' Last_Time_Stamp is followed by two "^" words at Index 30 and 31, the same
 				' three-word shape as the record time stamps.
-				Case 29 : Info.Name = "Last_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
-				Case 30 To 31 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.Word0_65535
+				Case 29 : Info.Name = "Last_Time_Stamp" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
+				Case 30 To 31 : Info.Name = "^" : Info.Unit = String.Empty : Info(True) = TypeIndex.UInt16
 			Case Else : Info.Name = "*Undefined" : Info.Unit = String.Empty : Info(True) = TypeIndex.None
 			End Select
 			Return Info

@@ -52,7 +52,7 @@ Public Class AmbControl
         With Me.FileConfig
             .FilePrefix = "AMB_"
             Const HeaderTitleFmt As String = "***  AMB Control Data Logging  ({0}  ver.{1})  ***"
-            .HeaderTitle = String.Format(HeaderTitleFmt, Application.ProductName, Defined.Misc.Version())
+            .HeaderTitle = String.Format(HeaderTitleFmt, Windows.Forms.Application.ProductName, Stp.Defined.Misc.Version(_IsServiceMode))
             Dim ItemList As New List(Of String)
             ItemList.Clear()
             ' Aquire fills a() in this column order, so adding, removing or moving a name needs
@@ -208,8 +208,8 @@ Public Class AmbControl
                 ' Numbers are formatted with the current culture, so a decimal comma such as
                 ' "12,5" would split into two columns. With a comma delimiter it is written as
                 ' "12.5".
-                If Delimiter = Defined.CharCode.Comma Then
-                    a(j) = a(j).Replace(Defined.CharCode.Comma, Defined.CharCode.Period)
+                If Delimiter = Stp.Defined.CharCode.Comma Then
+                    a(j) = a(j).Replace(Stp.Defined.CharCode.Comma, Stp.Defined.CharCode.Period)
                 End If
                 Bld.Append(a(j))
                 Bld.Append(Delimiter)

@@ -58,7 +58,7 @@ Namespace Stp.Log
             With Me.FileConfig
                 .FilePrefix = "STP_"
 
-                .HeaderTitle = String.Format("***  Data Logging  ({0}  ver.{1})  ***", Application.ProductName, Defined.Misc.Version(Not _IsLimited))
+                .HeaderTitle = String.Format("***  Data Logging  ({0}  ver.{1})  ***", Application.ProductName, Stp.Defined.Misc.Version(Not _IsLimited))
 
                 Dim ItemList As New List(Of String)
 
@@ -251,7 +251,7 @@ Namespace Stp.Log
                         ' Logged as one column in the form "number:decoded text".
                         BitBuffer.Append(.Unsigned.ToString)
                         BitBuffer.Append(":")
-                        BitBuffer.Append(Defined.OpPort.Decode(.Unsigned))
+                        BitBuffer.Append(Stp.Defined.OpPort.Decode(.Unsigned))
                         BufferArray(index) = BitBuffer.ToString : index += 1
                     End With
                     ' SpvCurrentSpeedSetting
@@ -384,7 +384,7 @@ Namespace Stp.Log
                     ' When the delimiter is a comma, commas inside a value become periods so one
                     ' value cannot split into two columns. This also covers "F1" output under a
                     ' culture with a decimal comma, where "1,5" is written as "1.5".
-                    If Me.Delimiter = Defined.CharCode.Comma Then BufferArray(count) = BufferArray(count).Replace(Defined.CharCode.Comma, Defined.CharCode.Period)
+                    If Me.Delimiter = Stp.Defined.CharCode.Comma Then BufferArray(count) = BufferArray(count).Replace(Stp.Defined.CharCode.Comma, Stp.Defined.CharCode.Period)
                     BitBuffer.Append(BufferArray(count))
                     BitBuffer.Append(Me.Delimiter)
                 End If

@@ -42,7 +42,7 @@ Public Class MotorDriver
         With Me.FileConfig
             .FilePrefix = "MD_"
             Const HeaderTitleFmt As String = "***  Motor Driver Data Logging  ({0}  ver.{1})  ***"
-            .HeaderTitle = String.Format(HeaderTitleFmt, Application.ProductName, Defined.Misc.Version())
+            .HeaderTitle = String.Format(HeaderTitleFmt, Windows.Forms.Application.ProductName, Stp.Defined.Misc.Version(_IsServiceMode))
             Dim ItemList As New List(Of String)
             ItemList.Clear()
             ' Aquire fills a() in this order, so any change here needs matching changes in both
@@ -176,8 +176,8 @@ Public Class MotorDriver
             If Me.UserConfig.IsEachItemLogged(j) = True Then
                 ' A culture decimal comma would break a comma-delimited row, so "3,2" is written
                 ' as "3.2".
-                If Delimiter = Defined.CharCode.Comma Then
-                    a(j) = a(j).Replace(Defined.CharCode.Comma, Defined.CharCode.Period)
+                If Delimiter = Stp.Defined.CharCode.Comma Then
+                    a(j) = a(j).Replace(Stp.Defined.CharCode.Comma, Stp.Defined.CharCode.Period)
                 End If
                 Bld.Append(a(j))
                 Bld.Append(Delimiter)

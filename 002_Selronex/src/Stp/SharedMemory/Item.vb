@@ -507,21 +507,21 @@ Namespace Stp.SharedMemory
                     Case 0 To 7
                         With ResultValue
                             .Name = String.Format("Driver_Software_Version [{0:00}]", Index - 0)
-                            ResultValue(True) = TypeIndex.UnsignedByte
+                            ResultValue(True) = TypeIndex.UInt16
                             .Maximum = 255
                             .Minimum = 0
                         End With
                     Case 8 To 15
                         With ResultValue
                             .Name = String.Format("*Idenfitication01 [{0:00}]", Index - 8)
-                            ResultValue(True) = TypeIndex.UnsignedByte
+                            ResultValue(True) = TypeIndex.UInt16
                             .Maximum = 255
                             .Minimum = 0
                         End With
                     Case 16 To 23
                         With ResultValue
                             .Name = String.Format("*Idenfitication02 [{0:00}]", Index - 16)
-                            ResultValue(True) = TypeIndex.UnsignedByte
+                            ResultValue(True) = TypeIndex.UInt16
                             .Maximum = 255
                             .Minimum = 0
                         End With
@@ -529,28 +529,28 @@ Namespace Stp.SharedMemory
                     Case 24
                         With ResultValue
                             .Name = "Pump_Command"
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
                     Case 25
                         With ResultValue
                             .Name = "Test_Command"
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
                     Case 26
                         With ResultValue
                             .Name = "*Reserved_Command"
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
                     ' Indices 27 to 30 become Flash_Debug_CtoM [00] to [03].
                     Case 27 To 30
                         With ResultValue
                             .Name = String.Format("Flash_Debug_CtoM [{0:00}]", Index - 27)
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
                     Case 31
                         With ResultValue
                             .Name = "Data_Update"
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
                     ' Case Else replaces the result with a fresh ItemInfo and drops the addresses
                     ' filled in above. An Index outside 0 to 31 therefore gives an item with
@@ -581,22 +581,22 @@ Namespace Stp.SharedMemory
                     Case 0 To 3
                         With ResultValue
                             .Name = String.Format("Status [{0:00}]", Index)
-                            ResultValue(True) = TypeIndex.Binary
+                            ResultValue(True) = TypeIndex.Bin
                         End With
-                    Case 4 To 7 : With ResultValue : .Name = String.Format("*Status [{0:00}]", Index) : ResultValue(True) = TypeIndex.Binary : End With
+                    Case 4 To 7 : With ResultValue : .Name = String.Format("*Status [{0:00}]", Index) : ResultValue(True) = TypeIndex.Bin : End With
                     ' Measurement items get a unit and a display type here, but no Maximum or
                     ' Minimum.
-                    Case 8 : With ResultValue : .Name = "Driver_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.SignedWord : End With
-                    Case 9 : With ResultValue : .Name = "Link_Current" : .Unit = "(A rms)" : ResultValue(True) = TypeIndex.SignedWord : End With
-                    Case 10 : With ResultValue : .Name = "Link_Voltage" : .Unit = "(V)" : ResultValue(True) = TypeIndex.SignedWord : End With
-                    Case 11 : With ResultValue : .Name = "Link_Power" : .Unit = "(W)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 12 : With ResultValue : .Name = "Phase_U_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 13 : With ResultValue : .Name = "Phase_V_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 14 : With ResultValue : .Name = "Phase_W_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 15 : With ResultValue : .Name = "Motor_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 16 : With ResultValue : .Name = "Ctrl_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 17 : With ResultValue : .Name = "Base_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 18 : With ResultValue : .Name = "Pump_ID_Resistor" : ResultValue(True) = TypeIndex.SignedWordDiv10 : ResultValue(True) = TypeIndex.Word : End With
+                    Case 8 : With ResultValue : .Name = "Driver_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 9 : With ResultValue : .Name = "Link_Current" : .Unit = "(A rms)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 10 : With ResultValue : .Name = "Link_Voltage" : .Unit = "(V)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 11 : With ResultValue : .Name = "Link_Power" : .Unit = "(W)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 12 : With ResultValue : .Name = "Phase_U_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 13 : With ResultValue : .Name = "Phase_V_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 14 : With ResultValue : .Name = "Phase_W_Current_Peak" : .Unit = "(A 0-p)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 15 : With ResultValue : .Name = "Motor_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 16 : With ResultValue : .Name = "Ctrl_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 17 : With ResultValue : .Name = "Base_Temp" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 18 : With ResultValue : .Name = "Pump_ID_Resistor" : ResultValue(True) = TypeIndex.Int16Div10 : ResultValue(True) = TypeIndex.Int16 : End With
                     Case 19 To 31 : With ResultValue : .Name = String.Format("*Measurement [{0:00}]", Index - 8) : End With
                     Case Else : ResultValue = New ItemInfo
                 End Select
@@ -621,21 +621,21 @@ Namespace Stp.SharedMemory
                 Select Case Index
                     ' 7300 Hz is also the ceiling of Angle_Lead_Speed and Test_Normal_Speed. The
                     ' overspeed thresholds in InfoSecurity allow up to 7500 and 7700 Hz.
-                    Case 0 : With ResultValue : .Name = "Speed_Set_Point_Link" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 7300 : .Minimum = 500 : End With
+                    Case 0 : With ResultValue : .Name = "Speed_Set_Point_Link" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 7300 : .Minimum = 500 : End With
                     ' The Upper range starts where the Lower range ends, at 100 %. Any value
                     ' allowed for Upper is therefore at least any value allowed for Lower.
-                    Case 1 : With ResultValue : .Name = "Speed_Normal_Threshold_Upper" : .Unit = "(%)" : ResultValue(True) = TypeIndex.Word : .Maximum = 150 : .Minimum = 100 : End With
-                    Case 2 : With ResultValue : .Name = "Speed_Normal_Threshold_Lower" : .Unit = "(%)" : ResultValue(True) = TypeIndex.Word : .Maximum = 100 : .Minimum = 50 : End With
-                    Case 3 : With ResultValue : .Name = "Iq_Set_Acc" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
-                    Case 4 : With ResultValue : .Name = "Iq_Set_Nor" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
-                    Case 5 : With ResultValue : .Name = "Iq_Set_Brk" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
-                    Case 6 : With ResultValue : .Name = "Iq_Set_Acc_Start" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 1 : With ResultValue : .Name = "Speed_Normal_Threshold_Upper" : .Unit = "(%)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 150 : .Minimum = 100 : End With
+                    Case 2 : With ResultValue : .Name = "Speed_Normal_Threshold_Lower" : .Unit = "(%)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 100 : .Minimum = 50 : End With
+                    Case 3 : With ResultValue : .Name = "Iq_Set_Acc" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 4 : With ResultValue : .Name = "Iq_Set_Nor" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 5 : With ResultValue : .Name = "Iq_Set_Brk" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 6 : With ResultValue : .Name = "Iq_Set_Acc_Start" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
                     ' The fan items get a display type but no range.
-                    Case 9 : With ResultValue : .Name = "Fan_Control" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 10 : With ResultValue : .Name = "Fan_ON_Temperature" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 11 : With ResultValue : .Name = "Fan_OFF_Temperature" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 12 : With ResultValue : .Name = "Fan_ON_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Word : End With
-                    Case 13 : With ResultValue : .Name = "Fan_OFF_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Word : End With
+                    Case 9 : With ResultValue : .Name = "Fan_Control" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 10 : With ResultValue : .Name = "Fan_ON_Temperature" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 11 : With ResultValue : .Name = "Fan_OFF_Temperature" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 12 : With ResultValue : .Name = "Fan_ON_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Int16 : End With
+                    Case 13 : With ResultValue : .Name = "Fan_OFF_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Int16 : End With
                     ' Select Case takes the first matching case and no index appears twice, so
                     ' listing 7 and 8 after 9 to 13 changes nothing. These indices are "*"
                     ' placeholders.
@@ -667,36 +667,36 @@ Namespace Stp.SharedMemory
                     Case 0 : With ResultValue : .Name = "Kp_Id" : ResultValue(True) = TypeIndex.UnsignedFx1314 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 1 : With ResultValue : .Name = "Ki_Id" : ResultValue(True) = TypeIndex.UnsignedFx0214 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 2 : With ResultValue : .Name = "Kc_Id" : ResultValue(True) = TypeIndex.UnsignedFx1501 : .Maximum = 10000 : .Minimum = 1 : End With
-                    Case 3 : With ResultValue : .Name = "OutMax_Id" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 1000 : .Minimum = 1 : End With
-                    Case 4 : With ResultValue : .Name = "OutMin_Id" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 0 : .Minimum = -1000 : End With
+                    Case 3 : With ResultValue : .Name = "OutMax_Id" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 1000 : .Minimum = 1 : End With
+                    Case 4 : With ResultValue : .Name = "OutMin_Id" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 0 : .Minimum = -1000 : End With
                     Case 5 : With ResultValue : .Name = "Kp_Iq" : ResultValue(True) = TypeIndex.UnsignedFx1314 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 6 : With ResultValue : .Name = "Ki_Iq" : ResultValue(True) = TypeIndex.UnsignedFx0214 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 7 : With ResultValue : .Name = "Kc_Iq" : ResultValue(True) = TypeIndex.UnsignedFx1501 : .Maximum = 10000 : .Minimum = 1 : End With
-                    Case 8 : With ResultValue : .Name = "OutMax_Iq" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 1000 : .Minimum = 1 : End With
-                    Case 9 : With ResultValue : .Name = "OutMin_Iq" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 0 : .Minimum = -1000 : End With
+                    Case 8 : With ResultValue : .Name = "OutMax_Iq" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 1000 : .Minimum = 1 : End With
+                    Case 9 : With ResultValue : .Name = "OutMin_Iq" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 0 : .Minimum = -1000 : End With
                     Case 10 : With ResultValue : .Name = "Kp_Speed" : ResultValue(True) = TypeIndex.UnsignedFx1314 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 11 : With ResultValue : .Name = "Ki_Speed" : ResultValue(True) = TypeIndex.UnsignedFx0214 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 12 : With ResultValue : .Name = "Kc_Speed" : ResultValue(True) = TypeIndex.UnsignedFx1501 : .Maximum = 10000 : .Minimum = 1 : End With
-                    Case 13 : With ResultValue : .Name = "OutMax_Speed" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 1000 : .Minimum = 0 : End With
-                    Case 14 : With ResultValue : .Name = "OutMin_Speed" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 0 : .Minimum = -1000 : End With
+                    Case 13 : With ResultValue : .Name = "OutMax_Speed" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 1000 : .Minimum = 0 : End With
+                    Case 14 : With ResultValue : .Name = "OutMin_Speed" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 0 : .Minimum = -1000 : End With
                     Case 15 : With ResultValue : .Name = "Kp_idc" : ResultValue(True) = TypeIndex.UnsignedFx1314 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 16 : With ResultValue : .Name = "Ki_idc" : ResultValue(True) = TypeIndex.UnsignedFx0214 : .Maximum = 10000 : .Minimum = 1 : End With
                     Case 17 : With ResultValue : .Name = "Kc_idc" : ResultValue(True) = TypeIndex.UnsignedFx1000 : .Maximum = 10000 : .Minimum = 1 : End With
-                    Case 18 : With ResultValue : .Name = "OutMax_idc" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 1000 : .Minimum = 0 : End With
-                    Case 19 : With ResultValue : .Name = "OutMin_idc" : ResultValue(True) = TypeIndex.UnsignedWordDiv10 : .Maximum = 0 : .Minimum = -1000 : End With
-                    Case 20 : With ResultValue : .Name = "Rs" : .Unit = "(m ohm)" : ResultValue(True) = TypeIndex.Word : .Maximum = 1000 : .Minimum = 1 : End With
-                    Case 21 : With ResultValue : .Name = "Ls" : .Unit = "(micro H)" : ResultValue(True) = TypeIndex.Word : .Maximum = 1000 : .Minimum = 1 : End With
+                    Case 18 : With ResultValue : .Name = "OutMax_idc" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 1000 : .Minimum = 0 : End With
+                    Case 19 : With ResultValue : .Name = "OutMin_idc" : ResultValue(True) = TypeIndex.UInt16Div10 : .Maximum = 0 : .Minimum = -1000 : End With
+                    Case 20 : With ResultValue : .Name = "Rs" : .Unit = "(m ohm)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 1000 : .Minimum = 1 : End With
+                    Case 21 : With ResultValue : .Name = "Ls" : .Unit = "(micro H)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 1000 : .Minimum = 1 : End With
                     Case 22 : With ResultValue : .Name = "Voltage_Regulator_Gain" : ResultValue(True) = TypeIndex.UnsignedFx1100 : .Maximum = 1000 : .Minimum = 1 : End With
-                    Case 23 : With ResultValue : .Name = "Voltage_Regulator_Reference" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 650 : .Minimum = 1 : End With
+                    Case 23 : With ResultValue : .Name = "Voltage_Regulator_Reference" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 650 : .Minimum = 1 : End With
                     Case 24 : With ResultValue : .Name = "Back_EMF" : .Unit = "(V/(rad/s))" : ResultValue(True) = TypeIndex.SignedFx1000 : .Maximum = 10000 : .Minimum = 1 : End With
-                    Case 25 : With ResultValue : .Name = "Angle" : .Unit = "(degree)" : ResultValue(True) = TypeIndex.Word : .Maximum = 360 : .Minimum = 1 : End With
-                    Case 26 : With ResultValue : .Name = "Angle_Lead" : .Unit = "(degree)" : ResultValue(True) = TypeIndex.Word : .Maximum = 1000 : .Minimum = 0 : End With
-                    Case 27 : With ResultValue : .Name = "Angle_Lead_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 7300 : .Minimum = 0 : End With
+                    Case 25 : With ResultValue : .Name = "Angle" : .Unit = "(degree)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 360 : .Minimum = 1 : End With
+                    Case 26 : With ResultValue : .Name = "Angle_Lead" : .Unit = "(degree)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 1000 : .Minimum = 0 : End With
+                    Case 27 : With ResultValue : .Name = "Angle_Lead_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 7300 : .Minimum = 0 : End With
                     ' Indices 28 and 29 are "*" placeholders between Angle_Lead_Speed and
                     ' OC_Disable.
                     Case 28, 29 : With ResultValue : .Name = String.Format("*Driver_Setting [{0:00}]", Index) : End With
-                    Case 30 : With ResultValue : .Name = "OC_Disable" : ResultValue(True) = TypeIndex.Word : .Maximum = 10 : .Minimum = 0 : End With
-                    Case 31 : With ResultValue : .Name = "Software_Check_Data" : ResultValue(True) = TypeIndex.Word : End With
+                    Case 30 : With ResultValue : .Name = "OC_Disable" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 10 : .Minimum = 0 : End With
+                    Case 31 : With ResultValue : .Name = "Software_Check_Data" : ResultValue(True) = TypeIndex.Int16 : End With
                     Case Else : ResultValue = New ItemInfo
                 End Select
                 Return ResultValue
@@ -720,28 +720,28 @@ Namespace Stp.SharedMemory
                     ' Each range applies to its own item only. Nothing in this table ties a
                     ' Threshold_Set value to its Threshold_Reset partner, and several pairs share
                     ' the same range.
-                    Case 0 : With ResultValue : .Name = "Start_Up_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Word : .Maximum = 900 : .Minimum = 10 : End With
-                    Case 1 : With ResultValue : .Name = "Power_Failure_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 300 : End With
-                    Case 2 : With ResultValue : .Name = "Power_Failure_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 300 : End With
-                    Case 3 : With ResultValue : .Name = "Power_Failure_Set_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 100 : .Minimum = 1 : End With
-                    Case 4 : With ResultValue : .Name = "Over_Voltage_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 800 : .Minimum = 400 : End With
-                    Case 5 : With ResultValue : .Name = "Over_Voltage_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 300 : End With
-                    Case 6 : With ResultValue : .Name = "Under_Voltage_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 300 : End With
-                    Case 7 : With ResultValue : .Name = "Under_Voltage_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 250 : End With
-                    Case 8 : With ResultValue : .Name = "Over_Temp_Motor_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 200 : .Minimum = 20 : End With
-                    Case 9 : With ResultValue : .Name = "Over_Temp_Motor_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 120 : .Minimum = 20 : End With
-                    Case 10 : With ResultValue : .Name = "CNT_OH_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 120 : .Minimum = 20 : End With
-                    Case 11 : With ResultValue : .Name = "CNT_OH_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 120 : .Minimum = 20 : End With
-                    Case 12 : With ResultValue : .Name = "BP_OH_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 120 : .Minimum = 20 : End With
-                    Case 13 : With ResultValue : .Name = "BP_OH_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Word : .Maximum = 120 : .Minimum = 20 : End With
-                    Case 14 : With ResultValue : .Name = "Overspeed1_Threshold_Set" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 7500 : .Minimum = 500 : End With
-                    Case 15 : With ResultValue : .Name = "Overspeed2_Threshold_Set" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 7700 : .Minimum = 500 : End With
-                    Case 16 : With ResultValue : .Name = "Over_Current_Count" : .Unit = "(times)" : ResultValue(True) = TypeIndex.Word : .Maximum = 20 : .Minimum = 1 : End With
-                    Case 17 : With ResultValue : .Name = "Over_Voltage_Count" : .Unit = "(times)" : ResultValue(True) = TypeIndex.Word : .Maximum = 20 : .Minimum = 1 : End With
-                    Case 18 : With ResultValue : .Name = "Brake_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Word : .Maximum = 1800 : .Minimum = 60 : End With
-                    Case 19 : With ResultValue : .Name = "Regene_Time_Min" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 100 : .Minimum = 1 : End With
-                    Case 20 : With ResultValue : .Name = "Reverse_Rotation_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Word : .Maximum = 1800 : .Minimum = 20 : End With
-                    Case 21 : With ResultValue : .Name = "COM_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 100 : .Minimum = 1 : End With
+                    Case 0 : With ResultValue : .Name = "Start_Up_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 900 : .Minimum = 10 : End With
+                    Case 1 : With ResultValue : .Name = "Power_Failure_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 300 : End With
+                    Case 2 : With ResultValue : .Name = "Power_Failure_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 300 : End With
+                    Case 3 : With ResultValue : .Name = "Power_Failure_Set_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 100 : .Minimum = 1 : End With
+                    Case 4 : With ResultValue : .Name = "Over_Voltage_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 800 : .Minimum = 400 : End With
+                    Case 5 : With ResultValue : .Name = "Over_Voltage_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 300 : End With
+                    Case 6 : With ResultValue : .Name = "Under_Voltage_Threshold_Set" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 300 : End With
+                    Case 7 : With ResultValue : .Name = "Under_Voltage_Threshold_Reset" : .Unit = "(V)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 250 : End With
+                    Case 8 : With ResultValue : .Name = "Over_Temp_Motor_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 200 : .Minimum = 20 : End With
+                    Case 9 : With ResultValue : .Name = "Over_Temp_Motor_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 120 : .Minimum = 20 : End With
+                    Case 10 : With ResultValue : .Name = "CNT_OH_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 120 : .Minimum = 20 : End With
+                    Case 11 : With ResultValue : .Name = "CNT_OH_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 120 : .Minimum = 20 : End With
+                    Case 12 : With ResultValue : .Name = "BP_OH_Threshold_Set" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 120 : .Minimum = 20 : End With
+                    Case 13 : With ResultValue : .Name = "BP_OH_Threshold_Reset" : .Unit = "(deg.C)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 120 : .Minimum = 20 : End With
+                    Case 14 : With ResultValue : .Name = "Overspeed1_Threshold_Set" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 7500 : .Minimum = 500 : End With
+                    Case 15 : With ResultValue : .Name = "Overspeed2_Threshold_Set" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 7700 : .Minimum = 500 : End With
+                    Case 16 : With ResultValue : .Name = "Over_Current_Count" : .Unit = "(times)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 20 : .Minimum = 1 : End With
+                    Case 17 : With ResultValue : .Name = "Over_Voltage_Count" : .Unit = "(times)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 20 : .Minimum = 1 : End With
+                    Case 18 : With ResultValue : .Name = "Brake_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 1800 : .Minimum = 60 : End With
+                    Case 19 : With ResultValue : .Name = "Regene_Time_Min" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 100 : .Minimum = 1 : End With
+                    Case 20 : With ResultValue : .Name = "Reverse_Rotation_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.Int16 : .Maximum = 1800 : .Minimum = 20 : End With
+                    Case 21 : With ResultValue : .Name = "COM_Timeout" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 100 : .Minimum = 1 : End With
                     Case 22 To 31 : With ResultValue : .Name = String.Format("*Security_Setting [{0:00}]", Index) : End With
                     Case Else : ResultValue = New ItemInfo
                 End Select
@@ -765,23 +765,23 @@ Namespace Stp.SharedMemory
                 Select Case Index
                     ' Indices 0 to 9 are rotation items and 16 to 20 are test items. Indices 10 to
                     ' 15 and 21 to 31 are "*" placeholders.
-                    Case 0 : With ResultValue : .Name = "Start_Lock_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 100 : .Minimum = 1 : End With
-                    Case 1 : With ResultValue : .Name = "Free_Mode_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 1 : End With
-                    Case 2 : With ResultValue : .Name = "Kick_Over_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 1 : End With
-                    Case 3 : With ResultValue : .Name = "Speed_Sync" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 10 : End With
-                    Case 4 : With ResultValue : .Name = "Speed_Min" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 10 : End With
-                    Case 5 : With ResultValue : .Name = "No_Pulse_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 600 : .Minimum = 1 : End With
-                    Case 6 : With ResultValue : .Name = "Stop_Frq" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 100 : .Minimum = 10 : End With
+                    Case 0 : With ResultValue : .Name = "Start_Lock_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 100 : .Minimum = 1 : End With
+                    Case 1 : With ResultValue : .Name = "Free_Mode_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 1 : End With
+                    Case 2 : With ResultValue : .Name = "Kick_Over_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 1 : End With
+                    Case 3 : With ResultValue : .Name = "Speed_Sync" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 10 : End With
+                    Case 4 : With ResultValue : .Name = "Speed_Min" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 10 : End With
+                    Case 5 : With ResultValue : .Name = "No_Pulse_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 600 : .Minimum = 1 : End With
+                    Case 6 : With ResultValue : .Name = "Stop_Frq" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 100 : .Minimum = 10 : End With
                     ' Start_Lock_Rate, Async_Free_Time and Brake_Frq get no range.
-                    Case 7 : With ResultValue : .Name = "Start_Lock_Rate" : .Unit = "(A/s)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 8 : With ResultValue : .Name = "Async_Free_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 9 : With ResultValue : .Name = "Brake_Frq" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : End With
-                    Case 16 : With ResultValue : .Name = "Test_DC_Current" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
-                    Case 17 : With ResultValue : .Name = "Test_AC_Current" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 200 : .Minimum = 0 : End With
-                    Case 18 : With ResultValue : .Name = "Test_Normal_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 7300 : .Minimum = 0 : End With
-                    Case 19 : With ResultValue : .Name = "Test_Acc_Rate" : .Unit = "(Hz/s)" : ResultValue(True) = TypeIndex.UnsignedWord : .Maximum = 1000 : .Minimum = 0 : End With
+                    Case 7 : With ResultValue : .Name = "Start_Lock_Rate" : .Unit = "(A/s)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 8 : With ResultValue : .Name = "Async_Free_Time" : .Unit = "(s)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 9 : With ResultValue : .Name = "Brake_Frq" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : End With
+                    Case 16 : With ResultValue : .Name = "Test_DC_Current" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 17 : With ResultValue : .Name = "Test_AC_Current" : .Unit = "(A)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 200 : .Minimum = 0 : End With
+                    Case 18 : With ResultValue : .Name = "Test_Normal_Speed" : .Unit = "(Hz)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 7300 : .Minimum = 0 : End With
+                    Case 19 : With ResultValue : .Name = "Test_Acc_Rate" : .Unit = "(Hz/s)" : ResultValue(True) = TypeIndex.UInt16 : .Maximum = 1000 : .Minimum = 0 : End With
                     ' This item is shown as an Enum and gets no range.
-                    Case 20 : With ResultValue : .Name = "Test_Rs_Ls_Check_Disable" : ResultValue(True) = TypeIndex.Enum : End With
+                    Case 20 : With ResultValue : .Name = "Test_Rs_Ls_Check_Disable" : ResultValue(True) = TypeIndex.MdTestRsLsCheckDisable : End With
                     Case 10 To 15, 21 To 31 : With ResultValue : .Name = String.Format("*Rotation_Setting [{0:00}]", Index) : End With
                     Case Else : ResultValue = New ItemInfo
                 End Select

@@ -116,7 +116,7 @@ Namespace Stp.SharedMemory
         ''' unsigned 0..65535. This discards an earlier Maximum/Minimum, so set ConvType first and
         ''' narrow the range afterwards, or pass False to keep the range.
         ''' </summary>
-        Public Property ConvType(Optional ByVal IsSetAuto As Boolean = True) As Conv.TypeIndex
+        Default Public Property ConvType(ByVal IsSetAuto As Boolean) As Conv.TypeIndex
             Get
                 ConvType = _Conv
             End Get
