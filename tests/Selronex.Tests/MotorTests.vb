@@ -31,12 +31,12 @@ Public Class MotorTests
         Public ReadOnly Port As Integer
 
         Public Sub New(ParamArray Data() As String)
-            Dim Dir As String = AppDomain.CurrentDomain.BaseDirectory
+            Dim Dir As DirectoryInfo = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Dim Exe As String = Nothing
             While Dir IsNot Nothing AndAlso Exe Is Nothing
-                Dim Candidate As String = Path.Combine(Dir, "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe")
+                Dim Candidate As String = Path.Combine(Dir.FullName, "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe")
                 If File.Exists(Candidate) Then Exe = Candidate
-                Dir = Path.GetDirectoryName(Dir.TrimEnd(Path.DirectorySeparatorChar))
+                Dir = Dir.Parent
             End While
             Assert.True(Exe IsNot Nothing, "stubs/DeviceStandIn is not built")
 
@@ -204,8 +204,58 @@ Public Class MotorTests
                     Assert.Equal(New String() {" 9000603FC00000000"}, Device.Received(" 90006").ToArray())
                     Assert.Equal(New String() {" 10002"}, Device.Received(" 10002").ToArray())
                     Assert.Equal(New String() {" 9000701DC00FF", " 9000701DC0000"}, Device.Received(" 90007").ToArray())
-                    Assert.Equal(New String() {" 9F0000001"}, Device.Received(" 9F000").ToArray())
+                    Assert.Equal(New String() {" 9F00000FF"}, Device.Received(" 9F000").ToArray())
                     Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Debug parameter snapshot and raw value monitor"
+
+    <Fact>
+    Public Sub DebugParam_ReadsEveryParameterBlockOnce_AndShowsIt()
+        Using Device As New StandIn("d=00640032", "h=0096")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89DebugParam()
+                    Frm.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of Label)(Frm, "lblHSpdSet").Text.Length > 0 AndAlso Device.Received("?70013").Count = 1))
+                    Assert.Equal("100", Ctl(Of Label)(Frm, "lblDSpdSet").Text)
+                    Assert.Equal("50", Ctl(Of Label)(Frm, "lblDTmsSet").Text)
+                    Assert.Equal("150", Ctl(Of Label)(Frm, "lblHSpdSet").Text)
+                    For Each Command As String In New String() {"?=", "?A", "?G", "?d", "?f", "?h", "?00010", "?00011", "?00014", "?00016", "?70013"}
+                        Assert.Equal(1, Device.Received(Command).Count)
+                    Next
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DebugValue_PollsTheRawValues_AndWritesTheMessageLength()
+        Using Device As New StandIn("e=00FA", "D=0123004501F4001E0BB80BB80064")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89DebugValue()
+                    Frm.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of Label)(Frm, "lblETempMtr").Text = "250" AndAlso Ctl(Of Label)(Frm, "lblDPumpId").Text.Length > 0))
+                    ' The reads repeat while the monitor is open.
+                    Assert.True(WaitFor(Function() Device.Received("?e").Count >= 2))
+                    Assert.Equal(1, Device.Received("?[").Count)
+                    Assert.Equal("291", Ctl(Of Label)(Frm, "lblDTempTms").Text)
+
+                    Ctl(Of NumericUpDown)(Frm, "nudLenMsg0").Value = 18
+                    Ctl(Of NumericUpDown)(Frm, "nudLenMsg1").Value = 5
+                    Ctl(Of Button)(Frm, "btnWriteMsgLen").PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" 90007").Count = 1))
+                    Assert.Equal(" 9000700741205", Device.Received(" 90007")(0))
+
+                    Frm.Close()
+                    Dim Polled As Integer = Device.Received("?e").Count
+                    WaitFor(Function() False, 300)
+                    Assert.InRange(Device.Received("?e").Count, Polled, Polled + 1)
                 End Sub)
         End Using
     End Sub

@@ -100,7 +100,6 @@ Public Class ProtocolTests
         Stp.Socket.Settings.IpAddress = "127.0.0.1"
         Stp.Socket.Settings.IpPort = Device.Port
         Stp.TransSettings.IsSocketLinked = True
-        Stp.TransSettings.TimeoutComm = 500
         Assert.True(Stp.Open(), Stp.FailureMessage)
         Return Stp
     End Function
@@ -114,10 +113,10 @@ Public Class ProtocolTests
                 Stp.Data.PumpOperation.SetWriteParamCommandStop()
                 Stp.SendOnce(ProcessIndex.WritePumpOperationCommand)
 
-                Assert.True(Stp.Data.MotorTemp.IsReadSucceeded)
+                Assert.True(Stp.Data.MotorTemp.IsReadSucceeded, Stp.TransInfo)
                 Assert.Equal(250, CInt(Stp.Data.MotorTemp.Value.Signed))
                 Assert.True(Stp.Data.PumpOperation.IsWriteSucceeded)
-                Assert.Equal(New String() {"?e", " E" & Stp.Data.PumpOperation.StopCode}, Device.Commands.ToArray)
+                Assert.Equal(New String() {"?e", " E" & [Char].PumpOperation.StopCode}, Device.Commands.ToArray)
                 ' The answer block is acknowledged by the master.
                 Assert.Equal(New Byte() {ACK}, Device.MasterCodes.ToArray)
             Finally
@@ -132,6 +131,7 @@ Public Class ProtocolTests
             Dim Stp As Application.Layer = NewLayer(Device)
             Try
                 Stp.TransSettings.TryTimes = 2
+                Stp.TransSettings.TimeoutComm = 300
                 ' A NAK is an answer: no retry, NAK flag set, failure not counted.
                 Stp.SendOnce(ProcessIndex.ReadMotorTemp)
                 Assert.False(Stp.Data.MotorTemp.IsReadSucceeded)
@@ -232,7 +232,7 @@ Public Class ProtocolTests
             Try
                 Stp.SendOnce(ProcessIndex.ReadAmbHandlePosition)
                 With Stp.Data.AmbHandle.Position
-                    Assert.True(.IsReadSucceeded)
+                    Assert.True(.IsReadSucceeded, Stp.TransInfo & .ReadReceived)
                     Assert.Equal(CByte(0), .ReceivedHandleError)
                     Assert.Equal(1, CInt(.Status(1).Signed))
                     Assert.Equal(32, CInt(.ReceivedWordData(2).Signed))

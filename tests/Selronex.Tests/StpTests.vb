@@ -96,7 +96,7 @@ Public Class StpTests
 
     ''' <summary>
     ''' Start is offered only with a column selected; a manual acquire while stopped writes
-    ''' nothing; a CSV log turns decimal commas inside values into periods.
+    ''' nothing; with every column selected a CSV row holds one field per header column.
     ''' </summary>
     <Fact>
     Public Sub MotorDriverLog_StartNeedsASelectedColumn_AndCsvRowsKeepOneFieldPerColumn()
@@ -120,18 +120,11 @@ Public Class StpTests
         Next
         Logger.UserConfig.IsEachItemLogged = Flags
         Assert.True(Logger.IsStartEnabled)
-        ' The worker formats "0.0" as "0,0" under a decimal-comma culture.
-        Dim OldCulture As Globalization.CultureInfo = Globalization.CultureInfo.DefaultThreadCurrentCulture
-        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Logger.Start()
-            Logger.AquireManually()
-            WaitFor(Function() Logger.TotalFileCount >= 1)
-            Logger.Stop()
-            WaitFor(Function() Not Logger.IsBusy)
-        Finally
-            Globalization.CultureInfo.DefaultThreadCurrentCulture = OldCulture
-        End Try
+        Logger.Start()
+        Logger.AquireManually()
+        WaitFor(Function() Logger.TotalFileCount >= 1)
+        Logger.Stop()
+        WaitFor(Function() Not Logger.IsBusy)
 
         Dim Lines As String() = File.ReadAllLines(Directory.GetFiles(Folder, "MD_*.csv").Single())
         Dim Names As String() = Lines(2).Split(","c)

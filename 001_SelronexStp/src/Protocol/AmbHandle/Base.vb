@@ -30,6 +30,8 @@ Public MustInherit Class Base
     Private _ParamText() As String
     ''' <summary>受信ハンドルエラー</summary>
     Private _HandleErr As Byte
+    ''' <summary>受信バイトデータ (0:ハンドル, 1:エラー, 2n+2/2n+3:ワード n の上位/下位)</summary>
+    Private _ByteData() As Byte
 
     ''' <summary>コンストラクタ</summary>
     Public Sub New()
@@ -47,6 +49,13 @@ Public MustInherit Class Base
     Public ReadOnly Property ReceivedWordData() As Int16Item()
         Get
             Return _WordData(1)
+        End Get
+    End Property
+
+    ''' <summary>受信バイトデータ (0:ハンドル, 1:エラー, 2n+2/2n+3:ワード n の上位/下位)</summary>
+    Public ReadOnly Property ReceivedByteData() As Byte()
+        Get
+            Return _ByteData
         End Get
     End Property
 
@@ -78,6 +87,8 @@ Public MustInherit Class Base
             _ParamText(i) = String.Empty
         Next
         _HandleErr = 0
+        ' Handle, error and two bytes per word.
+        ReDim _ByteData(2 + _NUM_WORD * 2 - 1)
     End Sub
 
     ''' <summary>パラメータワード設定</summary>
@@ -146,8 +157,11 @@ Public MustInherit Class Base
             If String.Compare(Sum, Checksum(Block), True) <> 0 Then Return False
             _CommSum(ArIndex.Write) = Sum
         End If
-        _HandleErr = 0
-        Byte.TryParse(Block.Substring(_LEN_BYTE, _LEN_BYTE), Globalization.NumberStyles.HexNumber, Nothing, _HandleErr)
+        For i As Integer = 0 To _ByteData.Length - 1
+            _ByteData(i) = 0
+            Byte.TryParse(Block.Substring(i * 2, 2), Globalization.NumberStyles.HexNumber, Nothing, _ByteData(i))
+        Next
+        _HandleErr = _ByteData(1)
         For i As Integer = 0 To _NUM_WORD - 1
             _WordData(1)(i).Set(Block.Substring(_LEN_BYTE * 2 + i * Int16Item.Length, Int16Item.Length), True)
         Next

@@ -1,0 +1,338 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Text
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Selronex.Stp.Protocol
+
+''' <summary>
+''' Issue 7: the start and the main window. The forms run as the program joins them: the default
+''' instances on one UI thread (My.Forms keeps them per thread), linked by socket to a loopback
+''' device that answers by the stand-in's rules (stubs/DeviceStandIn/Commands.txt).
+''' </summary>
+<Collection("WinForms")>
+Public Class MainWindowTests
+
+#Region " Harness "
+
+    Private Const ACK As Byte = &H6
+    Private Const NAK As Byte = &H15
+
+    ''' <summary>
+    ''' Loopback device: a read "?CMD" + params answers " CMD" + params + the stored data, padded with
+    ''' "0" to the command's read length; a write stores its params and answers ACK; a command named
+    ''' in Refused, or unknown, answers NAK.
+    ''' </summary>
+    Private NotInheritable Class Device
+        Implements IDisposable
+
+        Private Shared _Lengths As Dictionary(Of String, Integer)
+        Private ReadOnly _Server As TcpListener
+        Public ReadOnly Commands As New List(Of String)
+        Public ReadOnly Stored As New Dictionary(Of String, String)
+        Public ReadOnly Refused As New HashSet(Of String)
+
+        Public Sub New()
+            If _Lengths Is Nothing Then _Lengths = LoadLengths()
+            _Server = New TcpListener(IPAddress.Loopback, 0)
+            _Server.Start()
+            Dim T As New Thread(AddressOf Serve) With {.IsBackground = True}
+            T.Start()
+        End Sub
+
+        Public ReadOnly Property Port As Integer
+            Get
+                Return CType(_Server.LocalEndpoint, IPEndPoint).Port
+            End Get
+        End Property
+
+        Public Function Received(Text As String) As Integer
+            SyncLock Commands
+                Return Commands.Where(Function(c) c.StartsWith(Text)).Count
+            End SyncLock
+        End Function
+
+        Private Shared Function LoadLengths() As Dictionary(Of String, Integer)
+            Dim Dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(Dir.FullName, "stubs", "DeviceStandIn", "Commands.txt"))
+                Dir = Dir.Parent
+            Loop
+            Dim Table As New Dictionary(Of String, Integer)
+            For Each Line As String In File.ReadAllLines(Path.Combine(Dir.FullName, "stubs", "DeviceStandIn", "Commands.txt"))
+                Dim Parts() As String = Line.Split(New Char() {" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
+                If Parts.Length >= 2 AndAlso Not Line.StartsWith("#") AndAlso IsNumeric(Parts(1)) Then Table(Parts(0)) = CInt(Parts(1))
+            Next
+            Return Table
+        End Function
+
+        Private Sub Serve()
+            Try
+                Do
+                    Using Client As TcpClient = _Server.AcceptTcpClient()
+                        Dim Stream As NetworkStream = Client.GetStream()
+                        Dim Line As New StringBuilder
+                        Do
+                            Dim b As Integer = Stream.ReadByte()
+                            If b < 0 Then Exit Do
+                            If b = 13 Then
+                                Dim Reply() As Byte = Respond(Line.ToString)
+                                Line.Clear()
+                                Stream.Write(Reply, 0, Reply.Length)
+                            ElseIf b <> ACK AndAlso b <> NAK AndAlso b <> 10 Then
+                                Line.Append(ChrW(b))
+                            End If
+                        Loop
+                    End Using
+                Loop
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Private Function Respond(Text As String) As Byte()
+            SyncLock Commands
+                Commands.Add(Text)
+            End SyncLock
+            Dim Body As String = Text.Substring(1)
+            Dim Cmd As String = _Lengths.Keys.Where(Function(k) Body.StartsWith(k, StringComparison.Ordinal)).OrderByDescending(Function(k) k.Length).FirstOrDefault
+            If Cmd Is Nothing OrElse Refused.Contains(Cmd) Then Return New Byte() {NAK}
+            Dim Prm As String = Body.Substring(Cmd.Length)
+            If Not Text.StartsWith("?") Then
+                Stored(Cmd) = Prm
+                Return New Byte() {ACK}
+            End If
+            Dim Answer As String
+            If Cmd = "T" Then
+                Answer = " T" & ChrW(ACK)
+            ElseIf Cmd = "90006" OrElse Cmd = "90007" Then
+                Dim Size As Integer = Convert.ToInt32(Prm.Substring(4, 2), 16)
+                Answer = " " & Cmd & Prm & New String("0"c, 2 * If(Size = 0, 256, Size))
+            Else
+                Dim Data As String = Nothing
+                If Not Stored.TryGetValue(Cmd, Data) Then Data = String.Empty
+                Answer = " " & Cmd & Prm & Data.PadRight(Math.Max(0, _Lengths(Cmd) - Prm.Length), "0"c)
+            End If
+            Dim Bytes As New List(Of Byte)(Encoding.ASCII.GetBytes(Answer))
+            Bytes.Add(&H3)
+            Dim Lrc As Byte = 0
+            For Each b As Byte In Bytes
+                Lrc = Lrc Xor b
+            Next
+            Bytes.Insert(0, &H2)
+            Bytes.Add(Lrc)
+            Return New Byte() {ACK, AscW("@"c)}.Concat(Bytes).ToArray
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Server.Stop()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Runs Action on the one UI thread of these tests and rethrows what it throws.
+    ''' </summary>
+    Private Shared _Host As Control
+
+    Private Shared Sub Ui(Action As Action)
+        SyncLock GetType(MainWindowTests)
+            If _Host Is Nothing Then
+                Dim Ready As New ManualResetEvent(False)
+                Dim T As New Thread(Sub()
+                                        _Host = New Control
+                                        _Host.CreateControl()
+                                        Dim Handle As IntPtr = _Host.Handle
+                                        Ready.Set()
+                                        Application.Run()
+                                    End Sub) With {.IsBackground = True}
+                T.SetApartmentState(ApartmentState.STA)
+                T.Start()
+                Ready.WaitOne()
+            End If
+        End SyncLock
+        Dim Failure As Exception = Nothing
+        _Host.Invoke(New MethodInvoker(Sub()
+                                            Try
+                                                Action()
+                                            Catch ex As Exception
+                                                Failure = ex
+                                            End Try
+                                        End Sub))
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    ''' <summary>The program's default form instance (My.Forms) of the UI thread.</summary>
+    Private Shared Function Frm(Name As String) As Form
+        Dim MyProject As Type = GetType(Selronex.frm89Main).Assembly.GetType("Selronex.My.MyProject")
+        Dim Forms As Object = MyProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Return CType(Forms.GetType().GetProperty(Name).GetValue(Forms), Form)
+    End Function
+
+    Private Shared Function Member(Target As Object, Name As String) As Object
+        Dim T As Type = Target.GetType()
+        Do
+            Dim F As FieldInfo = T.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If F IsNot Nothing Then Return F.GetValue(Target)
+            Dim P As PropertyInfo = T.GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If P IsNot Nothing Then Return P.GetValue(Target)
+            T = T.BaseType
+        Loop
+    End Function
+
+    Private Shared Function Calls(Target As Object, Name As String, ParamArray Args() As Object) As Object
+        Dim M As MethodInfo = Target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(x) x.Name = Name AndAlso x.GetParameters().Length = Args.Length)
+        Try
+            Return M.Invoke(Target, Args)
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
+        End Try
+    End Function
+
+    Private Shared Sub Click(Target As Object, Handler As String)
+        Calls(Target, Handler, Target, EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub WaitFor(Condition As Func(Of Boolean), What As String, Optional Ms As Integer = 5000)
+        Dim Watch As Stopwatch = Stopwatch.StartNew
+        Do Until Condition() OrElse Watch.ElapsedMilliseconds > Ms
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Loop
+        Assert.True(Condition(), "timed out waiting for " & What)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal boxes while Action runs: a message box is closed with Yes/OK and its
+    ''' text kept; a form the caller names is handed to OnForm.
+    ''' </summary>
+    Private Shared Function AnswerBoxes(Action As Action, Optional OnForm As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        Dim Texts As New List(Of String)
+        Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
+                                       Texts.Add(String.Join("|", F.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(F)))))
+                                       F.DialogResult = DialogResult.Yes
+                                       F.Close()
+                                   ElseIf OnForm IsNot Nothing AndAlso F.Visible Then
+                                       If OnForm(F) Then OnForm = Nothing
+                                   End If
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            Action()
+        Finally
+            T.Dispose()
+        End Try
+        Return Texts
+    End Function
+
+    ''' <summary>The main window, shown once (closing it ends the program).</summary>
+    Private Shared Function Main() As Form
+        Dim F As Form = Frm("frm89Main")
+        If Not F.Visible Then
+            F.Show()
+            WaitFor(Function() CBool(Member(Member(F, "_Dialog"), "Activated")), "main window shown")
+        End If
+        Return F
+    End Function
+
+    Private Shared Function LinkConfig() As Object
+        Return Member(Selronex.GlobalVariable._Config, "Link")
+    End Function
+
+    ''' <summary>
+    ''' Links the main window to Device by socket (btnLink), runs Script once the status is read,
+    ''' then disconnects with the same button. Link returns only after the disconnect.
+    ''' </summary>
+    Private Shared Sub Linked(Device As Device, Script As Action(Of Form))
+        Dim F As Form = Main()
+        With LinkConfig()
+            .IsSocketLinked = True
+            .IpAddress = "127.0.0.1"
+            .IpPort = Device.Port
+        End With
+        Dim Failure As Exception = Nothing
+        Dim Watch As Stopwatch = Stopwatch.StartNew
+        Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
+        ' The link loop (ProcComm) must go on until the status is read, so the script starts from a
+        ' later tick, not by waiting inside this one.
+        AddHandler T.Tick, Sub()
+                               If Not (Selronex.GlobalVariable._Stp.IsActivated AndAlso Device.Received("?10104") >= 2) AndAlso Watch.ElapsedMilliseconds < 5000 Then Return
+                               T.Stop()
+                               Try
+                                   Assert.True(Selronex.GlobalVariable._Stp.IsActivated, "linked")
+                                   Script(F)
+                               Catch ex As Exception
+                                   Failure = ex
+                               Finally
+                                   Click(F, "btnLink_Click")
+                               End Try
+                           End Sub
+        T.Start()
+        Click(F, "btnLink_Click")
+        T.Dispose()
+        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    Private Shared Function Ctl(F As Form, Name As String) As Control
+        Return CType(Member(F, Name), Control)
+    End Function
+
+#End Region
+
+#Region " Start "
+
+    <Fact>
+    Public Sub Start_SplashThenMainWindow_WithResources()
+        Ui(Sub()
+               Dim AppType As Type = GetType(Selronex.frm89Main).Assembly.GetType("Selronex.My.MyApplication")
+               Dim App As Object = Activator.CreateInstance(AppType, True)
+               Calls(App, "OnCreateSplashScreen")
+               Calls(App, "OnCreateMainForm")
+               Assert.IsType(Of Selronex.frm89Splash)(Member(App, "SplashScreen"))
+               Assert.Same(Frm("frm89Main"), Member(App, "MainForm"))
+
+               Dim Splash As Form = CType(Member(App, "SplashScreen"), Form)
+               Splash.Show()
+               Assert.NotNull(Splash.BackgroundImage)
+               Assert.StartsWith("Version ", Ctl(Splash, "lblVer").Text)
+               Splash.Close()
+
+               Dim F As Form = Main()
+               Assert.Equal("Link to >>", Ctl(F, "btnLink").Text)
+               Assert.NotNull(F.Icon)
+           End Sub)
+    End Sub
+
+#End Region
+
+#Region " Link and status "
+
+    <Fact>
+    Public Sub LinkBySocket_ShowsStatus_ThenUnlinks()
+        Using Device As New Device
+            ' Mode code of entry 3 (NORMAL), one warning bit, one message (code 1).
+            Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
+            Device.Stored("m") = Mode.ToString("X2") & "0001" & "01" & "01"
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      WaitFor(Function() Ctl(F, "lblLcdLo").Text.StartsWith("1/1 "), "message line")
+                                      Assert.Equal("Disconnect", Ctl(F, "btnLink").Text)
+                                      Assert.StartsWith("NORMAL", Ctl(F, "lblLcdUp").Text)
+                                      Assert.True(Ctl(F, "lblLcdWarn").Visible)
+                                      Assert.Contains("Warning Message:", Ctl(F, "lblWarnList").Text)
+                                  End Sub)
+                   Dim M As Form = Main()
+                   Assert.Equal("Link to >>", Ctl(M, "btnLink").Text)
+                   Assert.Equal(String.Empty, Ctl(M, "lblLcdUp").Text)
+                   Assert.True(Device.Received("?m") >= 2)
+               End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+End Class
