@@ -109,6 +109,9 @@ Public Class AmbTests
                         Assert.True(.Start(), .FailureMessage)
                         .SetAppLinked()
                         .SetActivated()
+                        ' frm89Main polls the run info once linked; the AMB forms wait on its AMB status.
+                        .Data.RunInfo89.IsReadRepeated = True
+                        .Enqueue(Stp.Protocol.ProcessIndex.ReadRunInfo89)
                     End With
                     Try
                         Body()
@@ -229,6 +232,95 @@ Public Class AmbTests
                     Ctl(Of Button)(Frm, "btnAmbTouchAndGo").PerformClick()
                     Assert.True(WaitFor(Function() Device.Received(" 3000E").Count = 2 AndAlso Lev.Enabled), "step 10")
                     Assert.Equal(2, Device.Received(" 3000D").Count)
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Test box details, handle console, memory"
+
+    <Fact>
+    Public Sub AmbTestBox_ShowsTheHandleWords_AndWritesTheEditedOnes()
+        Using Device As New StandIn(ScaleBlock, "@A29=0000" & "0105000400090100")
+            RunLinked(Device,
+                Sub()
+                    Dim Control As New frm89AmbControl()
+                    Control.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of GroupBox)(Control, "gbxTun").Enabled), "control")
+                    Run(Control, "btnTestBoxDetails_Click", Nothing, EventArgs.Empty)
+                    Dim Frm As frm89AmbTestBox = My.Forms.frm89AmbTestBox
+                    Dim Grid As DataGridView = Ctl(Of DataGridView)(Frm, "dgvTestBox")
+                    Dim Write As Button = Ctl(Of Button)(Frm, "btnWrite")
+                    Assert.True(WaitFor(Function() Write.Enabled AndAlso "0009".Equals(Grid(1, 2).Value)), "read")
+                    Assert.Equal("261", Grid(2, 0).Value)
+
+                    Grid(1, 15).Value = "ff"
+                    Write.PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" @AA9").Count = 1 AndAlso Device.Received("?@A29").Count = 3 AndAlso Write.Enabled), "write")
+                    Assert.StartsWith(" @AA9" & "0105000400090100" & New String("0"c, 44) & "00FF", Device.Received(" @AA9")(0))
+                    Assert.Equal("255", Grid(2, 15).Value)
+                    ' A word that is not 16-bit hex is refused before anything is sent.
+                    Grid(1, 3).Value = "12345"
+                    Write.PerformClick()
+                    Assert.Equal(1, Device.Received(" @AA9").Count)
+                    Frm.Close()
+                    Control.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AmbHandleConsole_SendsTheRowOfTheClickedButton_AndShowsTheAnswer()
+        Using Device As New StandIn(ScaleBlock, "@A21=0000" & "0010FFF0")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89AmbHandle()
+                    Frm.Show()
+                    Dim Grid As DataGridView = Ctl(Of DataGridView)(Frm, "dgvAmbHandle")
+                    Assert.True(WaitFor(Function() Grid.Enabled), "open")
+                    ' Row 3 reads the position handle; row 1 holds the echo-back write parameter.
+                    Run(Frm, "dgvAmbHandle_CellClick", Grid, New DataGridViewCellEventArgs(3, 3))
+                    Assert.True(WaitFor(Function() Grid.Enabled AndAlso CStr(Grid(2, 3).Value).Length > 0), "read")
+                    Assert.StartsWith("2100" & "0000" & "0010FFF0", CStr(Grid(2, 3).Value))
+                    Grid(2, 1).Value = "1234"
+                    Run(Frm, "dgvAmbHandle_CellClick", Grid, New DataGridViewCellEventArgs(3, 1))
+                    Assert.True(WaitFor(Function() Grid.Enabled AndAlso CStr(Grid(2, 2).Value).Length > 0), "write")
+                    Assert.Equal(" @AA01234" & Stp.Protocol.AmbHandle.Base.Checksum("A01234"), Device.Received(" @AA0")(0))
+                    Assert.StartsWith("A000" & "0000" & "1234", CStr(Grid(2, 2).Value))
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AmbMemory_DumpsWordsFromTheAddress_AndWritesAnEditedWord()
+        Using Device As New StandIn(ScaleBlock, "@A@000100=41424344" & "0000803F")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89AmbMemory()
+                    Frm.Show()
+                    Dim Dump As Button = Ctl(Of Button)(Frm, "btnLoadDump")
+                    Assert.True(WaitFor(Function() Dump.Enabled), "open")
+                    Ctl(Of NumericUpDown)(Frm, "nudDumpAddr").Value = &H100
+                    Ctl(Of NumericUpDown)(Frm, "nudDumpInc").Value = 1
+                    Ctl(Of NumericUpDown)(Frm, "nudDumpLen").Value = 4
+                    Dump.PerformClick()
+                    Dim Grid As DataGridView = Ctl(Of DataGridView)(Frm, "dgvDump")
+                    Assert.True(WaitFor(Function() Dump.Enabled AndAlso Grid.RowCount >= 4 AndAlso "4344".Equals(Grid(1, 1).Value)), "dump")
+                    ' Address, hex, characters, and the long of words 2 and 3 (0x3F800000 = 1.0).
+                    Assert.Equal("000100", Grid(0, 0).Value)
+                    Assert.Equal("4142", Grid(1, 0).Value)
+                    Assert.StartsWith(" @AA6" & "0100" & "0000" & "0004" & "0001" & "0001", Device.Received(" @AA6")(0))
+
+                    Ctl(Of NumericUpDown)(Frm, "nudEditAddr0").Value = &H101
+                    Dim Apply As Button = Ctl(Of Button)(Frm, "btnApplyEdit")
+                    Ctl(Of NumericUpDown)(Frm, "nudEditDec0").Value = &H55AA
+                    Apply.PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" @AA5").Count = 1 AndAlso Apply.Enabled), "edit")
+                    Assert.StartsWith(" @AA4" & "0101" & "0000" & "0001" & "0000" & "0001", Device.Received(" @AA4")(0))
+                    Assert.StartsWith(" @AA5" & "55AA", Device.Received(" @AA5")(0))
                     Frm.Close()
                 End Sub)
         End Using
