@@ -57,8 +57,6 @@ Partial Public Class frm89Eeprom
             .DrawMode = System.Windows.Forms.TabDrawMode.OwnerDrawFixed
         End With
 
-        Call SetTabItem(False)
-
         ' The address and hex lists are indexed by the group box count, so each of them must hold
         ' at least as many entries as _gbxEdit by the time this loop runs.
         For Index As Integer = 0 To Me._gbxEdit.Count - 1
@@ -103,6 +101,10 @@ Partial Public Class frm89Eeprom
             ' side.
             .Location = New Point(460, Me.dgvMap0.Top)
         End With
+
+        ' The tabs come after the grids: adding the first tab selects it at once (under Mono), and
+        ' the selection draws the page into both grids.
+        Call SetTabItem(False)
 
         ' The tab jump buttons sit just right of the tab control and start hidden.
         With Me.btnTabFirst

@@ -250,7 +250,7 @@ Public Class AmbTests
                     Control.Show()
                     Assert.True(WaitFor(Function() Ctl(Of GroupBox)(Control, "gbxTun").Enabled), "control")
                     Run(Control, "btnTestBoxDetails_Click", Nothing, EventArgs.Empty)
-                    Dim Frm As frm89AmbTestBox = My.Forms.frm89AmbTestBox
+                    Dim Frm As frm89AmbTestBox = Application.OpenForms.OfType(Of frm89AmbTestBox)().Single()
                     Dim Grid As DataGridView = Ctl(Of DataGridView)(Frm, "dgvTestBox")
                     Dim Write As Button = Ctl(Of Button)(Frm, "btnWrite")
                     Assert.True(WaitFor(Function() Write.Enabled AndAlso "0009".Equals(Grid(1, 2).Value)), "read")

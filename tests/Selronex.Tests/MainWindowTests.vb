@@ -335,4 +335,357 @@ Public Class MainWindowTests
 
 #End Region
 
+#Region " Operation "
+
+    <Fact>
+    Public Sub PumpStartStopReset_WriteOperationCommands_NakShowsInvalidStart()
+        Using Device As New Device
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      For Each Handler As String In {"tsmiOprPumpStart_Click", "tsmiOprPumpStop_Click", "tsmiOprPumpReset_Click"}
+                                          Dim Before As Integer = Device.Received(" E")
+                                          Click(F, Handler)
+                                          WaitFor(Function() Device.Received(" E") > Before AndAlso F.Cursor = Cursors.Default, Handler)
+                                      Next
+                                      With Selronex.GlobalVariable._Stp.Data.PumpOperation
+                                          Assert.Equal(New String() {" E" & .StartCode, " E" & .StopCode, " E" & .ResetCode}, Device.Commands.Where(Function(c) c.StartsWith(" E")).ToArray)
+                                      End With
+                                      ' A refused start shows its message on the lower line and holds it there.
+                                      Device.Refused.Add("E")
+                                      Click(F, "tsmiOprPumpStart_Click")
+                                      WaitFor(Function() Ctl(F, "lblLcdLo").Text = Selronex.Stp.Defined.ShortMessage.InvalidStart, "invalid start shown")
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecondSpeedOnOff_AndTuning_WriteTheirCommands()
+        Using Device As New Device
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Click(F, "tsmiOprSpd2nd_Click")
+                                      WaitFor(Function() Device.Received(" 00015") = 1 AndAlso F.Cursor = Cursors.Default, "second speed on")
+                                      Dim OnParam As String = Device.Stored("00015")
+                                      Click(F, "tsmiOprSpdOrg_Click")
+                                      WaitFor(Function() Device.Received(" 00015") = 2 AndAlso F.Cursor = Cursors.Default, "second speed off")
+                                      Assert.NotEqual(OnParam, Device.Stored("00015"))
+                                      Click(F, "tsmiOprPumpTun_Click")
+                                      WaitFor(Function() Device.Received(" 30009") = 1 AndAlso F.Cursor = Cursors.Default, "tuning")
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ServiceKeyEnterExit_ReadThenWriteKey()
+        Using Device As New Device
+            Device.Stored("90100") = "1234"
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Click(F, "tsmiOptServEnter_Click")
+                                      WaitFor(Function() Device.Received(" 90100") = 1 AndAlso F.Cursor = Cursors.Default, "service key enter")
+                                      Assert.Equal(1, Device.Received("?90100"))
+                                      Click(F, "tsmiOptServExit_Click")
+                                      WaitFor(Function() Device.Received(" 90100") = 2 AndAlso F.Cursor = Cursors.Default, "service key exit")
+                                      Assert.Equal(1, Device.Received("?90100"))
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PauseResume_StopsAndRestartsPolling()
+        Using Device As New Device
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Click(F, "tsmiOprCommPause_Click")
+                                      Assert.True(Selronex.GlobalVariable._Stp.IsCommPaused)
+                                      Dim Sw As Stopwatch = Stopwatch.StartNew
+                                      WaitFor(Function() Sw.ElapsedMilliseconds > 200, "pause settles")
+                                      Dim Count As Integer = Device.Received("?m")
+                                      Sw.Restart()
+                                      WaitFor(Function() Sw.ElapsedMilliseconds > 400, "paused")
+                                      Assert.Equal(Count, Device.Received("?m"))
+                                      Click(F, "tsmiOprCommResume_Click")
+                                      Assert.False(Selronex.GlobalVariable._Stp.IsCommPaused)
+                                      WaitFor(Function() Device.Received("?m") > Count, "polling resumed")
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Stopwatch_RunsAndStops()
+        Ui(Sub()
+               Dim F As Form = Main()
+               Dim Worker As System.ComponentModel.BackgroundWorker = CType(Member(F, "bgwStw"), System.ComponentModel.BackgroundWorker)
+               Click(F, "btnStw_Click")
+               WaitFor(Function() Ctl(F, "lblStw").Text <> "00''00'00.000", "stopwatch counting")
+               Click(F, "btnStw_Click")
+               WaitFor(Function() Not Worker.IsBusy AndAlso Ctl(F, "btnStw").Enabled, "stopwatch stopped")
+               Dim Shown As String = Ctl(F, "lblStw").Text
+               Thread.Sleep(100)
+               Application.DoEvents()
+               Assert.Equal(Shown, Ctl(F, "lblStw").Text)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ManualSend_SendsRawTextAndShowsAnswer()
+        Using Device As New Device
+            Device.Stored("e") = "00FA"
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Ctl(F, "cboManu00").Text = "?e"
+                                      Calls(F, "SendManual", 0)
+                                      WaitFor(Function() Ctl(F, "txtManu00").Text <> String.Empty, "manual answer")
+                                      Assert.Equal(1, Device.Received("?e"))
+                                      Assert.Contains(" e00FA", Ctl(F, "txtManu00").Text)
+                                      Assert.True(Ctl(F, "btnManu00").Enabled)
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' With the pump's keep-running function on, unlinking asks first; No keeps the link.
+    ''' </summary>
+    <Fact>
+    Public Sub Disconnect_WithKeepRunning_AsksConfirmation()
+        Using Device As New Device
+            ' Where RunInfo89 reads SpvActivatedFunction, found through the library's own parser.
+            Dim Data As String = Nothing
+            For i As Integer = 0 To 400
+                Dim Probe As String = New String("0"c, i) & "0002"
+                Dim Info As New Selronex.Stp.Protocol.N1.RunInfo89
+                If Info.SetReadReceived(" 10104" & Probe.PadRight(404, "0"c)) AndAlso (Info.SpvActivatedFunction.Unsigned And 2) = 2 Then
+                    Data = Probe
+                    Exit For
+                End If
+            Next
+            Assert.NotNull(Data)
+            Device.Stored("10104") = Data
+            Ui(Sub()
+                   Dim Asked As Integer = 0
+                   Linked(Device, Sub(F)
+                                      AnswerBoxes(Sub()
+                                                      Click(F, "btnLink_Click")
+                                                      Assert.Equal("Disconnect", Ctl(F, "btnLink").Text)
+                                                      Assert.False(Selronex.GlobalVariable._Stp.IsAborted)
+                                                  End Sub,
+                                                  Function(Box)
+                                                      If TypeOf Box Is Selronex.frm89Message Then
+                                                          Asked += 1
+                                                          Click(Box, "btnNo_Click")
+                                                          Return True
+                                                      End If
+                                                      Return False
+                                                  End Function)
+                                      Assert.Equal(1, Asked)
+                                      ' The harness unlinks next: Yes lets it go.
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region " Dialogs "
+
+    <Fact>
+    Public Sub About_ShowsVersionAndWarning()
+        Ui(Sub()
+               Dim About As Form = Frm("frm89About")
+               About.Show()
+               Assert.StartsWith("Version ", Ctl(About, "lblVer").Text)
+               Assert.Equal(Selronex.Tellerix.Identity.Legal.Warning, Ctl(About, "lblWarn").Text)
+               Assert.NotNull(About.BackgroundImage)
+               About.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PcConfig_ConnectionTest_ReportsApplication_AndRefusedLink()
+        Using Device As New Device
+            Ui(Sub()
+                   Main()
+                   Dim Cfg As Form = Frm("frm89Config")
+                   Cfg.Show()
+                   CType(Ctl(Cfg, "rbtDevSck"), RadioButton).Checked = True
+                   Ctl(Cfg, "txtSckAddr").Text = "127.0.0.1"
+                   Ctl(Cfg, "txtSckPort").Text = Device.Port.ToString
+                   Dim Texts As List(Of String) = AnswerBoxes(Sub() Click(Cfg, "btnTest_Click"))
+                   Assert.Contains(Texts, Function(t) t.Contains("Succeeded"))
+                   Assert.Equal(1, Device.Received("?T"))
+                   ' A port nothing listens on: the open fails and says so.
+                   Dim Free As New TcpListener(IPAddress.Loopback, 0)
+                   Free.Start()
+                   Ctl(Cfg, "txtSckPort").Text = CType(Free.LocalEndpoint, IPEndPoint).Port.ToString
+                   Free.Stop()
+                   Texts = AnswerBoxes(Sub() Click(Cfg, "btnTest_Click"))
+                   Assert.Single(Texts)
+                   Assert.DoesNotContain(Texts, Function(t) t.Contains("Succeeded"))
+                   Cfg.Close()
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Password_CtrlShiftZInPcConfig_RefusesWrongPassword()
+        Ui(Sub()
+               Main()
+               Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
+               Dim Cfg As Form = Frm("frm89Config")
+               Cfg.Show()
+               Dim Shown As Boolean = False
+               Dim Texts As List(Of String) = AnswerBoxes(
+                   Sub() Calls(Cfg, "frmObj_KeyDown", Cfg, New KeyEventArgs(Keys.Z Or Keys.Control Or Keys.Shift)),
+                   Function(Box)
+                       If TypeOf Box Is Selronex.frm89Pw Then
+                           If Not Shown Then
+                               Shown = True
+                               Ctl(Box, "txtPw").Text = "not the password"
+                               Click(Box, "btnReg_Click")
+                               Return False
+                           End If
+                           Box.Close()
+                           Return True
+                       End If
+                       Return False
+                   End Function)
+               Assert.True(Shown)
+               Assert.Contains(Texts, Function(t) t.Contains(Selronex.Stp.Defined.ShortMessage.InvalidPassword))
+               Assert.False(Selronex.GlobalVariable._IsAdminMode)
+               Assert.Equal(ServiceMode, Selronex.GlobalVariable._IsServiceMode)
+               Cfg.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MessageList_ShowsCountsOfTheStatus()
+        Using Device As New Device
+            Device.Stored("m") = "00" & "0003" & "02" & "01" & "02"
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Dim List As Form = Frm("frm89MessageList")
+                                      List.Show()
+                                      Dim Msg As ToolStripItem = CType(Member(List, "tsslMsg"), ToolStripItem)
+                                      WaitFor(Function() Msg.Text.Contains("Number Of Message = 2"), "message counts")
+                                      Assert.Contains("Number Of Warning = 2", Msg.Text)
+                                      List.Close()
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutput()
+        Using Device As New Device
+            Device.Stored("L") = "05"
+            Ui(Sub()
+                   Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
+                   Try
+                       Linked(Device, Sub(F)
+                                          ' Alt+E opens nothing outside service mode.
+                                          Selronex.GlobalVariable._IsServiceMode = False
+                                          Calls(F, "LoadDialogByKeyCode", Keys.E)
+                                          Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(x) TypeOf x Is Selronex.frm89Protocol)
+                                          Selronex.GlobalVariable._IsServiceMode = True
+                                          Calls(F, "LoadDialogByKeyCode", Keys.E)
+                                          Dim Panel As Form = Application.OpenForms.Cast(Of Form).Single(Function(x) TypeOf x Is Selronex.frm89Protocol)
+                                          Click(Panel, "btnReadLed_Click")
+                                          WaitFor(Function() Ctl(Panel, "lblLedVal").Text <> String.Empty, "LED value")
+                                          Assert.Equal(1, Device.Received("?L"))
+                                          Panel.Close()
+                                      End Sub)
+                   Finally
+                       Selronex.GlobalVariable._IsServiceMode = ServiceMode
+                   End Try
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Diagnostic_SavesHistoryAndFailureRecorder()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "h7diag" & Guid.NewGuid.ToString("N"))
+        Using Device As New Device
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Dim Diag As Form = Frm("frm89Diagnostic")
+                                      Diag.Show()
+                                      With Member(Selronex.GlobalVariable._Config, "Diagnostic")
+                                          .FolderPathHistoryInfo = Folder
+                                          .FolderPathFailureRecorder = Folder
+                                      End With
+                                      Click(Diag, "btnHistRead_Click")
+                                      WaitFor(Function() Ctl(Diag, "btnHistRead").Enabled, "history read")
+                                      Assert.Equal(3, Device.Received("?1000A"))
+                                      Dim Saved As String = Ctl(Diag, "lblMsg").Text
+                                      Assert.True(File.Exists(Saved), Saved)
+                                      Assert.StartsWith("No,Data", File.ReadAllText(Saved))
+
+                                      Click(Diag, "btnFailRecRead_Click")
+                                      WaitFor(Function() Ctl(Diag, "btnFailRecRead").Enabled, "failure recorder read")
+                                      Saved = Ctl(Diag, "lblMsg").Text
+                                      Assert.True(File.Exists(Saved), Saved)
+                                      Assert.StartsWith("List,Data", File.ReadAllText(Saved))
+                                      Diag.Close()
+                                  End Sub)
+               End Sub)
+        End Using
+        Directory.Delete(Folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub Diagnostic_WithoutLink_ReadsNothing()
+        Ui(Sub()
+               Main()
+               Dim Diag As Form = Frm("frm89Diagnostic")
+               Diag.Show()
+               Click(Diag, "btnHistRead_Click")
+               Assert.Equal(Selronex.Stp.Defined.ShortMessage.NoCommunication, Ctl(Diag, "lblMsg").Text)
+               Assert.True(Ctl(Diag, "btnHistRead").Enabled)
+               Diag.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Camera_TakesAndSavesPictureOfMainWindow()
+        Dim Target As String = Path.Combine(Path.GetTempPath(), "h7cam" & Guid.NewGuid.ToString("N"), "shot.png")
+        Ui(Sub()
+               Dim F As Form = Main()
+               Dim Cam As Form = Frm("frm89Camera")
+               Cam.Show()
+               Dim Pic As PictureBox = CType(Ctl(Cam, "picView"), PictureBox)
+               Assert.Equal(F.Size, Pic.Image.Size)
+               Assert.Equal(Target, Calls(Cam, "SaveImage", Target))
+               Using Img As System.Drawing.Image = System.Drawing.Image.FromFile(Target)
+                   Assert.Equal(F.Size, Img.Size)
+               End Using
+               Cam.Close()
+           End Sub)
+        Directory.Delete(Path.GetDirectoryName(Target), True)
+    End Sub
+
+    <Fact>
+    Public Sub UserOption_ReadsFiveBlocks_AndWritesOperationPort()
+        Using Device As New Device
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Dim Opt As Form = Frm("frm89UserOption")
+                                      Opt.Show()
+                                      For Each Cmd As String In {"?90009", "?00010", "?00014", "?70013", "?70015"}
+                                          WaitFor(Function() Device.Received(Cmd) >= 1, Cmd)
+                                      Next
+                                      Click(Opt, "tsmiDbg5_Click")
+                                      WaitFor(Function() Device.Received(" 90009") = 1, "operation port write")
+                                      Opt.Close()
+                                  End Sub)
+               End Sub)
+        End Using
+    End Sub
+
+#End Region
+
 End Class

@@ -79,6 +79,13 @@ Public Class MotorTests
             End SyncLock
         End Function
 
+        ''' <summary>Every command received, for failure messages.</summary>
+        Public Overrides Function ToString() As String
+            SyncLock _Received
+                Return String.Join(" | ", _Received)
+            End SyncLock
+        End Function
+
         Public Sub Dispose() Implements IDisposable.Dispose
             Try
                 If Not _Process.HasExited Then _Process.Kill()
@@ -235,16 +242,19 @@ Public Class MotorTests
 
     <Fact>
     Public Sub DebugValue_PollsTheRawValues_AndWritesTheMessageLength()
-        Using Device As New StandIn("e=00FA", "D=0123004501F4001E0BB80BB80064")
+        ' "[": 5 peaks and 10 currents (bytes), TMS and motor temperature, link, speeds, pump ID,
+        ' three sensitivities, a spare word and the controller temperature.
+        Dim Measure As String = "[=" & New String("0"c, 30) & "01230045" & "0000" & "0000" & "00" & "0000" & "000A000A000A" & "0000" & "0030"
+        Using Device As New StandIn("e=00FA", "D=4B2D640A0BB8140BB8", Measure)
             RunLinked(Device,
                 Sub()
                     Dim Frm As New frm89DebugValue()
                     Frm.Show()
-                    Assert.True(WaitFor(Function() Ctl(Of Label)(Frm, "lblETempMtr").Text = "250" AndAlso Ctl(Of Label)(Frm, "lblDPumpId").Text.Length > 0))
+                    Assert.True(WaitFor(Function() Ctl(Of Label)(Frm, "lblETempMtr").Text = "250" AndAlso Ctl(Of Label)(Frm, "lblDPumpId").Text.Length > 0), Device.ToString())
                     ' The reads repeat while the monitor is open.
                     Assert.True(WaitFor(Function() Device.Received("?e").Count >= 2))
-                    Assert.Equal(1, Device.Received("?[").Count)
-                    Assert.Equal("291", Ctl(Of Label)(Frm, "lblDTempTms").Text)
+                    Assert.Equal("75", Ctl(Of Label)(Frm, "lblDTempTms").Text)
+                    Assert.Equal("291", Ctl(Of Label)(Frm, "lblSyTempTms").Text)
 
                     Ctl(Of NumericUpDown)(Frm, "nudLenMsg0").Value = 18
                     Ctl(Of NumericUpDown)(Frm, "nudLenMsg1").Value = 5

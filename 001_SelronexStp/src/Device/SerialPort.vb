@@ -13,6 +13,7 @@ Public Class SerialPort
 
     Private _Settings As New SerialPortSettings
     Private WithEvents _Device As New System.IO.Ports.SerialPort
+    Private _Poll As Thread
 
 #End Region
 
@@ -31,14 +32,16 @@ Public Class SerialPort
         Try
 
             ' Reads exactly what is waiting now. Later bytes raise another event because the
-            ' threshold is 1.
-            Dim cnt As Integer = _Device.BytesToRead
-            Dim Buf(0) As Byte
-            Array.Resize(Buf, cnt)
-            _Device.Read(Buf, 0, cnt)
-            For i As Integer = 0 To cnt - 1
-                _Rcv.Enqueue(Buf(i))
-            Next
+            ' threshold is 1. The lock keeps the event and the poll from reading at once.
+            SyncLock _Device
+                Dim cnt As Integer = _Device.BytesToRead
+                Dim Buf(0) As Byte
+                Array.Resize(Buf, cnt)
+                _Device.Read(Buf, 0, cnt)
+                For i As Integer = 0 To cnt - 1
+                    _Rcv.Enqueue(Buf(i))
+                Next
+            End SyncLock
             RaiseReceivedEvent()
 
         Catch ex As Exception
@@ -48,6 +51,20 @@ Public Class SerialPort
 
         End Try
 
+    End Sub
+    ''' <summary>
+    ''' Mono never raises DataReceived, so this thread, started by Open, polls BytesToRead as
+    ''' Device.Socket's worker does and hands waiting bytes to the same handler. It ends when the
+    ''' port closes.
+    ''' </summary>
+    Private Sub PollReceived()
+        Try
+            Do While _Device.IsOpen
+                If _Device.BytesToRead > 0 Then Device_DataReceived(_Device, Nothing)
+                Thread.Sleep(1)
+            Loop
+        Catch ex As Exception
+        End Try
     End Sub
 
 #End Region
@@ -120,9 +137,9 @@ Public Class SerialPort
         Try
 
             If _Device.IsOpen Then _Device.Close()
+            If _Poll IsNot Nothing Then _Poll.Join()
             With _Device
                 .Encoding = System.Text.Encoding.ASCII
-                .ReceivedBytesThreshold = 1
                 .PortName = _Settings.PortName
                 .BaudRate = _Settings.BaudRate
                 .DataBits = _Settings.DataBits
@@ -131,6 +148,8 @@ Public Class SerialPort
                 .Handshake = _Settings.HandShake
                 .Open()
             End With
+            _Poll = New Thread(AddressOf PollReceived) With {.IsBackground = True}
+            _Poll.Start()
             Return True
 
         Catch ex As Exception
