@@ -313,6 +313,8 @@ Partial Class frm89AmbScopeOsc
             UpdateMessage(Stp.Defined.ShortMessage.NoCommunication, True)
         Else
             _Dialog.Activated = True
+            ' Opened while linked, the dialog loads as Comm_Activated would start it.
+            BeginCommProc()
         End If
     End Sub
 

@@ -1067,7 +1067,7 @@ Partial Public Class frm89Config
 
         End If
 
-        _Stp.SendOnce(Protocol.ProcessIndex.ReadTest, 1000)
+        _Stp.SendOnce(Protocol.ProcessIndex.WriteTest, 1000)
 
         Dim val As Boolean = True
 

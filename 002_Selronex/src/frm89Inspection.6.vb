@@ -238,8 +238,9 @@ Partial Public Class frm89Inspection
         Friend Shared ReadOnly Property DgvWidthItemSt(Index As Integer) As Integer
             Get
                 Select Case Index
-                    ' Column 0 holds the bit number and has zero width.
-                    Case 0 : Return 0
+                    ' Column 0 holds the bit number. It is hidden, at the least width a column may
+                    ' have.
+                    Case 0 : Return 5
                     Case 1 : Return 100
                     Case 2, 3 : Return 75
                     Case 4, 5 : Return 50
@@ -249,7 +250,7 @@ Partial Public Class frm89Inspection
         Friend Shared ReadOnly Property DgvWidthItemLed(Index As Integer) As Integer
             Get
                 Select Case Index
-                    Case 0 : Return 0
+                    Case 0 : Return 5
                     Case 1 : Return 100
                     Case 2 : Return 75
                     Case 3, 4, 5, 6 : Return 50
@@ -282,15 +283,15 @@ Partial Public Class frm89Inspection
         End Property
         Friend Shared ReadOnly Property DgvWidthObjRemOut As Integer
             Get
-                ' 3 + 0 + 100 + 75 + 75 + 50 + 50 = 353. The input grids use only the first four
-                ' columns, giving 253.
+                ' 3 + 5 + 100 + 75 + 75 + 50 + 50 = 358. The input grids use only the first four
+                ' columns, giving 258.
                 Dim width As Integer = DgvWidthItemSt(0) + DgvWidthItemSt(1) + DgvWidthItemSt(2) + DgvWidthItemSt(3) + DgvWidthItemSt(4) + DgvWidthItemSt(5)
                 Return 3 + width
             End Get
         End Property
         Friend Shared ReadOnly Property DgvWidthObjLedOut As Integer
             Get
-                ' 3 + 0 + 100 + 75 + 4 * 50 = 378.
+                ' 3 + 5 + 100 + 75 + 4 * 50 = 383.
                 Dim width As Integer = DgvWidthItemLed(0) + DgvWidthItemLed(1) + DgvWidthItemLed(2) + DgvWidthItemLed(3) + DgvWidthItemLed(4) + DgvWidthItemLed(5) + DgvWidthItemLed(6)
                 Return 3 + width
             End Get

@@ -7,7 +7,9 @@
 '   "0" to the length that the command's class reads (Commands.txt);
 ' - ">" (memory), 90005 (RAM image) and 90006/90007 (EEPROM) read and write byte memory maps
 '   by address;
-' - "T" answers as the application, or with --loader as the loader;
+' - "T" answers as the application, or with --loader as the loader; a loader boot command makes it
+'   the loader, and the loaders take the firmware transfers of Firmware.TransM3, TransC28 and
+'   TransH8 (see "Loaders" below), storing what is written;
 ' - AMB "@A" handles keep blocks of 18 words; the data handles read and write a word memory at
 '   the address set by the data-setting handles;
 ' - an unknown command answers NAK. Every exchange is printed.
@@ -50,6 +52,12 @@ Module Program
     Private Const RUN_INFO As String = "10104"
     Private Const AMB_STATUS_AT As Integer = 7 * 4
     Private _IsLoader As Boolean
+    ''' <summary>T answers as the loader from the start (--loader); each new link starts so again.</summary>
+    Private _IsLoaderAtStart As Boolean
+    ''' <summary>Raw loader that takes the bytes instead of the command framing: "M3" or "C28", else Nothing.</summary>
+    Private _RawLoader As String
+    ''' <summary>Next flash address of an M3 download; C28 bytes are stored one after another from 0.</summary>
+    Private _FlashAddress As Long
 
     Function Main(ByVal args() As String) As Integer
         Console.WriteLine("DeviceStandIn - a stand-in for the pump controller device, not the device itself.")
@@ -68,6 +76,7 @@ Module Program
                 dataFile = args(i)
             End If
         Next
+        _IsLoaderAtStart = _IsLoader
         LoadCommands(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Commands.txt"))
         If dataFile IsNot Nothing Then LoadData(dataFile)
 
@@ -83,6 +92,8 @@ Module Program
                 Catch ex As SocketException
                 End Try
                 Console.WriteLine("== link closed")
+                _IsLoader = _IsLoaderAtStart
+                _RawLoader = Nothing
             End Using
         Loop
     End Function
@@ -174,18 +185,25 @@ Module Program
 
 #Region "Framing (as Protocol.Transmission.Layer writes it)"
     ''' <summary>
-    ''' Commands end with CR. ACK/NAK bytes (the master's answer to a block) and stray LF between
-    ''' commands are skipped.
+    ''' Commands end with CR. ACK/NAK bytes (the master's answer to a block) and stray LF or NUL
+    ''' between commands are skipped. A raw loader (M3, C28) takes the bytes instead; as the loader,
+    ''' an STX where a command starts begins an H8 block.
     ''' </summary>
     Private Sub Serve(ByVal Stream As NetworkStream)
         Dim line As New List(Of Byte)
         Do
             Dim b As Integer = Stream.ReadByte()
             If b < 0 Then Exit Sub
-            If b = CR Then
+            If _RawLoader = "M3" Then
+                LoaderPacketM3(Stream, b)
+            ElseIf _RawLoader = "C28" Then
+                LoaderEchoC28(Stream, CByte(b))
+            ElseIf b = STX AndAlso line.Count = 0 AndAlso _IsLoader Then
+                LoaderBlockH8(Stream)
+            ElseIf b = CR Then
                 If line.Count > 0 Then Exchange(Stream, _Latin1.GetString(line.ToArray()))
                 line.Clear()
-            ElseIf b <> ACK AndAlso b <> NAK AndAlso b <> LF Then
+            ElseIf b <> ACK AndAlso b <> NAK AndAlso b <> LF AndAlso b <> 0 Then
                 line.Add(CByte(b))
             End If
         Loop
@@ -277,6 +295,100 @@ Module Program
     End Function
 #End Region
 
+#Region "Loaders (Firmware.TransM3, TransC28, TransH8)"
+    ''' <summary>
+    ''' M3 flash writer: a packet is size, checksum (low byte of the sum from the command on),
+    ''' command, payload. It answers 00 CC (ACK) or 00 33 (NAK). 21 download sets the address
+    ''' (4 bytes, big-endian) and size; 24 stores its data there; 25 reset ends the mode.
+    ''' </summary>
+    Private Sub LoaderPacketM3(ByVal Stream As NetworkStream, ByVal Size As Integer)
+        Dim packet As New List(Of Byte) From {CByte(Size)}
+        Do While packet.Count < Size
+            Dim b As Integer = Stream.ReadByte()
+            If b < 0 Then Exit Sub
+            packet.Add(CByte(b))
+        Loop
+        Dim sum As Integer = 0
+        For i As Integer = 2 To packet.Count - 1
+            sum += packet(i)
+        Next
+        Dim ok As Boolean = Size >= 3 AndAlso (sum And &HFF) = packet(1) AndAlso packet(2) >= &H20 AndAlso packet(2) <= &H25
+        If ok AndAlso packet(2) = &H21 Then
+            _FlashAddress = BigEndian(packet, 3)
+        ElseIf ok AndAlso packet(2) = &H24 Then
+            For i As Integer = 3 To packet.Count - 1
+                GetMap("FLASH")(_FlashAddress) = packet(i)
+                _FlashAddress += 1
+            Next
+        End If
+        Stream.Write(New Byte() {0, If(ok, CByte(&HCC), CByte(&H33))}, 0, 2)
+        Console.WriteLine("<- [M3 loader] {0}", HexBytes(packet, 0, packet.Count))
+        Console.WriteLine("-> 00 {0}", If(ok, "CC", "33"))
+        If ok AndAlso packet(2) = &H25 Then
+            Console.WriteLine("== M3 reset: {0} flash bytes stored", GetMap("FLASH").Count)
+            _RawLoader = Nothing
+            _IsLoader = _IsLoaderAtStart
+        End If
+    End Sub
+
+    ''' <summary>C28 boot loader: every byte is echoed and stored in order.</summary>
+    Private Sub LoaderEchoC28(ByVal Stream As NetworkStream, ByVal Value As Byte)
+        Stream.Write(New Byte() {Value}, 0, 1)
+        GetMap("C28")(_FlashAddress) = Value
+        _FlashAddress += 1
+        Console.WriteLine("<- [C28 loader] {0:X2} -> {0:X2}", Value)
+    End Sub
+
+    ''' <summary>
+    ''' H8 loader block of 526 bytes: STX, SOH, block number and total (2 bytes each), address
+    ''' (4), 512 data bytes, NUL, ETB (ETX on the last), CRC-16 (reflected A001, seed FFFF, low
+    ''' byte first) over bytes 0 to 523. The data is stored at the address; the answer is ACK (NAK
+    ''' for a bad block) + SOH, block number and total. The last block ends the loader.
+    ''' </summary>
+    Private Sub LoaderBlockH8(ByVal Stream As NetworkStream)
+        Dim block As New List(Of Byte) From {STX}
+        Do While block.Count < 526
+            Dim b As Integer = Stream.ReadByte()
+            If b < 0 Then Exit Sub
+            block.Add(CByte(b))
+        Loop
+        Dim crc As Integer = &HFFFF
+        For i As Integer = 0 To 523
+            crc = crc Xor block(i)
+            For j As Integer = 0 To 7
+                crc = If((crc And 1) = 1, (crc >> 1) Xor &HA001, crc >> 1)
+            Next
+        Next
+        Dim ok As Boolean = block(1) = &H1 AndAlso block(524) = (crc And &HFF) AndAlso block(525) = (crc >> 8)
+        If ok Then
+            Dim address As Long = BigEndian(block, 6)
+            For i As Integer = 0 To 511
+                GetMap("FLASH")(address + i) = block(10 + i)
+            Next
+        End If
+        Dim answer() As Byte = {If(ok, ACK, NAK), block(1), block(2), block(3), block(4), block(5)}
+        Stream.Write(answer, 0, answer.Length)
+        Console.WriteLine("<- [H8 loader] block {0}/{1} at {2:X8}", block(2) * 256 + block(3), block(4) * 256 + block(5), BigEndian(block, 6))
+        Console.WriteLine("-> {0}", HexBytes(New List(Of Byte)(answer), 0, answer.Length))
+        If ok AndAlso block(523) = ETX Then
+            Console.WriteLine("== H8 last block: {0} flash bytes stored", GetMap("FLASH").Count)
+            _IsLoader = _IsLoaderAtStart
+        End If
+    End Sub
+
+    Private Function BigEndian(ByVal Bytes As List(Of Byte), ByVal Index As Integer) As Long
+        Return CLng(Bytes(Index)) << 24 Or CLng(Bytes(Index + 1)) << 16 Or CLng(Bytes(Index + 2)) << 8 Or Bytes(Index + 3)
+    End Function
+
+    Private Function HexBytes(ByVal Bytes As List(Of Byte), ByVal Index As Integer, ByVal Count As Integer) As String
+        Dim sb As New StringBuilder
+        For i As Integer = Index To Index + Count - 1
+            sb.Append(Bytes(i).ToString("X2")).Append(" "c)
+        Next
+        Return sb.ToString().TrimEnd()
+    End Function
+#End Region
+
 #Region "Answers"
     ''' <summary>
     ''' Applies the rules to one command text. Returns False for NAK; Answer stays Nothing for ACK.
@@ -312,6 +424,25 @@ Module Program
                 ' Address (4), then size (2) of a read or the data of a write.
                 Return RespondMap("EEPROM", isRead, cmd, prm, 4, 0, 4, Answer)
         End Select
+        If Not isRead Then
+            Select Case cmd
+                Case "90001"
+                    ' Supervisor loader boot (TransM3): T answers as the loader from now on.
+                    _IsLoader = True
+                Case "90002", "90003"
+                    ' Motor driver / AMB control loader boot (TransC28): the boot loader echoes bytes.
+                    _RawLoader = "C28"
+                    _FlashAddress = 0
+                Case "z"
+                    ' " z" + a digit boots the H8 loader (BootH8); " z" + "A"/"B" (Flash, as the loader)
+                    ' starts the flash writer mode that takes M3 loader packets.
+                    If prm.Length > 0 AndAlso Char.IsDigit(prm(0)) Then
+                        _IsLoader = True
+                    ElseIf _IsLoader AndAlso (prm = "A" OrElse prm = "B") Then
+                        _RawLoader = "M3"
+                    End If
+            End Select
+        End If
         If isRead Then
             Dim data As String = Nothing
             If Not _Stored.TryGetValue(cmd & prm, data) AndAlso Not _Stored.TryGetValue(cmd, data) Then data = String.Empty

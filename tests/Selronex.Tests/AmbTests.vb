@@ -100,7 +100,13 @@ Public Class AmbTests
         Dim Ui As New Thread(
             Sub()
                 Try
-                    SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                    ' The layer's BackgroundWorker reports to the context of the thread that starts it. Mono's
+                    ' WindowsFormsSynchronizationContext marshals through one control of the first WinForms
+                    ' thread of the process, so each test thread marshals through a control of its own.
+                    WindowsFormsSynchronizationContext.AutoInstall = False
+                    Dim Marshal As New Control()
+                    Marshal.CreateControl()
+                    SynchronizationContext.SetSynchronizationContext(New ControlContext(Marshal))
                     GlobalVariable.InitializeGlobalVariable()
                     With GlobalVariable._Stp
                         .Socket.Settings.IpAddress = "127.0.0.1"
@@ -108,7 +114,10 @@ Public Class AmbTests
                         .TransSettings.IsSocketLinked = True
                         Assert.True(.Start(), .FailureMessage)
                         .SetAppLinked()
+                        Dim Activated As Boolean = False
+                        AddHandler .CommActivated, Sub(sender, e) Activated = True
                         .SetActivated()
+                        Assert.True(WaitFor(Function() Activated), "activated")
                         ' frm89Main polls the run info once linked; the AMB forms wait on its AMB status.
                         .Data.RunInfo89.IsReadRepeated = True
                         .Enqueue(Stp.Protocol.ProcessIndex.ReadRunInfo89)
@@ -116,7 +125,6 @@ Public Class AmbTests
                     Try
                         Body()
                     Finally
-                        File.WriteAllText("/tmp/h9/recv.txt", String.Join(vbLf, Device.Received("")))
                         GlobalVariable._Stp.Stop()
                         GlobalVariable._Stp.Close()
                     End Try
@@ -125,10 +133,29 @@ Public Class AmbTests
                 End Try
             End Sub)
         Ui.SetApartmentState(ApartmentState.STA)
+        Ui.IsBackground = True
         Ui.Start()
-        Ui.Join()
+        If Not Ui.Join(120000) Then Throw New TimeoutException("the UI thread of the test hangs")
         If Failure IsNot Nothing Then Failure.Throw()
     End Sub
+
+    ''' <summary>Posts and sends through Control.BeginInvoke/Invoke of a control of the test's UI thread.</summary>
+    Private NotInheritable Class ControlContext
+        Inherits SynchronizationContext
+        Private ReadOnly _Target As Control
+        Public Sub New(ByVal Target As Control)
+            _Target = Target
+        End Sub
+        Public Overrides Sub Post(ByVal d As SendOrPostCallback, ByVal state As Object)
+            _Target.BeginInvoke(d, New Object() {state})
+        End Sub
+        Public Overrides Sub Send(ByVal d As SendOrPostCallback, ByVal state As Object)
+            _Target.Invoke(d, New Object() {state})
+        End Sub
+        Public Overrides Function CreateCopy() As SynchronizationContext
+            Return Me
+        End Function
+    End Class
 
     ''' <summary>Pumps the UI thread until Condition holds; False after Milliseconds.</summary>
     Private Shared Function WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Milliseconds As Integer = 8000) As Boolean
@@ -324,6 +351,203 @@ Public Class AmbTests
                     Frm.Close()
                 End Sub)
         End Using
+    End Sub
+
+#End Region
+
+#Region "Monitor"
+
+    <Fact>
+    Public Sub AmbMonitor_ShowsIdentAndRunInfo_AndLogsEachPolledRowToCsv()
+        ' Run info "10104": the seven scale words, four AMB status words, then position Xh.
+        Dim RunInfo As String = "03E803E80BB807FF0FA07FFF05A0" & "0000000000000000" & "0CCD"
+        Dim Version As String = String.Concat("V1.23".Select(Function(c) AscW(c).ToString("X4")))
+        Dim Expected As New Stp.Protocol.N1.RunInfo89()
+        Assert.True(Expected.SetReadReceived(Expected.WriteCommand & RunInfo.PadRight(404, "0"c)))
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Using Device As New StandIn(ScaleBlock, "10104=" & RunInfo, "@A240000=0007" & "0000" & Version)
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89AmbMonitor()
+                    Frm.Show()
+                    Dim PosXh As Label = Ctl(Of Label)(Frm, "lblPosXh")
+                    Assert.True(WaitFor(Function() Ctl(Of Label)(Frm, "lblIdCtrlVer").Text.StartsWith("V1.23") AndAlso PosXh.Text.Trim().Length > 0), "init")
+                    Dim Pos As String = Expected.AmbPos(0).SignedMagnified.ToString("F1")
+                    Assert.Equal(Pos, PosXh.Text.Trim())
+
+                    Dim Log As Stp.Log.AmbControl = Ctl(Of Stp.Log.AmbControl)(GlobalVariable._Log, "Amb")
+                    With Log.UserConfig
+                        .StorageFolder = Folder
+                        .FileType = Stp.Log.FileTypeIndex.Csv
+                        .IsManually = True
+                        .LogNum = 1000
+                        .IsEachItemLogged = Enumerable.Repeat(True, Log.ItemNum).ToArray()
+                    End With
+                    Run(Frm, "RunLogging", True)
+                    Assert.True(WaitFor(Function() Log.TotalFileCount >= 3), "log")
+                    Run(Frm, "RunLogging", False)
+                    Assert.True(WaitFor(Function() Not Log.IsBusy), "stop")
+                    Frm.Close()
+                End Sub)
+        End Using
+        Dim Lines As String() = File.ReadAllLines(Directory.GetFiles(Folder, "AMB_*.csv").Single())
+        Directory.Delete(Folder, True)
+        ' Every polled row carries the position in its column, comma separated.
+        Dim Rows = Lines.Where(Function(l) l.Split(","c).Contains(Expected.AmbPos(0).SignedMagnified.ToString("F1"))).ToList()
+        Assert.True(Rows.Count >= 3, String.Join(vbLf, Lines))
+    End Sub
+
+#End Region
+
+#Region "Oscilloscope"
+
+    ''' <summary>Words of a cosine of Period samples and amplitude 1000, as 4 hex digits each.</summary>
+    Private Shared Function Cosine(ByVal Count As Integer, ByVal Period As Integer) As String
+        Return String.Concat(Enumerable.Range(0, Count).Select(Function(k) (CInt(Math.Round(1000 * Math.Cos(2 * Math.PI * k / Period))) And &HFFFF).ToString("X4")))
+    End Function
+
+    <Fact>
+    Public Sub AmbScopeOsc_RunCapturesThroughTheHandles_ThenShowsTheSpectrum_AndAborts()
+        ' Eight packets of one channel (12 samples each) from word memory 0: a cosine of period 8.
+        Using Device As New StandIn(ScaleBlock, "@A@000000=" & Cosine(96, 8))
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89AmbScopeOsc()
+                    Frm.Show()
+                    Dim RunButton As Button = Ctl(Of Button)(Frm, "btnRun")
+                    Assert.True(WaitFor(Function() RunButton.Enabled), "open")
+                    Dim Crnt As Object = Ctl(Of Object)(Frm, "_Crnt")
+                    If Not Ctl(Of Boolean)(Crnt, "IsHandleUsed") Then Run(Frm, "tsmiOptHandle_Click", Nothing, EventArgs.Empty)
+                    Ctl(Of ComboBox)(Frm, "cboSig0").SelectedIndex = 1
+                    Ctl(Of ComboBox)(Frm, "cboSmplPkt").SelectedIndex = 1
+                    RunButton.PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received("?@A26").Count = 8 AndAlso Ctl(Of Button)(Frm, "btnAbort").Enabled AndAlso Ctl(Of List(Of Short)())(Crnt, "Wave")(0).Count = 96), "capture")
+                    ' Start command 1, then ScopeSetting0 with packet index 1 at bit 7, channel 0 = address 1.
+                    Dim Setting As String = Device.Received(" @AA7")(0).Substring(5, 64)
+                    Assert.Equal("0001", Setting.Substring(0, 4))
+                    Assert.Equal(1, (Convert.ToInt32(Setting.Substring(16, 4), 16) >> 7) And 7)
+                    Assert.Equal("0001", Setting.Substring(24, 4))
+                    Dim Wave As List(Of Short) = Ctl(Of List(Of Short)())(Crnt, "Wave")(0)
+                    Assert.Equal(New Short() {1000, 707, 0, -707, -1000}, Wave.Take(5).ToArray())
+
+                    ' Spectrum with a Hamming window: the cosine's bin holds the peak.
+                    Ctl(Of CheckBox)(Frm, "chkSpct").Checked = True
+                    Run(Frm, "tsmiOptWinHam_Click", Nothing, EventArgs.Empty)
+                    Dim Spct As List(Of Double) = Ctl(Of List(Of Double)())(Crnt, "Spct")(0)
+                    Assert.True(Spct.Count > 0)
+                    Assert.Equal(Spct.Count * 2 \ 8, Spct.IndexOf(Spct.Max()))
+
+                    ' Save as .osc (id, scale, setting, data lines), then load it back.
+                    Dim Osc As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N") & ".osc")
+                    AnswerFileDialog(Osc)
+                    Run(Frm, "SaveDataFile")
+                    Dim Lines As String() = File.ReadAllLines(Osc)
+                    Assert.Equal("STP-OSC89", Lines(0))
+                    Assert.Equal("03E803E80BB807FF0FA07FFF05A0", Lines(1).Substring(0, 28))
+                    Assert.Equal(Setting, Lines(2))
+                    Assert.Equal(Cosine(96, 8), Lines(3))
+                    Wave.Clear()
+                    AnswerFileDialog(Osc)
+                    Run(Frm, "LoadDataFile")
+                    File.Delete(Osc)
+                    Assert.Equal(96, Ctl(Of List(Of Short)())(Crnt, "Wave")(0).Count)
+                    Assert.Equal(1, Ctl(Of ComboBox)(Frm, "cboSig0").SelectedIndex)
+
+                    ' Abort writes the stop code to the scope setting.
+                    Ctl(Of Button)(Frm, "btnAbort").PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" @AA7").Count = 2 AndAlso RunButton.Enabled), "abort")
+                    Assert.StartsWith(" @AA7" & Stp.Protocol.AmbHandle.ScopeSetting.ScopeStopCode, Device.Received(" @AA7")(1))
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "FFT frequency response"
+
+    ''' <summary>
+    ''' Answers the next file dialog the form opens (Storage.Dialog's modal Save/Open dialog) with
+    ''' FilePath: a UI-thread timer types the name into the dialog and presses its accept button.
+    ''' </summary>
+    Private Shared Sub AnswerFileDialog(ByVal FilePath As String)
+        Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Tick.Tick,
+            Sub()
+                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
+                    Dim Boxes = AllControls(Dlg).OfType(Of ComboBox)().ToList()
+                    Dim Accept As Button = AllControls(Dlg).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
+                    If Accept Is Nothing OrElse Boxes.Count = 0 Then Continue For
+                    Tick.Stop()
+                    Dim Name As ComboBox = Boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    Name.Text = FilePath
+                    Accept.PerformClick()
+                    Return
+                Next
+            End Sub
+        Tick.Start()
+    End Sub
+
+    Private Shared Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    <Fact>
+    Public Sub AmbScopeFft_RunsTheFrequencyResponse_PlotsGainAndPhase_SavesLoadsAndExports()
+        ' 32 packets of two channels from word memory 0: channel B is half of channel A, a cosine
+        ' of period 8.
+        Dim Pairs As String = String.Concat(Enumerable.Range(0, 192).Select(Function(k) (CInt(Math.Round(1000 * Math.Cos(2 * Math.PI * k / 8))) And &HFFFF).ToString("X4") & (CInt(Math.Round(500 * Math.Cos(2 * Math.PI * k / 8))) And &HFFFF).ToString("X4")))
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Using Device As New StandIn(ScaleBlock, "@A@000000=" & Pairs)
+            RunLinked(Device,
+                Sub()
+                    Dim Conf As Object = Ctl(Of Object)(GlobalVariable._Config, "AmbScopeFft")
+                    Conf.IsHandleUsed = True
+                    Dim Frm As New frm89AmbScopefft()
+                    Frm.Show()
+                    Dim RunButton As Button = Ctl(Of Button)(Frm, "btnRun")
+                    Assert.True(WaitFor(Function() RunButton.Enabled), "open")
+                    Ctl(Of ComboBox)(Frm, "cboFrPkt").SelectedIndex = 3
+                    RunButton.PerformClick()
+                    Dim Plot As List(Of Double)() = Ctl(Of List(Of Double)())(Frm, "_Plot")
+                    Assert.True(WaitFor(Function() Device.Received("?@A26").Count = 32 AndAlso RunButton.Enabled AndAlso Plot(6).Count > 0, 20000), "run")
+                    ' Test box, scope setting (start), test box stop "00", then the data packets.
+                    Assert.Equal(2, Device.Received(" @AA9").Count)
+                    Assert.StartsWith(" @AA70001", Device.Received(" @AA7")(0))
+                    ' Transfer function B / A: -6 dB and no phase at the cosine's bin.
+                    Dim Bin As Integer = Plot(2).IndexOf(Plot(2).Max())
+                    Assert.Equal(Plot(2).Count * 2 \ 8, Bin)
+                    Assert.InRange(Plot(6)(Bin), -6.1, -5.9)
+                    Assert.InRange(Plot(7)(Bin), -0.1, 0.1)
+
+                    ' Export of the transfer function's gain and phase, comma separated.
+                    Ctl(Of RadioButton)(Frm, "rbtPlotTrans").Checked = True
+                    Dim Csv As String = Path.Combine(Folder, "fr.csv")
+                    AnswerFileDialog(Csv)
+                    Run(Frm, "btnSave_Click", Nothing, EventArgs.Empty)
+                    Dim Rows As String() = File.ReadAllLines(Csv)
+                    Assert.Equal("No,Frequency,Gain,Phase", Rows(1))
+                    Assert.Equal(Plot(6).Count + 2, Rows.Length)
+                    Assert.Equal(Plot(6)(Bin).ToString(), Rows(2 + Bin).Split(","c)(2))
+
+                    ' Save as .fft, then load it back into a fresh plot.
+                    Dim Fft As String = Path.Combine(Folder, "fr.fft")
+                    AnswerFileDialog(Fft)
+                    Run(Frm, "SaveDataFile")
+                    Dim Gain As Double = Plot(6)(Bin)
+                    For Each List As List(Of Double) In Plot
+                        List.Clear()
+                    Next
+                    AnswerFileDialog(Fft)
+                    Run(Frm, "LoadDataFile")
+                    Assert.True(WaitFor(Function() Plot(6).Count > 0), "load")
+                    Assert.Equal(Gain, Plot(6)(Bin))
+                    Frm.Close()
+                End Sub)
+        End Using
+        Directory.Delete(Folder, True)
     End Sub
 
 #End Region

@@ -21,7 +21,8 @@ Public Class MainWindowTests
     Private Const NAK As Byte = &H15
 
     ''' <summary>
-    ''' Loopback device: a read "?CMD" + params answers " CMD" + params + the stored data, padded with
+    ''' Loopback device: a read "?CMD" + params answers " CMD" + params + the data stored under CMD +
+    ''' params or else under CMD, padded with
     ''' "0" to the command's read length; a write stores its params and answers ACK; a command named
     ''' in Refused, or unknown, answers NAK.
     ''' </summary>
@@ -110,7 +111,7 @@ Public Class MainWindowTests
                 Answer = " " & Cmd & Prm & New String("0"c, 2 * If(Size = 0, 256, Size))
             Else
                 Dim Data As String = Nothing
-                If Not Stored.TryGetValue(Cmd, Data) Then Data = String.Empty
+                If Not Stored.TryGetValue(Cmd & Prm, Data) AndAlso Not Stored.TryGetValue(Cmd, Data) Then Data = String.Empty
                 Answer = " " & Cmd & Prm & Data.PadRight(Math.Max(0, _Lengths(Cmd) - Prm.Length), "0"c)
             End If
             Dim Bytes As New List(Of Byte)(Encoding.ASCII.GetBytes(Answer))
@@ -215,8 +216,14 @@ Public Class MainWindowTests
                                        Texts.Add(String.Join("|", F.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(F)))))
                                        F.DialogResult = DialogResult.Yes
                                        F.Close()
-                                   ElseIf OnForm IsNot Nothing AndAlso F.Visible Then
-                                       If OnForm(F) Then OnForm = Nothing
+                                       Return
+                                   End If
+                               Next
+                               ' One box a tick: the form under a message box waits for the next.
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If OnForm IsNot Nothing AndAlso F.Visible AndAlso OnForm(F) Then
+                                       OnForm = Nothing
+                                       Return
                                    End If
                                Next
                            End Sub
@@ -268,7 +275,7 @@ Public Class MainWindowTests
                                Catch ex As Exception
                                    Failure = ex
                                Finally
-                                   Click(F, "btnLink_Click")
+                                   If Not Selronex.GlobalVariable._Stp.IsAborted Then Click(F, "btnLink_Click")
                                End Try
                            End Sub
         T.Start()
@@ -449,7 +456,7 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
-    ''' With the pump's keep-running function on, unlinking asks first; No keeps the link.
+    ''' With the pump's keep-running function on, unlinking asks first: No keeps the link, Yes unlinks.
     ''' </summary>
     <Fact>
     Public Sub Disconnect_WithKeepRunning_AsksConfirmation()
@@ -483,7 +490,17 @@ Public Class MainWindowTests
                                                       Return False
                                                   End Function)
                                       Assert.Equal(1, Asked)
-                                      ' The harness unlinks next: Yes lets it go.
+                                      AnswerBoxes(Sub() Click(F, "btnLink_Click"),
+                                                  Function(Box)
+                                                      If TypeOf Box Is Selronex.frm89Message Then
+                                                          Asked += 1
+                                                          Click(Box, "btnYes_Click")
+                                                          Return True
+                                                      End If
+                                                      Return False
+                                                  End Function)
+                                      Assert.Equal(2, Asked)
+                                      Assert.True(Selronex.GlobalVariable._Stp.IsAborted)
                                   End Sub)
                End Sub)
         End Using
@@ -517,7 +534,7 @@ Public Class MainWindowTests
                    Ctl(Cfg, "txtSckPort").Text = Device.Port.ToString
                    Dim Texts As List(Of String) = AnswerBoxes(Sub() Click(Cfg, "btnTest_Click"))
                    Assert.Contains(Texts, Function(t) t.Contains("Succeeded"))
-                   Assert.Equal(1, Device.Received("?T"))
+                   Assert.Equal(1, Device.Received(" T"))
                    ' A port nothing listens on: the open fails and says so.
                    Dim Free As New TcpListener(IPAddress.Loopback, 0)
                    Free.Start()
@@ -546,7 +563,8 @@ Public Class MainWindowTests
                            If Not Shown Then
                                Shown = True
                                Ctl(Box, "txtPw").Text = "not the password"
-                               Click(Box, "btnReg_Click")
+                               ' Later, so that this tick ends and the next one answers the box it shows.
+                               Box.BeginInvoke(New MethodInvoker(Sub() Click(Box, "btnReg_Click")))
                                Return False
                            End If
                            Box.Close()
@@ -571,7 +589,7 @@ Public Class MainWindowTests
                                       Dim List As Form = Frm("frm89MessageList")
                                       List.Show()
                                       Dim Msg As ToolStripItem = CType(Member(List, "tsslMsg"), ToolStripItem)
-                                      WaitFor(Function() Msg.Text.Contains("Number Of Message = 2"), "message counts")
+                                      WaitFor(Function() ("" & Msg.Text).Contains("Number Of Message = 2"), "message counts")
                                       Assert.Contains("Number Of Warning = 2", Msg.Text)
                                       List.Close()
                                   End Sub)
@@ -610,6 +628,9 @@ Public Class MainWindowTests
     Public Sub Diagnostic_SavesHistoryAndFailureRecorder()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "h7diag" & Guid.NewGuid.ToString("N"))
         Using Device As New Device
+            ' An empty failure list, and "no failure" (FF) in record block 0.
+            Device.Stored("10109FFFE") = "00"
+            Device.Stored("101090000") = "FF"
             Ui(Sub()
                    Linked(Device, Sub(F)
                                       Dim Diag As Form = Frm("frm89Diagnostic")
@@ -667,6 +688,45 @@ Public Class MainWindowTests
            End Sub)
         Directory.Delete(Path.GetDirectoryName(Target), True)
     End Sub
+
+    <Fact>
+    Public Sub PumpInformation_ExportsStpFile()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "h7stp" & Guid.NewGuid.ToString("N"))
+        Using Device As New Device
+            Device.Stored("101090000") = "FF"
+            Device.Stored("10109FFFE") = "00"
+            Ui(Sub()
+                   Linked(Device, Sub(F)
+                                      Dim Info As Form = Frm("frm89Info")
+                                      Info.Show()
+                                      Member(Selronex.GlobalVariable._Config, "Info").PathStp = Folder
+                                      Dim Saved As Boolean = False
+                                      ' The save dialog proposes <model>_<serial>_<time>.stp in the folder; Save takes it.
+                                      AnswerBoxes(Sub()
+                                                      Click(Info, "tsmiOptExport_Click")
+                                                      WaitFor(Function() Saved AndAlso Directory.Exists(Folder) AndAlso Directory.GetFiles(Folder, "*.stp").Length = 1, "stp file", 30000)
+                                                  End Sub,
+                                                  Function(Box)
+                                                      Dim Save As Button = AllControls(Box).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                                                      If Save Is Nothing Then Return False
+                                                      Saved = True
+                                                      Save.PerformClick()
+                                                      Return True
+                                                  End Function)
+                                      Dim Lines() As String = File.ReadAllLines(Directory.GetFiles(Folder, "*.stp")(0))
+                                      Assert.StartsWith("""Model: ", Lines(0))
+                                      Assert.StartsWith("""S/N: ", Lines(1))
+                                      Assert.True(Device.Received("?V") >= 1 AndAlso Device.Received("?U") >= 1 AndAlso Device.Received("?c") >= 1)
+                                      Info.Close()
+                                  End Sub)
+               End Sub)
+        End Using
+        Directory.Delete(Folder, True)
+    End Sub
+
+    Private Shared Function AllControls(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
 
     <Fact>
     Public Sub UserOption_ReadsFiveBlocks_AndWritesOperationPort()

@@ -98,6 +98,41 @@ Public Class MotorTests
     End Class
 
     ''' <summary>
+    ''' Marshals posts to the UI thread through a control of that thread. Mono's
+    ''' WindowsFormsSynchronizationContext posts to one static control owned by the first thread
+    ''' that used it, so a later UI thread would never receive the STP layer's callbacks.
+    ''' </summary>
+    Private NotInheritable Class UiContext
+        Inherits SynchronizationContext
+
+        Private ReadOnly _Target As Control
+
+        Public Sub New()
+            _Target = New Control()
+            _Target.CreateControl()
+        End Sub
+
+        Public Overrides Sub Post(ByVal d As SendOrPostCallback, ByVal state As Object)
+            _Target.BeginInvoke(d, New Object() {state})
+        End Sub
+
+        Public Overrides Sub Send(ByVal d As SendOrPostCallback, ByVal state As Object)
+            _Target.Invoke(d, New Object() {state})
+        End Sub
+
+        Public Overrides Function CreateCopy() As SynchronizationContext
+            Return Me
+        End Function
+    End Class
+
+    <ThreadStatic> Private Shared _Context As UiContext
+
+    ''' <summary>Puts this thread's context back (creating a control installs Mono's own).</summary>
+    Private Shared Sub UseContext()
+        If SynchronizationContext.Current IsNot _Context Then SynchronizationContext.SetSynchronizationContext(_Context)
+    End Sub
+
+    ''' <summary>
     ''' Runs Body on its own UI thread after the program's globals are made (InitializeGlobalVariable)
     ''' and the STP layer is linked to the stand-in by socket and activated, as frm89Main's link
     ''' loop leaves it. The layer is stopped afterwards.
@@ -107,7 +142,8 @@ Public Class MotorTests
         Dim Ui As New Thread(
             Sub()
                 Try
-                    SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                    _Context = New UiContext()
+                    UseContext()
                     GlobalVariable.InitializeGlobalVariable()
                     With GlobalVariable._Stp
                         .Socket.Settings.IpAddress = "127.0.0.1"
@@ -117,9 +153,12 @@ Public Class MotorTests
                         .SetAppLinked()
                         .SetActivated()
                     End With
+                    ' CommActivated reaches the handlers before any form opens, as in the program.
+                    WaitFor(Function() False, 200)
                     Try
                         Body()
                     Finally
+                        UseContext()
                         GlobalVariable._Stp.Stop()
                         GlobalVariable._Stp.Close()
                     End Try
@@ -127,15 +166,17 @@ Public Class MotorTests
                     Failure = ExceptionDispatchInfo.Capture(ex)
                 End Try
             End Sub)
+        Ui.IsBackground = True
         Ui.SetApartmentState(ApartmentState.STA)
         Ui.Start()
-        Ui.Join()
+        Assert.True(Ui.Join(120000), "the UI thread did not end: " & Device.ToString())
         If Failure IsNot Nothing Then Failure.Throw()
     End Sub
 
     ''' <summary>Pumps the UI thread until Condition holds; False after Milliseconds.</summary>
     Private Shared Function WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Milliseconds As Integer = 8000) As Boolean
         Dim Watch As Stopwatch = Stopwatch.StartNew()
+        UseContext()
         While Not Condition()
             If Watch.ElapsedMilliseconds > Milliseconds Then Return False
             Application.DoEvents()
@@ -155,6 +196,7 @@ Public Class MotorTests
 
     ''' <summary>Calls a form's own (private) method or handler.</summary>
     Private Shared Function Run(ByVal Owner As Object, ByVal Name As String, ParamArray Args() As Object) As Object
+        UseContext()
         Dim Method As MethodInfo = Owner.GetType().GetMethods(Members).First(
             Function(m) m.Name = Name AndAlso m.GetParameters().Length = Args.Length AndAlso
                 m.GetParameters().Select(Function(p, i) Args(i) Is Nothing OrElse p.ParameterType.IsInstanceOfType(Args(i)) OrElse p.ParameterType.IsEnum).All(Function(b) b))
@@ -268,6 +310,321 @@ Public Class MotorTests
                     Assert.InRange(Device.Received("?e").Count, Polled, Polled + 1)
                 End Sub)
         End Using
+    End Sub
+
+#End Region
+
+#Region "Inspection"
+
+    Private Shared Function Hex(ByVal Text As String, ByVal Width As Integer) As String
+        Return String.Concat(Text.PadRight(Width).Select(Function(c) AscW(c).ToString("X2")))
+    End Function
+
+    ''' <summary>Words of a RunInfo89 answer (101 words); Set puts a word at its index.</summary>
+    Private Shared Function RunInfo(ParamArray Words() As KeyValuePair(Of Integer, String)) As String
+        Dim All As String() = Enumerable.Repeat("0000", 101).ToArray()
+        For Each Word As KeyValuePair(Of Integer, String) In Words
+            All(Word.Key) = Word.Value
+        Next
+        Return "10104=" & String.Concat(All)
+    End Function
+
+    <Fact>
+    Public Sub Inspection_ChecksVersions_InitialisesTheEepromFromASvcFile_ClearsHistory_AndTunes()
+        ' The .svc image: six 256-byte blocks as one line; identity at characters 12 to 91 of block
+        ' 0, the format version at 232 to 243 of block 5.
+        Dim Block0 As String = New String("1"c, 12) & Hex("FILEMODEL", 20) & Hex("FPUMP", 10) & Hex("FCTRL", 10)
+        Block0 &= New String("1"c, 512 - Block0.Length)
+        Dim Block5 As String = New String("5"c, 232) & Hex("010203", 6)
+        Block5 &= New String("5"c, 512 - Block5.Length)
+        Dim Svc As String = Path.GetTempFileName()
+        File.WriteAllText(Svc, Block0 & New String("2"c, 512 * 4) & Block5)
+        Try
+            Using Device As New StandIn("90006@0574=303132333435", "90006@0006=" & Hex("DEVMODEL", 20), "90006@0032=ABCD", "90006@01B8=0001")
+                RunLinked(Device,
+                    Sub()
+                        Dim Frm As New frm89Inspection()
+                        Frm.Show()
+                        Dim ReadVer As Button = Ctl(Of Button)(Frm, "btnReadVer")
+                        Assert.True(WaitFor(Function() ReadVer.Enabled))
+
+                        ' Version check: version service and the EEPROM format ID.
+                        Run(Frm, "btnReadVer_Click", ReadVer, EventArgs.Empty)
+                        Dim Ver As DataGridView = Ctl(Of DataGridView)(Frm, "dgvVer")
+                        Assert.True(WaitFor(Function() ReadVer.Enabled AndAlso Ver(1, 3).Value IsNot Nothing), Device.ToString())
+                        Assert.Equal("(AF012345)", Ver(1, 3).Value)
+                        Assert.Equal(1, Device.Received("?U").Count)
+
+                        ' EEPROM initialisation from the file, keeping the configuration and
+                        ' clearing the history.
+                        Ctl(Of TextBox)(Frm, "txtInitFile").Text = Svc
+                        Run(Frm, "btnInitFile_Click", ReadVer, EventArgs.Empty)
+                        Assert.Equal("FILEMODEL", Ctl(Of Label)(Frm, "lblInitFileModel").Text.Trim())
+                        Ctl(Of CheckBox)(Frm, "chkInitConf").Checked = True
+                        Ctl(Of CheckBox)(Frm, "chkInitTun").Checked = False
+                        Ctl(Of CheckBox)(Frm, "chkInitClr").Checked = True
+                        Run(Frm, "btnInitWrite_Click", ReadVer, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() ReadVer.Enabled AndAlso Device.Received(" 90007").Count = 6, 30000), Device.ToString())
+                        Dim Writes As List(Of String) = Device.Received(" 90007")
+                        For i As Integer = 0 To 5
+                            Assert.Equal(" 90007" & (i * 256).ToString("X4"), Writes(i).Substring(0, 10))
+                        Next
+                        Dim Written As String() = Writes.Select(Function(w) w.Substring(10)).ToArray()
+                        Assert.Equal(Block0.Substring(12, 80), Written(0).Substring(12, 80))
+                        Assert.Equal("ABCD", Written(0).Substring(100, 4))
+                        Assert.Equal("00FF", Written(1).Substring(440, 4))
+                        Assert.Equal(New String("0"c, 256), Written(5).Substring(256, 256))
+                        Assert.EndsWith("00000000", Written(3))
+                        Assert.Equal("DEVMODEL", Ctl(Of Label)(Frm, "lblInitCrntModel").Text.Trim())
+
+                        ' Clear history alone.
+                        Run(Frm, "btnInitClear_Click", ReadVer, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() ReadVer.Enabled AndAlso Device.Received(" 90007").Count = 7))
+                        Assert.Equal(" 900070580" & New String("0"c, 256), Device.Received(" 90007")(6))
+
+                        ' AMB tuning: the tuning parameters, then the tuning command.
+                        Run(Frm, "btnReadTun_Click", ReadVer, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() ReadVer.Enabled AndAlso Ctl(Of DataGridView)(Frm, "dgvTun")(1, 0).Value IsNot Nothing))
+                        Run(Frm, "btnWriteTun_Click", ReadVer, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() ReadVer.Enabled AndAlso Device.Received(" 30009").Count = 1))
+                        Assert.Equal(1, Device.Received("?30015").Count)
+                        Frm.Close()
+                    End Sub)
+            End Using
+        Finally
+            File.Delete(Svc)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Inspection_InputAndOutputTests_RunUnderTheServiceKey()
+        ' Service mode working (word 86 bit 2), remote input bit 2 (Start), remote output 0, LED 5.
+        Dim Info As String = RunInfo(New KeyValuePair(Of Integer, String)(86, "0004"),
+                                     New KeyValuePair(Of Integer, String)(79, "0004"),
+                                     New KeyValuePair(Of Integer, String)(78, "0005"))
+        Using Device As New StandIn(Info, "90100=1234")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89Inspection()
+                    Frm.Show()
+                    Dim StartIn As Button = Ctl(Of Button)(Frm, "btnStartInput")
+                    Assert.True(WaitFor(Function() StartIn.Enabled), Device.ToString())
+                    ' frm89Main keeps RunInfo89 polling while the link is up.
+                    GlobalVariable._Stp.Data.RunInfo89.IsReadRepeated = True
+                    GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadRunInfo89)
+
+                    Ctl(Of TabControl)(Frm, "tbcInspc").SelectedIndex = 3
+                    Run(Frm, "btnStartInput_Click", StartIn, EventArgs.Empty)
+                    Dim RemIn As DataGridView = Ctl(Of DataGridView)(Frm, "dgvRemIn")
+                    Dim StopIn As Button = Ctl(Of Button)(Frm, "btnStopInput")
+                    Assert.True(WaitFor(Function() StopIn.Enabled AndAlso RemIn(2, 0).Style.BackColor = Stp.UI.Defined.ColorStateNormal(False)), Device.ToString())
+                    Assert.Equal(Stp.UI.Defined.ColorStateOff, RemIn(2, 1).Style.BackColor)
+                    Run(Frm, "btnStopInput_Click", StopIn, EventArgs.Empty)
+                    Assert.True(WaitFor(Function() StartIn.Enabled), Device.ToString())
+
+                    Ctl(Of TabControl)(Frm, "tbcInspc").SelectedIndex = 4
+                    Run(Frm, "btnStartOutput_Click", StartIn, EventArgs.Empty)
+                    Dim StopOut As Button = Ctl(Of Button)(Frm, "btnStopOutput")
+                    Assert.True(WaitFor(Function() StopOut.Enabled), Device.ToString())
+                    ' Relay row 0 (Accel, bit 12) on; power LED (bits 8 to 11) "Green ON".
+                    Run(Frm, "dgvRemOut_CellClick", StartIn, New DataGridViewCellEventArgs(5, 0))
+                    Assert.True(WaitFor(Function() Device.Received(" 90010").Count = 1 AndAlso Ctl(Of DataGridView)(Frm, "dgvRemOut").Enabled), Device.ToString())
+                    Ctl(Of ComboBox)(Frm, "cboLedPwr").SelectedIndex = 5
+                    Run(Frm, "btnLed_Click", Ctl(Of Button)(Frm, "btnLedPwr"), EventArgs.Empty)
+                    Assert.True(WaitFor(Function() Device.Received(" 90012").Count = 1 AndAlso Ctl(Of DataGridView)(Frm, "dgvRemOut").Enabled), Device.ToString())
+                    Run(Frm, "btnStopOutput_Click", StopOut, EventArgs.Empty)
+                    Assert.True(WaitFor(Function() Ctl(Of Button)(Frm, "btnStartOutput").Enabled), Device.ToString())
+
+                    Assert.Equal(New String() {" 900101000"}, Device.Received(" 90010").ToArray())
+                    Assert.Equal(New String() {" 900120505"}, Device.Received(" 90012").ToArray())
+                    ' The service key is read and written back to start each test, and the exit
+                    ' code "0000" is written when each test stops.
+                    Assert.Equal(2, Device.Received("?90100").Count)
+                    Dim Keys As List(Of String) = Device.Received(" 90100")
+                    Assert.Equal(4, Keys.Count)
+                    Assert.Equal(" 901001234", Keys(0))
+                    Assert.Equal(" 901000000", Keys(1))
+                    Assert.Equal(" 901000000", Keys(3))
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Motor-driver chart and monitor"
+
+    ''' <summary>frm89Main keeps RunInfo89 polling while the link is up.</summary>
+    Private Shared Sub PollRunInfo()
+        GlobalVariable._Stp.Data.RunInfo89.IsReadRepeated = True
+        GlobalVariable._Stp.Enqueue(Stp.Protocol.ProcessIndex.ReadRunInfo89)
+    End Sub
+
+    <Fact>
+    Public Sub MtrChart_TrendsTheMotorDriverValues()
+        ' Motor speed is word 49 of RunInfo89.
+        Using Device As New StandIn(RunInfo(New KeyValuePair(Of Integer, String)(49, "0064")))
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89MtrChart()
+                    Frm.Show()
+                    PollRunInfo()
+                    Dim Analysis As DataGridView = Ctl(Of DataGridView)(Frm, "dgvAnalysis")
+                    ' Column 5 is the maximum of each item over the chart.
+                    Assert.True(WaitFor(Function() Analysis(5, 0).Value IsNot Nothing AndAlso CDbl(Analysis(5, 0).Value) > 0), Device.ToString())
+                    Assert.Equal(0.0, CDbl(Analysis(5, 1).Value))
+                    Assert.NotNull(Ctl(Of PictureBox)(Frm, "picChart").Image)
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MtrMonitor_ShowsTheDriver_WritesCommandBits_AndLogs()
+        ' Motor status word 0 (word 41) bit 0 and the speed (word 49).
+        Using Device As New StandIn(RunInfo(New KeyValuePair(Of Integer, String)(41, "0001"), New KeyValuePair(Of Integer, String)(49, "0064")))
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89MtrMonitor()
+                    Frm.Show()
+                    PollRunInfo()
+                    Dim Write As Button = Ctl(Of Button)(Frm, "btnWriteCmd0")
+                    Assert.True(WaitFor(Function() Write.Enabled AndAlso Ctl(Of Label)(Frm, "lblMeas00").Text.Length > 0), Device.ToString())
+                    Assert.Equal(Stp.UI.Defined.ColorStateNormal, Ctl(Of Label)(Frm, "lblSt0Bit00").BackColor)
+                    Assert.Equal(Stp.UI.Defined.ColorStateOff, Ctl(Of Label)(Frm, "lblSt0Bit01").BackColor)
+                    Assert.Equal(1, Device.Received("?>50").Count)
+
+                    ' Pump command bits 0 and 3.
+                    Ctl(Of CheckBox)(Frm, "chkCmd0Bit00").Checked = True
+                    Ctl(Of CheckBox)(Frm, "chkCmd0Bit03").Checked = True
+                    Write.PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" >02").Count = 1 AndAlso Write.Enabled), Device.ToString())
+                    Assert.EndsWith("0009", Device.Received(" >02")(0))
+
+                    ' Motor-driver logging writes a file while RunInfo89 keeps arriving.
+                    Dim Log As Object = Ctl(Of Object)(GlobalVariable._Log, "Mtr")
+                    Run(Frm, "tsmiLogStart_Click", Nothing, EventArgs.Empty)
+                    Assert.True(WaitFor(Function() CBool(CallByName(Log, "IsBusy", CallType.Get))))
+                    WaitFor(Function() False, 1500)
+                    Run(Frm, "tsmiLogStop_Click", Nothing, EventArgs.Empty)
+                    Assert.True(WaitFor(Function() Not CBool(CallByName(Log, "IsBusy", CallType.Get))))
+                    Dim LogFile As String = CStr(CallByName(Log, "FileName", CallType.Get))
+                    Dim Folder As String = CStr(CallByName(CallByName(Log, "UserConfig", CallType.Get), "StorageFolder", CallType.Get))
+                    Dim Written As String = Directory.GetFiles(Folder, Path.GetFileName(LogFile), SearchOption.AllDirectories).Single()
+                    Assert.Contains("Motor Driver Data Logging", File.ReadAllText(Written))
+                    Assert.True(File.ReadAllLines(Written).Length > 3)
+                    File.Delete(Written)
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "Motor-driver memory editor"
+
+    ''' <summary>
+    ''' Answers the next open or save file dialog with FullPath, the way a user types the name and
+    ''' presses Save or Open (Mono's dialog form: an editable file name box and that button).
+    ''' </summary>
+    Private Shared Sub AnswerFileDialog(ByVal FullPath As String)
+        Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Tick.Tick,
+            Sub()
+                For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    Dim Name As ComboBox = Dialog.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim Accept As Button = Dialog.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Save" OrElse b.Text = "Open")
+                    If Name Is Nothing OrElse Accept Is Nothing Then Continue For
+                    Tick.Stop()
+                    Name.Text = FullPath
+                    Accept.PerformClick()
+                    Exit For
+                Next
+            End Sub
+        Tick.Start()
+    End Sub
+
+    <Fact>
+    Public Sub MtrMemory_ReadsAndWritesWords_Cable_AndAll_SavesTheC28Log_AndTheImage()
+        ' RAM image (90005): ROM area at 2007F000, RAM area at 2007F800, C28 log from 2007F200.
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "MotorTests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Try
+            Using Device As New StandIn("90005@2007F000=1234", "90005@2007F800=5678", "90005@2007F200=FFFE0001")
+                RunLinked(Device,
+                    Sub()
+                        Dim Frm As New frm89MtrMemory()
+                        Frm.Show()
+                        Dim ReadBoth As Button = Ctl(Of Button)(Frm, "btnReadBoth")
+                        Assert.True(WaitFor(Function() ReadBoth.Enabled))
+                        Dim Map As DataGridView = Ctl(Of DataGridView)(Frm, "dgvMap")
+
+                        ' Read all: two ROM and two RAM blocks of 256 bytes.
+                        ReadBoth.PerformClick()
+                        Assert.True(WaitFor(Function() Device.Received("?90005").Count = 4 AndAlso ReadBoth.Enabled), Device.ToString())
+                        Assert.Equal(New String() {"?900052007F00000", "?900052007F10000", "?900052007F80000", "?900052007F90000"}, Device.Received("?90005").ToArray())
+                        Assert.Equal("1234", Map(2, 0).Value)
+                        Assert.Equal("5678", Map(6, 0).Value)
+
+                        ' One word written to RAM from the edit group.
+                        Ctl(Of NumericUpDown)(Frm, "nudRamAddr0").Value = &H2007F802
+                        Ctl(Of NumericUpDown)(Frm, "nudRamDec0").Value = 1234
+                        Run(Frm, "btnWrite_Click", Ctl(Of Button)(Frm, "btnWrite0"), EventArgs.Empty)
+                        Assert.True(WaitFor(Function() Device.Received(" 90005").Count = 1 AndAlso ReadBoth.Enabled), Device.ToString())
+                        Assert.Equal(" 900052007F80204D2", Device.Received(" 90005")(0))
+
+                        ' Cable type: the standard length word.
+                        Run(Frm, "tsmiCommCabStd_Click", Nothing, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() Device.Received(" 90005").Count = 2 AndAlso ReadBoth.Enabled))
+                        Assert.Equal(" 900052008F1E8006E", Device.Received(" 90005")(1))
+
+                        ' Write all: both RAM blocks from the shown data, then everything read back.
+                        Dim Reads As Integer = Device.Received("?90005").Count
+                        Run(Frm, "tsmiCommWriteAll_Click", Nothing, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() Device.Received("?90005").Count = Reads + 4 AndAlso ReadBoth.Enabled, 15000), Device.ToString())
+                        Dim All As List(Of String) = Device.Received(" 90005")
+                        Assert.Equal(4, All.Count)
+                        Assert.StartsWith(" 900052007F8005678", All(2))
+                        Assert.Equal(6 + 8 + 512, All(2).Length)
+                        Assert.StartsWith(" 900052007F900", All(3))
+
+                        ' The C28 log: six 256-byte blocks saved as TSV.
+                        Dim LogFile As String = Path.Combine(Folder, "c28.tsv")
+                        AnswerFileDialog(LogFile)
+                        Run(Frm, "tsmiCommReadC28Log_Click", Nothing, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() File.Exists(LogFile) AndAlso ReadBoth.Enabled, 15000), Device.ToString())
+                        Assert.Equal(6, Device.Received("?900052007F").Where(Function(c) c.EndsWith("00") AndAlso String.CompareOrdinal(c, "?900052007F200") >= 0 AndAlso String.CompareOrdinal(c, "?900052007F800") < 0).Count())
+                        Dim LogLines As String() = File.ReadAllLines(LogFile)
+                        Assert.Equal("STP-C28LogData89", LogLines(0))
+                        Assert.StartsWith("No" & vbTab & "Log1(hex)", LogLines(2))
+                        Assert.Equal("001", LogLines(3).Split(ControlChars.Tab)(0))
+                        Assert.Equal("FFFE", LogLines(3).Split(ControlChars.Tab)(1))
+                        Assert.Equal("-2", LogLines(3).Split(ControlChars.Tab)(7))
+                        Assert.Equal(3 + 128, LogLines.Length)
+
+                        ' Save the image, change one RAM word in the file, load it back and compare
+                        ' it with the link's data.
+                        Dim Image As String = Path.Combine(Folder, "image.txt")
+                        AnswerFileDialog(Image)
+                        Run(Frm, "tsmiOptSave_Click", Nothing, EventArgs.Empty)
+                        Dim Lines As String() = File.ReadAllLines(Image)
+                        Assert.Equal("STP-SharedMem89", Lines(0))
+                        Assert.StartsWith("1234", Lines(1))
+                        Assert.StartsWith("5678", Lines(2))
+                        Lines(2) = "9999" & Lines(2).Substring(4)
+                        File.WriteAllLines(Image, Lines)
+                        AnswerFileDialog(Image)
+                        Run(Frm, "tsmiOptLoad_Click", Nothing, EventArgs.Empty)
+                        Assert.Equal("9999", Map(6, 0).Value)
+                        Run(Frm, "tsmiOptCompFile_Click", Nothing, EventArgs.Empty)
+                        Assert.Equal(System.Drawing.Color.MistyRose, Map(5, 0).Style.BackColor)
+                        Assert.Equal(System.Drawing.Color.Honeydew, Map(5, 1).Style.BackColor)
+                        Frm.Close()
+                    End Sub)
+            End Using
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
     End Sub
 
 #End Region
