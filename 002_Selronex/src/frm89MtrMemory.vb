@@ -784,6 +784,14 @@ Partial Public Class frm89MtrMemory
       '透過度の設定を戻す
       Me.Opacity = GlobalVariable._Config.Forms.Form(Defined.FormIndex.MtrDrvMemory).Opacity
 
+      'DataGridViewを初期化する
+      ' The grid is made before the tab pages: adding the first page selects it, and
+      ' tbcMap_SelectedIndexChanged then fills the grid's rows.
+      Dim DGV As DataGridView = dgvMap
+      Me.InitializeDataGridView(DGV)
+      dgvMap = DGV                                                                'DataGridView群への代入も含めて、これを行わないとObjectが更新されないので注意
+      dgvMap.Location = New Point(0, 20)
+
       'TabControlの表示設定を初期化する
       With tbcMap
          .Location = New Point(0, 0)
@@ -816,12 +824,6 @@ Partial Public Class frm89MtrMemory
       For Ct As Integer = 0 To _nudRamHex.Count - 1
          _nudRamHex(Ct).BringToFront()
       Next Ct
-
-      'DataGridViewを初期化する
-      Dim DGV As DataGridView = dgvMap
-      Me.InitializeDataGridView(DGV)
-      dgvMap = DGV                                                                'DataGridView群への代入も含めて、これを行わないとObjectが更新されないので注意
-      dgvMap.Location = New Point(0, 20)
 
       'Timerを初期化する
       tmrMsg.Interval = UI.Defined.CycleMessageUpdated
@@ -2050,7 +2052,7 @@ Partial Public Class frm89MtrMemory
                                    System.Globalization.CultureInfo.CurrentCulture, _
                                    Address) Then
                'AddressのPrepareが失敗した場合
-               UpdateMessage(InvalidAddressFormat, True)
+               _Dialog.Message = InvalidAddressFormat
                Return False
             End If
 
@@ -2137,7 +2139,7 @@ Partial Public Class frm89MtrMemory
                                      System.Globalization.CultureInfo.CurrentCulture, _
                                      TempData) Then
                   'データが不正だった場合
-                  UpdateMessage(InvalidDataFormat, True)
+                  _Dialog.Message = InvalidDataFormat
                   Return False
                End If
 
@@ -2165,7 +2167,7 @@ Partial Public Class frm89MtrMemory
                                      System.Globalization.CultureInfo.CurrentCulture, _
                                      TempData) Then
                   'データが不正だった場合
-                  UpdateMessage(InvalidDataFormat, True)
+                  _Dialog.Message = InvalidDataFormat
                   Return False
                End If
 

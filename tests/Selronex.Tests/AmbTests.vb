@@ -473,18 +473,20 @@ Public Class AmbTests
     ''' </summary>
     Private Shared Sub AnswerFileDialog(ByVal FilePath As String)
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+        Dim Clicked As Boolean = False
         AddHandler Tick.Tick,
             Sub()
+                ' A dialog not yet ready ignores the click, so it is answered again until it closes.
                 For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
-                    Dim Boxes = AllControls(Dlg).OfType(Of ComboBox)().ToList()
+                    Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim Accept As Button = AllControls(Dlg).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
-                    If Accept Is Nothing OrElse Boxes.Count = 0 Then Continue For
-                    Tick.Stop()
-                    Dim Name As ComboBox = Boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    If Accept Is Nothing OrElse Name Is Nothing OrElse Not Dlg.Visible Then Continue For
                     Name.Text = FilePath
                     Accept.PerformClick()
+                    Clicked = True
                     Return
                 Next
+                If Clicked Then Tick.Stop()
             End Sub
         Tick.Start()
     End Sub
@@ -545,6 +547,87 @@ Public Class AmbTests
                     Assert.True(WaitFor(Function() Plot(6).Count > 0), "load")
                     Assert.Equal(Gain, Plot(6)(Bin))
                     Frm.Close()
+                End Sub)
+        End Using
+        Directory.Delete(Folder, True)
+    End Sub
+
+#End Region
+
+#Region "Rules"
+
+    <Fact>
+    Public Sub AmbControl_EncodesGainsInQ14_AdjustsInQ15_AndTestCurrentsOnTheCurrentFullScale()
+        Using Device As New StandIn(ScaleBlock)
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89AmbControl()
+                    Frm.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of GroupBox)(Frm, "gbxTun").Enabled), "open")
+                    Dim Gains As List(Of NumericUpDown) = Ctl(Of List(Of NumericUpDown))(Frm, "_nudGain")
+                    Dim Adjusts As List(Of NumericUpDown) = Ctl(Of List(Of NumericUpDown))(Frm, "_nudAdj")
+                    Gains(0).Value = 150
+                    Gains(4).Value = 0
+                    Adjusts(0).Value = -50
+                    Adjusts(1).Value = 50
+                    Dim Words As String = CStr(Run(Frm, "MakeCommStringsTuning"))
+                    Assert.Equal(40, Words.Length)
+                    Assert.Equal("6000", Words.Substring(0, 4))
+                    Assert.Equal("0000", Words.Substring(16, 4))
+                    Assert.Equal("C000", Words.Substring(20, 4))
+                    Assert.Equal("4000", Words.Substring(24, 4))
+
+                    ' Offsets then commands; -1.5 A and the full 3 A on a 3000 mA full scale.
+                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntOffset")(1).Value = -1.5D
+                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntCmd")(4).Value = 3
+                    Words = CStr(Run(Frm, "MakeCommStringTestCurrent", CShort(3000)))
+                    Assert.Equal("C001", Words.Substring(4, 4))
+                    Assert.Equal("7FFF", Words.Substring(36, 4))
+                    ' A 1500 mA full scale: 0.75 A is half of it.
+                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntCmd")(4).Value = 0
+                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntOffset")(1).Value = 0.75D
+                    Assert.Equal("3FFF", CStr(Run(Frm, "MakeCommStringTestCurrent", CShort(1500))).Substring(4, 4))
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScopeFiles_LoadRefusesAForeignIdOrAMissingLine_AndKeepsWhatIsShown()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Dim Osc As String = Path.Combine(Folder, "a.osc")
+        Dim Fft As String = Path.Combine(Folder, "a.fft")
+        Using Device As New StandIn(ScaleBlock)
+            RunLinked(Device,
+                Sub()
+                    ' An FFT file is no oscilloscope file, and an oscilloscope file needs four lines.
+                    Dim Scope As New frm89AmbScopeOsc()
+                    Scope.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of Button)(Scope, "btnRun").Enabled), "osc")
+                    For Each Text As String() In {New String() {"STP-FFT89", "1", "2", "3"}, New String() {"STP-OSC89", "1", "2"}}
+                        File.WriteAllLines(Osc, Text)
+                        Ctl(Of ToolStripStatusLabel)(Scope, "tsslMsg").Text = String.Empty
+                        AnswerFileDialog(Osc)
+                        Run(Scope, "LoadDataFile")
+                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Ctl(Of ToolStripStatusLabel)(Scope, "tsslMsg").Text)
+                        Assert.Empty(Ctl(Of String)(Ctl(Of Object)(Scope, "_Crnt"), "DataScope"))
+                    Next
+                    Scope.Close()
+
+                    ' An FFT file needs its id and six lines, none of them empty.
+                    Dim Fr As New frm89AmbScopefft()
+                    Fr.Show()
+                    Assert.True(WaitFor(Function() Ctl(Of Button)(Fr, "btnRun").Enabled), "fft")
+                    Dim Shown As String = Ctl(Of String)(Fr, "_ScopeData")
+                    For Each Text As String() In {New String() {"STP-OSC89", "0", "NONE", "1", "2", "3"}, New String() {"STP-FFT89", "0", "NONE", "", "2", "3"}}
+                        File.WriteAllLines(Fft, Text)
+                        AnswerFileDialog(Fft)
+                        Run(Fr, "LoadDataFile")
+                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Ctl(Of ToolStripStatusLabel)(Fr, "tsslMsg").Text)
+                        Assert.Equal(Shown, Ctl(Of String)(Fr, "_ScopeData"))
+                    Next
+                    Fr.Close()
                 End Sub)
         End Using
         Directory.Delete(Folder, True)

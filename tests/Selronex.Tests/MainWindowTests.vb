@@ -236,13 +236,22 @@ Public Class MainWindowTests
         Return Texts
     End Function
 
-    ''' <summary>The main window, shown once (closing it ends the program).</summary>
+    Private Shared _Globals() As Object
+
+    ''' <summary>
+    ''' The main window, shown once (closing it ends the program). Its handlers hang on the globals
+    ''' its Load made, so those are put back when another test class has made new ones since.
+    ''' </summary>
     Private Shared Function Main() As Form
         Dim F As Form = Frm("frm89Main")
         If Not F.Visible Then
             F.Show()
             WaitFor(Function() CBool(Member(Member(F, "_Dialog"), "Activated")), "main window shown")
+            _Globals = {Selronex.GlobalVariable._Stp, Selronex.GlobalVariable._Config, Selronex.GlobalVariable._Log}
         End If
+        Selronex.GlobalVariable._Stp = CType(_Globals(0), Selronex.Stp.Protocol.Application.Layer)
+        Selronex.GlobalVariable._Config = CType(_Globals(1), Selronex.Stp.Config.Collection)
+        Selronex.GlobalVariable._Log = CType(_Globals(2), Selronex.Stp.Log.Collection)
         Return F
     End Function
 
@@ -695,16 +704,19 @@ Public Class MainWindowTests
         Using Device As New Device
             Device.Stored("101090000") = "FF"
             Device.Stored("10109FFFE") = "00"
+            ' Condition read as "A" characters: the file name takes the pump model from it.
+            Device.Stored("{") = String.Concat(Enumerable.Repeat("41", 34))
             Ui(Sub()
                    Linked(Device, Sub(F)
                                       Dim Info As Form = Frm("frm89Info")
                                       Info.Show()
+                                      Directory.CreateDirectory(Folder)
                                       Member(Selronex.GlobalVariable._Config, "Info").PathStp = Folder
                                       Dim Saved As Boolean = False
                                       ' The save dialog proposes <model>_<serial>_<time>.stp in the folder; Save takes it.
                                       AnswerBoxes(Sub()
                                                       Click(Info, "tsmiOptExport_Click")
-                                                      WaitFor(Function() Saved AndAlso Directory.Exists(Folder) AndAlso Directory.GetFiles(Folder, "*.stp").Length = 1, "stp file", 30000)
+                                                      WaitFor(Function() Saved AndAlso Directory.GetFiles(Folder, "*.stp").Length = 1, "stp file", 20000)
                                                   End Sub,
                                                   Function(Box)
                                                       Dim Save As Button = AllControls(Box).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")

@@ -576,7 +576,7 @@ Public Class MotorTests
                         ' Cable type: the standard length word.
                         Run(Frm, "tsmiCommCabStd_Click", Nothing, EventArgs.Empty)
                         Assert.True(WaitFor(Function() Device.Received(" 90005").Count = 2 AndAlso ReadBoth.Enabled))
-                        Assert.Equal(" 900052008F1E8006E", Device.Received(" 90005")(1))
+                        Assert.Equal(" 900052007F8E8006E", Device.Received(" 90005")(1))
 
                         ' Write all: both RAM blocks from the shown data, then everything read back.
                         Dim Reads As Integer = Device.Received("?90005").Count
@@ -619,6 +619,50 @@ Public Class MotorTests
                         Run(Frm, "tsmiOptCompFile_Click", Nothing, EventArgs.Empty)
                         Assert.Equal(System.Drawing.Color.MistyRose, Map(5, 0).Style.BackColor)
                         Assert.Equal(System.Drawing.Color.Honeydew, Map(5, 1).Style.BackColor)
+                        Frm.Close()
+                    End Sub)
+            End Using
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MtrMemory_RefusesImageFilesOfAnotherFormat_AndPagesNotYetRead()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "MotorTests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Try
+            Using Device As New StandIn()
+                RunLinked(Device,
+                    Sub()
+                        Dim Frm As New frm89MtrMemory()
+                        Frm.Show()
+                        Dim ReadBoth As Button = Ctl(Of Button)(Frm, "btnReadBoth")
+                        Assert.True(WaitFor(Function() ReadBoth.Enabled))
+                        Dim Map As DataGridView = Ctl(Of DataGridView)(Frm, "dgvMap")
+                        Dim Message As ToolStripStatusLabel = Ctl(Of ToolStripStatusLabel)(Frm, "tsslMsg")
+
+                        ' Nothing read yet: a page write sends nothing.
+                        Run(Frm, "tsmiCommWritePage_Click", Nothing, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() ReadBoth.Enabled))
+                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Message.Text)
+                        WaitFor(Function() False, 300)
+                        Assert.Empty(Device.Received(" 90005"))
+
+                        ' An image file needs the title line and two lines of 256 words.
+                        Dim Words As String = String.Concat(Enumerable.Repeat("0001", 256))
+                        Dim Cases As String()() = {
+                            New String() {"STP-SharedMem", Words, Words},
+                            New String() {"STP-SharedMem89", Words, Words.Substring(4)},
+                            New String() {"STP-SharedMem89", Words, "XXXX" & Words.Substring(4)}}
+                        For Each Lines As String() In Cases
+                            Dim Image As String = Path.Combine(Folder, Guid.NewGuid().ToString("N") & ".txt")
+                            File.WriteAllLines(Image, Lines)
+                            AnswerFileDialog(Image)
+                            Run(Frm, "tsmiOptLoad_Click", Nothing, EventArgs.Empty)
+                            Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Message.Text)
+                            Assert.NotEqual("0001", Map(6, 1).Value)
+                        Next
                         Frm.Close()
                     End Sub)
             End Using

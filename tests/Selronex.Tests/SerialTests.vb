@@ -191,7 +191,9 @@ Public Class SerialTests
         Ui(Sub()
                ' The program opens the dialog from its main window, which sets up the settings.
                If Not Frm("frm89Main").Visible Then Frm("frm89Main").Show()
-               Member(Selronex.GlobalVariable._Config, "Link").PortName = Device.PortName
+               Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
+               Dim WasPort As String = Link.PortName
+               Link.PortName = Device.PortName
                ' Closing the dialog saves the boards' settings: the saved files are put back afterwards.
                For Each Saved As String In {Selronex.Stp.Config.Path.PathFwSpv, Selronex.Stp.Config.Path.PathFwMtr, Selronex.Stp.Config.Path.PathFwAmb, Selronex.Stp.Config.Path.PathFwDpu}
                    Kept(Saved) = If(File.Exists(Saved), File.ReadAllBytes(Saved), Nothing)
@@ -203,8 +205,12 @@ Public Class SerialTests
                    CType(Member(F, "txtFile0" & (First + i)), TextBox).Text = Files(i)
                Next
                If Setup IsNot Nothing Then Setup(Member(F, Board))
-               Texts = AnswerBoxes(Sub() Click(F, "btnTrans_Click"))
-               F.Close()
+               Try
+                   Texts = AnswerBoxes(Sub() Click(F, "btnTrans_Click"))
+               Finally
+                   F.Close()
+                   Link.PortName = WasPort
+               End Try
            End Sub)
         For Each Saved As KeyValuePair(Of String, Byte()) In Kept
             If Saved.Value Is Nothing Then File.Delete(Saved.Key) Else File.WriteAllBytes(Saved.Key, Saved.Value)
@@ -223,10 +229,11 @@ Public Class SerialTests
             Ui(Sub()
                    Dim F As Form = Frm("frm89Main")
                    If Not F.Visible Then F.Show()
-                   With Member(Selronex.GlobalVariable._Config, "Link")
-                       .IsSocketLinked = False
-                       .PortName = Device.PortName
-                   End With
+                   ' The link settings of the other tests are put back afterwards.
+                   Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
+                   Dim Was() As Object = {Link.IsSocketLinked, Link.PortName}
+                   Link.IsSocketLinked = False
+                   Link.PortName = Device.PortName
                    Dim Seen As String = Nothing
                    Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
                    Dim Watch As Stopwatch = Stopwatch.StartNew
@@ -237,8 +244,13 @@ Public Class SerialTests
                                           Click(F, "btnLink_Click")
                                       End Sub
                    T.Start()
-                   Click(F, "btnLink_Click")
-                   T.Dispose()
+                   Try
+                       Click(F, "btnLink_Click")
+                   Finally
+                       T.Dispose()
+                       Link.IsSocketLinked = Was(0)
+                       Link.PortName = Was(1)
+                   End Try
                    Assert.StartsWith("NORMAL", Seen)
                    Assert.EndsWith("|Disconnect", Seen)
                    Assert.Equal("Link to >>", CType(Member(F, "btnLink"), Button).Text)
