@@ -476,14 +476,19 @@ Public Class AmbTests
         Dim Clicked As Boolean = False
         AddHandler Tick.Tick,
             Sub()
-                ' A dialog not yet ready ignores the click, so it is answered again until it closes.
-                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
+                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
+                    Dim Buttons As List(Of Button) = AllControls(Dlg).OfType(Of Button)().ToList()
                     Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                    Dim Accept As Button = AllControls(Dlg).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
-                    If Accept Is Nothing OrElse Name Is Nothing OrElse Not Dlg.Visible Then Continue For
-                    Name.Text = FilePath
-                    Accept.PerformClick()
-                    Clicked = True
+                    Dim Accept As Button = Buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "OK")
+                    If Accept Is Nothing Then Continue For
+                    If Name IsNot Nothing Then
+                        Name.Text = FilePath
+                        Clicked = True
+                    Else
+                        File.AppendAllText("/tmp/h9/dbg.txt", "MSG " & String.Join(" | ", AllControls(Dlg).Select(Function(c) c.Text)) & vbLf)
+                    End If
+                    ' Clicked after this tick returns, so a message box the dialog raises is answered too.
+                    Dlg.BeginInvoke(New Action(AddressOf Accept.PerformClick))
                     Return
                 Next
                 If Clicked Then Tick.Stop()

@@ -330,12 +330,18 @@ Public Class MainWindowTests
     <Fact>
     Public Sub LinkBySocket_ShowsStatus_ThenUnlinks()
         Using Device As New Device
-            ' Mode code of entry 3 (NORMAL), one warning bit, one message (code 1).
+            ' Mode code of entry 3 (NORMAL), one warning bit, two messages (codes 1 and 2).
             Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
-            Device.Stored("m") = Mode.ToString("X2") & "0001" & "01" & "01"
+            Device.Stored("m") = Mode.ToString("X2") & "0001" & "02" & "01" & "02"
             Ui(Sub()
                    Linked(Device, Sub(F)
-                                      WaitFor(Function() Ctl(F, "lblLcdLo").Text.StartsWith("1/1 "), "message line")
+                                      WaitFor(Function() Ctl(F, "lblLcdLo").Text.StartsWith("1/2 "), "message line")
+                                      ' UP scrolls to the next message and from the last one back to the first.
+                                      Dim Up As Object = [Enum].ToObject(GetType(Selronex.frm89Main.SwitchIndex), 3)
+                                      Calls(F, "OperateSwitchFunction", Up, False)
+                                      Assert.StartsWith("2/2 ", Ctl(F, "lblLcdLo").Text)
+                                      Calls(F, "OperateSwitchFunction", Up, False)
+                                      Assert.StartsWith("1/2 ", Ctl(F, "lblLcdLo").Text)
                                       Assert.Equal("Disconnect", Ctl(F, "btnLink").Text)
                                       Assert.StartsWith("NORMAL", Ctl(F, "lblLcdUp").Text)
                                       Assert.True(Ctl(F, "lblLcdWarn").Visible)

@@ -501,6 +501,12 @@ Public Class MotorTests
                     Assert.True(WaitFor(Function() Device.Received(" >02").Count = 1 AndAlso Write.Enabled), Device.ToString())
                     Assert.EndsWith("0009", Device.Received(" >02")(0))
 
+                    ' Alternative command "Only": the polling memory is read repeatedly instead.
+                    Run(Frm, "tsmiOptCommOnly_Click", Nothing, EventArgs.Empty)
+                    Assert.True(WaitFor(Function() Device.Received("?>50").Count >= 4), Device.ToString())
+                    Run(Frm, "tsmiOptCommNone_Click", Nothing, EventArgs.Empty)
+                    Assert.False(GlobalVariable._Stp.Data.MemMtrDrvPolling.IsReadRepeated)
+
                     ' Motor-driver logging writes a file while RunInfo89 keeps arriving.
                     Dim Log As Object = Ctl(Of Object)(GlobalVariable._Log, "Mtr")
                     Run(Frm, "tsmiLogStart_Click", Nothing, EventArgs.Empty)

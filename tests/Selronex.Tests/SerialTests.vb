@@ -102,33 +102,16 @@ Public Class SerialTests
         Assert.True(Condition(), "timed out waiting for " & What)
     End Sub
 
-    Private Shared _Host As Control
-
-    ''' <summary>Runs Action on the UI thread of these tests (with a message loop) and rethrows what it throws.</summary>
+    ''' <summary>
+    ''' Runs Action on the program's UI thread, the one MainWindowTests keeps, so that the program has
+    ''' one main window (My.Forms keeps one per thread); rethrows what Action throws.
+    ''' </summary>
     Private Shared Sub Ui(Action As Action)
-        SyncLock GetType(SerialTests)
-            If _Host Is Nothing Then
-                Dim Ready As New ManualResetEvent(False)
-                Dim T As New Thread(Sub()
-                                        _Host = New Control
-                                        Dim Handle As IntPtr = _Host.Handle
-                                        Ready.Set()
-                                        Application.Run()
-                                    End Sub) With {.IsBackground = True}
-                T.SetApartmentState(ApartmentState.STA)
-                T.Start()
-                Ready.WaitOne()
-            End If
-        End SyncLock
-        Dim Failure As Exception = Nothing
-        _Host.Invoke(New MethodInvoker(Sub()
-                                            Try
-                                                Action()
-                                            Catch ex As Exception
-                                                Failure = ex
-                                            End Try
-                                        End Sub))
-        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
+        Try
+            GetType(MainWindowTests).GetMethod("Ui", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {Action})
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
     End Sub
 
     ''' <summary>The program's default form instance (My.Forms) of the UI thread.</summary>
