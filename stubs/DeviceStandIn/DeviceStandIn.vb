@@ -2,7 +2,8 @@
 ' It is not the device and holds none of its firmware. For runs and tests on machines without
 ' the device, it listens on 127.0.0.1 at the port given on its command line and answers the
 ' frames that Protocol.Transmission.Layer sends, by generic rules over stored data:
-' - a write (" CMD" + params) stores the params under its command and answers ACK;
+' - a write (" CMD" + params) stores the params under its command and answers ACK (the output
+'   tests and debug variables answer " CMD" + the data held before);
 ' - a read ("?CMD" + params) answers " CMD" + the echoed params + the stored data, padded with
 '   "0" to the length that the command's class reads (Commands.txt);
 ' - ">" (memory), 90005 (RAM image) and 90006/90007 (EEPROM) read and write byte memory maps
@@ -51,6 +52,11 @@ Module Program
     ''' <summary>RunInfo89 (10104) holds AMB status word 0 after seven full-scale words.</summary>
     Private Const RUN_INFO As String = "10104"
     Private Const AMB_STATUS_AT As Integer = 7 * 4
+    ''' <summary>
+    ''' Commands whose class reads an answer to a write (BaseOutputTest: Remote/Led/TmsOutputTest,
+    ''' DebugGlobalVariableAccess): " CMD" + the data held before the write.
+    ''' </summary>
+    Private ReadOnly WRITE_ANSWERED() As String = {"90010", "90012", "90014", "9F001"}
     Private _IsLoader As Boolean
     ''' <summary>T answers as the loader from the start (--loader); each new link starts so again.</summary>
     Private _IsLoaderAtStart As Boolean
@@ -448,6 +454,11 @@ Module Program
             If Not _Stored.TryGetValue(cmd & prm, data) AndAlso Not _Stored.TryGetValue(cmd, data) Then data = String.Empty
             Answer = " " & cmd & prm & data.PadRight(Math.Max(0, _ReadLength(cmd) - prm.Length), "0"c)
         Else
+            If Array.IndexOf(WRITE_ANSWERED, cmd) >= 0 Then
+                Dim before As String = Nothing
+                If Not _Stored.TryGetValue(cmd, before) Then before = String.Empty
+                Answer = " " & cmd & before.PadRight(_ReadLength(cmd), "0"c)
+            End If
             _Stored(cmd) = prm
         End If
         Return True

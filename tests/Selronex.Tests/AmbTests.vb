@@ -474,6 +474,7 @@ Public Class AmbTests
     Private Shared Sub AnswerFileDialog(ByVal FilePath As String)
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
         Dim Clicked As Boolean = False
+        Dim Idle As Integer = 0
         AddHandler Tick.Tick,
             Sub()
                 For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
@@ -489,9 +490,11 @@ Public Class AmbTests
                     End If
                     ' Clicked after this tick returns, so a message box the dialog raises is answered too.
                     Dlg.BeginInvoke(New Action(AddressOf Accept.PerformClick))
+                    Idle = 0
                     Return
                 Next
-                If Clicked Then Tick.Stop()
+                Idle += 1
+                If Clicked AndAlso Idle > 10 Then Tick.Stop()
             End Sub
         Tick.Start()
     End Sub

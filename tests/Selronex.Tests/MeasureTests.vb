@@ -84,12 +84,22 @@ Public Class MeasureTests
     Public Sub ServiceMeasurementView_SendsPumpAndPortCommands()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "h8serv-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        Using dev As New H8StandIn(String.Format("10104={0}", RunInfo89Data))
+        Using dev As New H8StandIn(String.Format("10105={0}", Threshold89Data), String.Format("10104={0}", RunInfo89Data))
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Dim frm As New frm89MeasureServ()
                        frm.Show()
                        H8Ui.WaitUntil(Function() CBool(H8Ui.Prop(H8Ui.Fld(frm, "_Crnt"), "Completed")) AndAlso CInt(H8Ui.Prop(H8Ui.Fld(frm, "_Dialog"), "ProcIndex")) = 0, 15000)
+
+                       ' Position and peak of the Yh axis (ItemIndex 29 and 34) take the device's
+                       ' imbalance 0 and disturbance 1 limits.
+                       Dim limits As New Protocol.N1.Threshold89()
+                       limits.SetReadReceived(" 10105" & Threshold89Data, False)
+                       Dim conf As Array = DirectCast(H8Ui.Fld(frm, "_DrwConf"), Array)
+                       For Each item As Integer In {29, 34}
+                           Assert.Equal(limits.ImbalanceThreshold(0).UnsignedDivided + 0.05, CDbl(H8Ui.Prop(conf.GetValue(item), "ThresholdUpperWarning")), 6)
+                           Assert.Equal(CDbl(limits.DisturbanceThreshold(1).UnsignedDivided), CDbl(H8Ui.Prop(conf.GetValue(item), "ThresholdUpperFailure")), 6)
+                       Next
 
                        H8Ui.Call(frm, "BeginCommProc", Keys.F2)
                        H8Ui.WaitUntil(Function() CInt(H8Ui.Prop(H8Ui.Fld(frm, "_Dialog"), "ProcIndex")) = 0, 10000)
@@ -178,6 +188,30 @@ Public Class MeasureTests
                        tmr.Dispose()
                        frm.Close()
                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SequenceTimedCycle_RunsStartAndStopPhasesUpToTheRepeatCount()
+        ' Mode 01 (no levitation) asks for no switch, so the cycle only times its phases.
+        Using dev As New H8StandIn("m=01")
+            H8Ui.Run(Sub()
+                         H8Ui.Link(dev.Port)
+                         Dim frm As New frm89Sequence()
+                         frm.Show()
+                         H8Ui.WaitUntil(Function() GlobalVariable._Stp.Data.ModFonctWithWarning.IsReadSucceeded, 10000)
+                         H8Ui.Fld(Of NumericUpDown)(frm, "nudStartTime").Value = 0
+                         H8Ui.Fld(Of NumericUpDown)(frm, "nudStopTime").Value = 1
+                         H8Ui.Fld(Of NumericUpDown)(frm, "nudRepeatTime").Value = 2
+                         Dim start As Button = H8Ui.Fld(Of Button)(frm, "btnSeqStart")
+                         H8Ui.Call(frm, "btnSeqStart_Click", frm, EventArgs.Empty)
+                         Assert.False(start.Enabled)
+                         Assert.False(H8Ui.Fld(Of NumericUpDown)(frm, "nudStopTime").Enabled)
+                         H8Ui.WaitUntil(Function() start.Enabled, 15000)
+                         Assert.StartsWith("Repeated: 2", H8Ui.Fld(Of ToolStripStatusLabel)(frm, "tsslInfo").Text)
+                         Assert.True(H8Ui.Fld(Of NumericUpDown)(frm, "nudStopTime").Enabled)
+                         frm.Close()
+                     End Sub)
         End Using
     End Sub
 

@@ -96,7 +96,6 @@ Public Class SerialTests
     Private Shared Sub Wait(Condition As Func(Of Boolean), What As String, Optional Ms As Integer = 15000)
         Dim Watch As Stopwatch = Stopwatch.StartNew
         Do Until Condition() OrElse Watch.ElapsedMilliseconds > Ms
-            Application.DoEvents()
             Thread.Sleep(5)
         Loop
         Assert.True(Condition(), "timed out waiting for " & What)
@@ -114,11 +113,9 @@ Public Class SerialTests
         End Try
     End Sub
 
-    ''' <summary>The program's default form instance (My.Forms) of the UI thread.</summary>
-    Private Shared Function Frm(Name As String) As Form
-        Dim MyProject As Type = GetType(Selronex.frm89Main).Assembly.GetType("Selronex.My.MyProject")
-        Dim Forms As Object = MyProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Return CType(Forms.GetType().GetProperty(Name).GetValue(Forms), Form)
+    ''' <summary>The program's main window (MainWindowTests shows it once and keeps its settings).</summary>
+    Private Shared Function MainWindow() As Form
+        Return CType(GetType(MainWindowTests).GetMethod("Main", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing), Form)
     End Function
 
     Private Shared Function Member(Target As Object, Name As String) As Object
@@ -173,7 +170,7 @@ Public Class SerialTests
         Dim Kept As New Dictionary(Of String, Byte())
         Ui(Sub()
                ' The program opens the dialog from its main window, which sets up the settings.
-               If Not Frm("frm89Main").Visible Then Frm("frm89Main").Show()
+               MainWindow()
                Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
                Dim WasPort As String = Link.PortName
                Link.PortName = Device.PortName
@@ -210,8 +207,7 @@ Public Class SerialTests
         Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
         Using Device As New SerialStandIn(False, "m=" & Mode.ToString("X2") & "000000")
             Ui(Sub()
-                   Dim F As Form = Frm("frm89Main")
-                   If Not F.Visible Then F.Show()
+                   Dim F As Form = MainWindow()
                    ' The link settings of the other tests are put back afterwards.
                    Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
                    Dim Was() As Object = {Link.IsSocketLinked, Link.PortName}
