@@ -475,6 +475,7 @@ Public Class AmbTests
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
         Dim Clicked As Boolean = False
         Dim Idle As Integer = 0
+        Dim Seen As Integer = 0
         AddHandler Tick.Tick,
             Sub()
                 For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
@@ -482,11 +483,13 @@ Public Class AmbTests
                     Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim Accept As Button = Buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "OK")
                     If Accept Is Nothing Then Continue For
+                    ' The dialog is given a few ticks to settle before it is answered.
+                    Seen += 1
+                    If Seen < 4 Then Return
+                    Seen = 0
                     If Name IsNot Nothing Then
                         Name.Text = FilePath
                         Clicked = True
-                    Else
-                        File.AppendAllText("/tmp/h9/dbg.txt", "MSG " & String.Join(" | ", AllControls(Dlg).Select(Function(c) c.Text)) & vbLf)
                     End If
                     ' Clicked after this tick returns, so a message box the dialog raises is answered too.
                     Dlg.BeginInvoke(New Action(AddressOf Accept.PerformClick))
