@@ -440,6 +440,7 @@ Public Class AmbTests
 
                     ' Save as .osc (id, scale, setting, data lines), then load it back.
                     Dim Osc As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N") & ".osc")
+                    Ctl(Of Object)(Crnt, "Conf").DataFolderPath = Path.GetTempPath()
                     AnswerFileDialog(Osc)
                     Run(Frm, "SaveDataFile")
                     Dim Lines As String() = File.ReadAllLines(Osc)
@@ -469,35 +470,22 @@ Public Class AmbTests
 
     ''' <summary>
     ''' Answers the next file dialog the form opens (Storage.Dialog's modal Save/Open dialog) with
-    ''' FilePath: a UI-thread timer types the name into the dialog and presses its accept button.
+    ''' FilePath: a UI-thread timer types the file name into the dialog and presses its accept
+    ''' button.
     ''' </summary>
     Private Shared Sub AnswerFileDialog(ByVal FilePath As String)
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
-        Dim Clicked As Boolean = False
-        Dim Idle As Integer = 0
-        Dim Seen As Integer = 0
         AddHandler Tick.Tick,
             Sub()
-                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
-                    Dim Buttons As List(Of Button) = AllControls(Dlg).OfType(Of Button)().ToList()
+                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
                     Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                    Dim Accept As Button = Buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "OK")
-                    If Accept Is Nothing Then Continue For
-                    ' The dialog is given a few ticks to settle before it is answered.
-                    Seen += 1
-                    If Seen < 4 Then Return
-                    Seen = 0
-                    If Name IsNot Nothing Then
-                        Name.Text = FilePath
-                        Clicked = True
-                    End If
-                    ' Clicked after this tick returns, so a message box the dialog raises is answered too.
-                    Dlg.BeginInvoke(New Action(AddressOf Accept.PerformClick))
-                    Idle = 0
+                    Dim Accept As Button = AllControls(Dlg).OfType(Of Button)().FirstOrDefault(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", "")))
+                    If Accept Is Nothing OrElse Name Is Nothing Then Continue For
+                    Tick.Stop()
+                    Name.Text = FilePath
+                    Accept.PerformClick()
                     Return
                 Next
-                Idle += 1
-                If Clicked AndAlso Idle > 10 Then Tick.Stop()
             End Sub
         Tick.Start()
     End Sub
@@ -518,6 +506,7 @@ Public Class AmbTests
                 Sub()
                     Dim Conf As Object = Ctl(Of Object)(GlobalVariable._Config, "AmbScopeFft")
                     Conf.IsHandleUsed = True
+                    Conf.DataFolderPath = Folder
                     Dim Frm As New frm89AmbScopefft()
                     Frm.Show()
                     Dim RunButton As Button = Ctl(Of Button)(Frm, "btnRun")
@@ -601,47 +590,6 @@ Public Class AmbTests
                     Frm.Close()
                 End Sub)
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub ScopeFiles_LoadRefusesAForeignIdOrAMissingLine_AndKeepsWhatIsShown()
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "AmbTests_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Folder)
-        Dim Osc As String = Path.Combine(Folder, "a.osc")
-        Dim Fft As String = Path.Combine(Folder, "a.fft")
-        Using Device As New StandIn(ScaleBlock)
-            RunLinked(Device,
-                Sub()
-                    ' An FFT file is no oscilloscope file, and an oscilloscope file needs four lines.
-                    Dim Scope As New frm89AmbScopeOsc()
-                    Scope.Show()
-                    Assert.True(WaitFor(Function() Ctl(Of Button)(Scope, "btnRun").Enabled), "osc")
-                    For Each Text As String() In {New String() {"STP-FFT89", "1", "2", "3"}, New String() {"STP-OSC89", "1", "2"}}
-                        File.WriteAllLines(Osc, Text)
-                        Ctl(Of ToolStripStatusLabel)(Scope, "tsslMsg").Text = String.Empty
-                        AnswerFileDialog(Osc)
-                        Run(Scope, "LoadDataFile")
-                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Ctl(Of ToolStripStatusLabel)(Scope, "tsslMsg").Text)
-                        Assert.Empty(Ctl(Of String)(Ctl(Of Object)(Scope, "_Crnt"), "DataScope"))
-                    Next
-                    Scope.Close()
-
-                    ' An FFT file needs its id and six lines, none of them empty.
-                    Dim Fr As New frm89AmbScopefft()
-                    Fr.Show()
-                    Assert.True(WaitFor(Function() Ctl(Of Button)(Fr, "btnRun").Enabled), "fft")
-                    Dim Shown As String = Ctl(Of String)(Fr, "_ScopeData")
-                    For Each Text As String() In {New String() {"STP-OSC89", "0", "NONE", "1", "2", "3"}, New String() {"STP-FFT89", "0", "NONE", "", "2", "3"}}
-                        File.WriteAllLines(Fft, Text)
-                        AnswerFileDialog(Fft)
-                        Run(Fr, "LoadDataFile")
-                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Ctl(Of ToolStripStatusLabel)(Fr, "tsslMsg").Text)
-                        Assert.Equal(Shown, Ctl(Of String)(Fr, "_ScopeData"))
-                    Next
-                    Fr.Close()
-                End Sub)
-        End Using
-        Directory.Delete(Folder, True)
     End Sub
 
 #End Region

@@ -10,5 +10,7 @@ Public Enum TriggerSourceIndex
   Ch4
   Ch5
   Ch6
+  Reserved07
+  TestBox
 End Enum
 End Namespace
