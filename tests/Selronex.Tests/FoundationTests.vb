@@ -14,7 +14,7 @@ Public Class FoundationTests
 
     ''' <summary>
     ''' Runs a script through Sequence.Control the way frm89Sequence hosts it: the events come back
-    ''' on the calling thread while Run pumps messages, and a LOG request is released by the host.
+    ''' on the shared UI thread while Run pumps messages, and a LOG request is released by the host.
     ''' </summary>
     Private Class SeqHost
         Public WithEvents Seq As New Sequence.Control()
@@ -23,18 +23,14 @@ Public Class FoundationTests
         Public ErrorRow As Integer = -1
 
         Public Sub Run(ByVal Lines As String(), ByVal IsSyntax As Boolean)
-            Dim Old As SynchronizationContext = SynchronizationContext.Current
-            SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-            Try
-                Seq.Run(Lines, IsSyntax)
-                ' Progress reports posted just before the worker ended are still queued.
-                For i As Integer = 1 To 20
-                    Application.DoEvents()
-                    Thread.Sleep(5)
-                Next
-            Finally
-                SynchronizationContext.SetSynchronizationContext(Old)
-            End Try
+            UiThread.Run(Sub()
+                             Seq.Run(Lines, IsSyntax)
+                             ' Progress reports posted just before the worker ended are still queued.
+                             For i As Integer = 1 To 20
+                                 Application.DoEvents()
+                                 Thread.Sleep(5)
+                             Next
+                         End Sub)
         End Sub
 
         Private Sub Seq_ProcessRequired(ByVal sender As Object, ByVal e As EventArgs, ByVal Index As Sequence.ProcessRequiredIndex) Handles Seq.ProcessRequired

@@ -130,69 +130,12 @@ Public Class MainWindowTests
         End Sub
     End Class
 
-    ''' <summary>
-    ''' Runs Action on the one UI thread of these tests and rethrows what it throws.
-    ''' </summary>
-    Private Shared _Host As Control
-
-    Private Shared Sub Ui(Action As Action)
-        SyncLock GetType(MainWindowTests)
-            If _Host Is Nothing Then
-                Dim Ready As New ManualResetEvent(False)
-                Dim T As New Thread(Sub()
-                                        _Host = New Control
-                                        _Host.CreateControl()
-                                        Dim Handle As IntPtr = _Host.Handle
-                                        Ready.Set()
-                                        Application.Run()
-                                    End Sub) With {.IsBackground = True}
-                T.SetApartmentState(ApartmentState.STA)
-                T.Start()
-                Ready.WaitOne()
-            End If
-        End SyncLock
-        Dim Failure As Exception = Nothing
-        _Host.Invoke(New MethodInvoker(Sub()
-                                            Try
-                                                Action()
-                                            Catch ex As Exception
-                                                Failure = ex
-                                            End Try
-                                        End Sub))
-        If Failure IsNot Nothing Then ExceptionDispatchInfo.Capture(Failure).Throw()
-    End Sub
-
     ''' <summary>The program's default form instance (My.Forms) of the UI thread.</summary>
     Private Shared Function Frm(Name As String) As Form
         Dim MyProject As Type = GetType(Selronex.frm89Main).Assembly.GetType("Selronex.My.MyProject")
         Dim Forms As Object = MyProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
         Return CType(Forms.GetType().GetProperty(Name).GetValue(Forms), Form)
     End Function
-
-    Private Shared Function Member(Target As Object, Name As String) As Object
-        Dim T As Type = Target.GetType()
-        Do
-            Dim F As FieldInfo = T.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If F IsNot Nothing Then Return F.GetValue(Target)
-            Dim P As PropertyInfo = T.GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-            If P IsNot Nothing Then Return P.GetValue(Target)
-            T = T.BaseType
-        Loop
-    End Function
-
-    Private Shared Function Calls(Target As Object, Name As String, ParamArray Args() As Object) As Object
-        Dim M As MethodInfo = Target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(x) x.Name = Name AndAlso x.GetParameters().Length = Args.Length)
-        Try
-            Return M.Invoke(Target, Args)
-        Catch ex As TargetInvocationException
-            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-            Return Nothing
-        End Try
-    End Function
-
-    Private Shared Sub Click(Target As Object, Handler As String)
-        Calls(Target, Handler, Target, EventArgs.Empty)
-    End Sub
 
     Private Shared Sub WaitFor(Condition As Func(Of Boolean), What As String, Optional Ms As Integer = 5000)
         Dim Watch As Stopwatch = Stopwatch.StartNew
@@ -202,39 +145,6 @@ Public Class MainWindowTests
         Loop
         Assert.True(Condition(), "timed out waiting for " & What)
     End Sub
-
-    ''' <summary>
-    ''' Answers the next modal boxes while Action runs: a message box is closed with Yes/OK and its
-    ''' text kept; a form the caller names is handed to OnForm.
-    ''' </summary>
-    Private Shared Function AnswerBoxes(Action As Action, Optional OnForm As Func(Of Form, Boolean) = Nothing) As List(Of String)
-        Dim Texts As New List(Of String)
-        Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
-                                       Texts.Add(String.Join("|", F.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(F)))))
-                                       F.DialogResult = DialogResult.Yes
-                                       F.Close()
-                                       Return
-                                   End If
-                               Next
-                               ' One box a tick: the form under a message box waits for the next.
-                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If OnForm IsNot Nothing AndAlso F.Visible AndAlso OnForm(F) Then
-                                       OnForm = Nothing
-                                       Return
-                                   End If
-                               Next
-                           End Sub
-        T.Start()
-        Try
-            Action()
-        Finally
-            T.Dispose()
-        End Try
-        Return Texts
-    End Function
 
     Private Shared _Globals() As Object
 
@@ -303,7 +213,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Start_SplashThenMainWindow_WithResources()
-        Ui(Sub()
+        UiThread.Run(Sub()
                Dim AppType As Type = GetType(Selronex.frm89Main).Assembly.GetType("Selronex.My.MyApplication")
                Dim App As Object = Activator.CreateInstance(AppType, True)
                Calls(App, "OnCreateSplashScreen")
@@ -333,7 +243,7 @@ Public Class MainWindowTests
             ' Mode code of entry 3 (NORMAL), one warning bit, two messages (codes 1 and 2).
             Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
             Device.Stored("m") = Mode.ToString("X2") & "0001" & "02" & "01" & "02"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       WaitFor(Function() Ctl(F, "lblLcdLo").Text.StartsWith("1/2 "), "message line")
                                       ' UP scrolls to the next message and from the last one back to the first.
@@ -362,7 +272,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub PumpStartStopReset_WriteOperationCommands_NakShowsInvalidStart()
         Using Device As New Device
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       For Each Handler As String In {"tsmiOprPumpStart_Click", "tsmiOprPumpStop_Click", "tsmiOprPumpReset_Click"}
                                           Dim Before As Integer = Device.Received(" E")
@@ -384,7 +294,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub SecondSpeedOnOff_AndTuning_WriteTheirCommands()
         Using Device As New Device
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOprSpd2nd_Click")
                                       WaitFor(Function() Device.Received(" 00015") = 1 AndAlso F.Cursor = Cursors.Default, "second speed on")
@@ -403,7 +313,7 @@ Public Class MainWindowTests
     Public Sub ServiceKeyEnterExit_ReadThenWriteKey()
         Using Device As New Device
             Device.Stored("90100") = "1234"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOptServEnter_Click")
                                       WaitFor(Function() Device.Received(" 90100") = 1 AndAlso F.Cursor = Cursors.Default, "service key enter")
@@ -419,7 +329,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub PauseResume_StopsAndRestartsPolling()
         Using Device As New Device
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOprCommPause_Click")
                                       Assert.True(Selronex.GlobalVariable._Stp.IsCommPaused)
@@ -439,7 +349,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Stopwatch_RunsAndStops()
-        Ui(Sub()
+        UiThread.Run(Sub()
                Dim F As Form = Main()
                Dim Worker As System.ComponentModel.BackgroundWorker = CType(Member(F, "bgwStw"), System.ComponentModel.BackgroundWorker)
                Click(F, "btnStw_Click")
@@ -457,7 +367,7 @@ Public Class MainWindowTests
     Public Sub ManualSend_SendsRawTextAndShowsAnswer()
         Using Device As New Device
             Device.Stored("e") = "00FA"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Ctl(F, "cboManu00").Text = "?e"
                                       Calls(F, "SendManual", 0)
@@ -488,7 +398,7 @@ Public Class MainWindowTests
             Next
             Assert.NotNull(Data)
             Device.Stored("10104") = Data
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Dim Asked As Integer = 0
                    Linked(Device, Sub(F)
                                       AnswerBoxes(Sub()
@@ -527,7 +437,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub About_ShowsVersionAndWarning()
-        Ui(Sub()
+        UiThread.Run(Sub()
                Dim About As Form = Frm("frm89About")
                About.Show()
                Assert.StartsWith("Version ", Ctl(About, "lblVer").Text)
@@ -540,7 +450,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub PcConfig_ConnectionTest_ReportsApplication_AndRefusedLink()
         Using Device As New Device
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Main()
                    Dim Cfg As Form = Frm("frm89Config")
                    Cfg.Show()
@@ -565,7 +475,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Password_CtrlShiftZInPcConfig_RefusesWrongPassword()
-        Ui(Sub()
+        UiThread.Run(Sub()
                Main()
                Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                Dim Cfg As Form = Frm("frm89Config")
@@ -599,7 +509,7 @@ Public Class MainWindowTests
     Public Sub MessageList_ShowsCountsOfTheStatus()
         Using Device As New Device
             Device.Stored("m") = "00" & "0003" & "02" & "01" & "02"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim List As Form = Frm("frm89MessageList")
                                       List.Show()
@@ -616,7 +526,7 @@ Public Class MainWindowTests
     Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutput()
         Using Device As New Device
             Device.Stored("L") = "05"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                    Try
                        Linked(Device, Sub(F)
@@ -646,7 +556,7 @@ Public Class MainWindowTests
             ' An empty failure list, and "no failure" (FF) in record block 0.
             Device.Stored("10109FFFE") = "00"
             Device.Stored("101090000") = "FF"
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Diag As Form = Frm("frm89Diagnostic")
                                       Diag.Show()
@@ -675,7 +585,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Diagnostic_WithoutLink_ReadsNothing()
-        Ui(Sub()
+        UiThread.Run(Sub()
                Main()
                Dim Diag As Form = Frm("frm89Diagnostic")
                Diag.Show()
@@ -689,7 +599,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Camera_TakesAndSavesPictureOfMainWindow()
         Dim Target As String = Path.Combine(Path.GetTempPath(), "h7cam" & Guid.NewGuid.ToString("N"), "shot.png")
-        Ui(Sub()
+        UiThread.Run(Sub()
                Dim F As Form = Main()
                Dim Cam As Form = Frm("frm89Camera")
                Cam.Show()
@@ -712,7 +622,7 @@ Public Class MainWindowTests
             Device.Stored("10109FFFE") = "00"
             ' Condition read as "A" characters: the file name takes the pump model from it.
             Device.Stored("{") = String.Concat(Enumerable.Repeat("41", 34))
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Info As Form = Frm("frm89Info")
                                       Info.Show()
@@ -742,14 +652,10 @@ Public Class MainWindowTests
         Directory.Delete(Folder, True)
     End Sub
 
-    Private Shared Function AllControls(Parent As Control) As IEnumerable(Of Control)
-        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     <Fact>
     Public Sub UserOption_ReadsFiveBlocks_AndWritesOperationPort()
         Using Device As New Device
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Opt As Form = Frm("frm89UserOption")
                                       Opt.Show()

@@ -1,6 +1,4 @@
 Imports System.Diagnostics
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
@@ -22,7 +20,7 @@ Public Class MeasureTests
 
     <Fact>
     Public Sub UserMeasurementView_ShowsReadingsOfTheDevice()
-        Using dev As New H8StandIn(String.Format("10105={0}", Threshold89Data), String.Format("10104={0}", RunInfo89Data))
+        Using dev As New StandIn(String.Format("10105={0}", Threshold89Data), String.Format("10104={0}", RunInfo89Data))
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Dim frm As New frm89Measure()
@@ -45,7 +43,7 @@ Public Class MeasureTests
     Public Sub UserLogging_WritesTsvFileWithTheLoggingDialogSettings()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "h8log-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        Using dev As New H8StandIn(String.Format("10104={0}", RunInfo89Data))
+        Using dev As New StandIn(String.Format("10104={0}", RunInfo89Data))
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Using dlg As frm89Logging = H8Ui.Make(Of frm89Logging)(Log.TypeIndex.MeasurementUser)
@@ -84,7 +82,7 @@ Public Class MeasureTests
     Public Sub ServiceMeasurementView_SendsPumpAndPortCommands()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "h8serv-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        Using dev As New H8StandIn(String.Format("10105={0}", Threshold89Data), String.Format("10104={0}", RunInfo89Data))
+        Using dev As New StandIn(String.Format("10105={0}", Threshold89Data), String.Format("10104={0}", RunInfo89Data))
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Dim frm As New frm89MeasureServ()
@@ -152,7 +150,7 @@ Public Class MeasureTests
 
     <Fact>
     Public Sub SequenceScript_RunsAbortsAndReportsSyntaxError()
-        Using dev As New H8StandIn()
+        Using dev As New StandIn()
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Dim frm As New frm89Sequence()
@@ -194,7 +192,7 @@ Public Class MeasureTests
     <Fact>
     Public Sub SequenceTimedCycle_RunsStartAndStopPhasesUpToTheRepeatCount()
         ' Mode 01 (no levitation) asks for no switch, so the cycle only times its phases.
-        Using dev As New H8StandIn("m=01")
+        Using dev As New StandIn("m=01")
             H8Ui.Run(Sub()
                          H8Ui.Link(dev.Port)
                          Dim frm As New frm89Sequence()
@@ -218,7 +216,7 @@ Public Class MeasureTests
     <Fact>
     Public Sub EepromEditor_ReadsAllWritesAnItemAndComparesWithTheFile()
         Dim svc As String = IO.Path.Combine(IO.Path.GetTempPath(), "h8-" & Guid.NewGuid().ToString("N") & ".svc")
-        Using dev As New H8StandIn("90007@00000000=12345678", "10002=0000012301230123")
+        Using dev As New StandIn("90007@00000000=12345678", "10002=0000012301230123")
             H8Ui.Run(Sub()
                          H8Ui.Link(dev.Port)
                          Dim frm As New frm89Eeprom()
@@ -250,10 +248,10 @@ Public Class MeasureTests
                          Assert.NotEqual(String.Empty, DirectCast(DirectCast(H8Ui.Fld(frm, "_lblSumEep"), IList)(0), Label).Text)
 
                          ' save the image (.svc), load it back and compare it with the read data
-                         H8Ui.AnswerFileDialog(svc)
+                         UiThread.AnswerFileDialog(svc)
                          H8Ui.Call(frm, "tsmiOptSave_Click", frm, EventArgs.Empty)
                          Assert.StartsWith("12340BCD", IO.File.ReadAllText(svc))
-                         H8Ui.AnswerFileDialog(svc)
+                         UiThread.AnswerFileDialog(svc)
                          H8Ui.Call(frm, "tsmiOptLoad_Click", frm, EventArgs.Empty)
                          Assert.Equal("0BCD", data(Stp.Eeprom.DataIndex.File)(1))
 
@@ -323,126 +321,24 @@ Public Class MeasureTests
 
 End Class
 
-''' <summary>The device stand-in, started on a free port of 127.0.0.1 with optional start data.</summary>
-Friend Class H8StandIn
-    Implements IDisposable
-
-    Private ReadOnly _Proc As Process
-    Private ReadOnly _DataFile As String
-    Friend ReadOnly Port As Integer
-
-    Friend Sub New(ParamArray data() As String)
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Port = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Dim args As String = Port.ToString()
-        If data.Length > 0 Then
-            _DataFile = IO.Path.GetTempFileName()
-            IO.File.WriteAllLines(_DataFile, data)
-            args &= " --data " & _DataFile
-        End If
-        Dim exe As String = IO.Path.Combine(H8Ui.RepoRoot(), "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe")
-        Dim psi As New ProcessStartInfo("mono", String.Format("""{0}"" {1}", exe, args)) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True}
-        _Proc = Process.Start(psi)
-        _Proc.BeginOutputReadLine()
-        _Proc.BeginErrorReadLine()
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        Do
-            Try
-                Using c As New TcpClient()
-                    c.Connect(IPAddress.Loopback, Port)
-                End Using
-                Exit Do
-            Catch ex As SocketException
-                If sw.ElapsedMilliseconds > 15000 Then Throw
-                Thread.Sleep(100)
-            End Try
-        Loop
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            If Not _Proc.HasExited Then _Proc.Kill()
-        Catch
-        End Try
-        _Proc.Dispose()
-        If _DataFile IsNot Nothing Then IO.File.Delete(_DataFile)
-    End Sub
-End Class
-
-''' <summary>Posts through Control.BeginInvoke of a control of the tests' UI thread.</summary>
-Friend NotInheritable Class H8Context
-    Inherits SynchronizationContext
-    Private ReadOnly _Target As Control
-    Friend Sub New(target As Control)
-        _Target = target
-    End Sub
-    Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
-        _Target.BeginInvoke(d, New Object() {state})
-    End Sub
-    Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
-        _Target.Invoke(d, New Object() {state})
-    End Sub
-    Public Overrides Function CreateCopy() As SynchronizationContext
-        Return Me
-    End Function
-End Class
-
-''' <summary>Runs form code on one STA thread with a message pump, and reaches private members.</summary>
+''' <summary>Links the program's globals for the forms on the shared UI thread, and reaches private members.</summary>
 Friend Module H8Ui
 
-    Private ReadOnly _Work As New Concurrent.BlockingCollection(Of Action)
-    Private _Thread As Thread
-
     ''' <summary>
-    ''' Runs the body on the one UI thread all these tests share (forms and the link's message
+    ''' Runs the body on the one UI thread all the tests share (forms and the link's message
     ''' loop stay on one thread, as in the program), then takes the link down.
     ''' </summary>
     Friend Sub Run(body As Action)
-        SyncLock _Work
-            If _Thread Is Nothing Then
-                _Thread = New Thread(AddressOf Serve) With {.IsBackground = True}
-                _Thread.SetApartmentState(ApartmentState.STA)
-                _Thread.Start()
-            End If
-        End SyncLock
-        Dim err As Exception = Nothing
-        Using done As New ManualResetEventSlim()
-            _Work.Add(Sub()
-                          Try
-                              body()
-                          Catch ex As Exception
-                              err = ex
-                          Finally
-                              Try
-                                  Unlink()
-                              Catch
-                              End Try
-                              done.Set()
-                          End Try
-                      End Sub)
-            If Not done.Wait(120000) Then Throw New TimeoutException("UI thread did not finish")
-        End Using
-        If err IsNot Nothing Then Throw New Exception(err.Message, err)
-    End Sub
-
-    Private Sub Serve()
-        ' The link reports through this thread's own control (Mono's automatic context would
-        ' marshal through the first WinForms thread of the process).
-        WindowsFormsSynchronizationContext.AutoInstall = False
-        Dim marshal As New Control()
-        marshal.CreateControl()
-        SynchronizationContext.SetSynchronizationContext(New H8Context(marshal))
-        While True
-            Dim work As Action = Nothing
-            If _Work.TryTake(work, 10) Then
-                work()
-            Else
-                Application.DoEvents()
-            End If
-        End While
+        UiThread.Run(Sub()
+                         Try
+                             body()
+                         Finally
+                             Try
+                                 Unlink()
+                             Catch
+                             End Try
+                         End Try
+                     End Sub)
     End Sub
 
     Friend Sub Init()
@@ -481,32 +377,11 @@ Friend Module H8Ui
         GlobalVariable._Stp.Data.RunInfo89.IsReadRepeated = False
         GlobalVariable._Stp.Stop()
         GlobalVariable._Stp.Close()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+        ' The main window stays, as MainWindowTests keeps it open on the same thread.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x IsNot frm89Main).ToArray()
             f.Dispose()
         Next
     End Sub
-
-    ''' <summary>Answers the next file dialog of this thread with the given path.</summary>
-    Friend Sub AnswerFileDialog(path As String)
-        Dim tmr As New Windows.Forms.Timer() With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms
-                                     Dim name As ComboBox = All(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                     Dim ok As Button = All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
-                                     If name Is Nothing OrElse ok Is Nothing Then Continue For
-                                     tmr.Stop()
-                                     tmr.Dispose()
-                                     name.Text = path
-                                     ok.PerformClick()
-                                     Return
-                                 Next
-                             End Sub
-        tmr.Start()
-    End Sub
-
-    Private Function All(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
-    End Function
 
     Friend Sub Pump(ms As Integer)
         Dim sw As Stopwatch = Stopwatch.StartNew()
@@ -567,17 +442,6 @@ Friend Module H8Ui
                 x.GetParameters().Select(Function(p, i) args(i) Is Nothing OrElse p.ParameterType.IsInstanceOfType(args(i)) OrElse
                     (p.ParameterType.IsEnum AndAlso args(i).GetType() = p.ParameterType)).All(Function(b) b))
         Return m.Invoke(obj, args)
-    End Function
-
-    Friend Function RepoRoot() As String
-        For Each start As String In {AppDomain.CurrentDomain.BaseDirectory, Environment.CurrentDirectory}
-            Dim d As New IO.DirectoryInfo(start)
-            While d IsNot Nothing AndAlso Not IO.Directory.Exists(IO.Path.Combine(d.FullName, "stubs"))
-                d = d.Parent
-            End While
-            If d IsNot Nothing Then Return d.FullName
-        Next
-        Throw New IO.DirectoryNotFoundException("stubs")
     End Function
 
 End Module

@@ -101,63 +101,9 @@ Public Class SerialTests
         Assert.True(Condition(), "timed out waiting for " & What)
     End Sub
 
-    ''' <summary>
-    ''' Runs Action on the program's UI thread, the one MainWindowTests keeps, so that the program has
-    ''' one main window (My.Forms keeps one per thread); rethrows what Action throws.
-    ''' </summary>
-    Private Shared Sub Ui(Action As Action)
-        Try
-            GetType(MainWindowTests).GetMethod("Ui", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {Action})
-        Catch ex As TargetInvocationException
-            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-        End Try
-    End Sub
-
     ''' <summary>The program's main window (MainWindowTests shows it once and keeps its settings).</summary>
     Private Shared Function MainWindow() As Form
         Return CType(GetType(MainWindowTests).GetMethod("Main", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing), Form)
-    End Function
-
-    Private Shared Function Member(Target As Object, Name As String) As Object
-        Dim T As Type = Target.GetType()
-        Do
-            Dim F As FieldInfo = T.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
-            If F IsNot Nothing Then Return F.GetValue(Target)
-            Dim P As PropertyInfo = T.GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
-            If P IsNot Nothing Then Return P.GetValue(Target)
-            T = T.BaseType
-        Loop
-    End Function
-
-    Private Shared Sub Click(Target As Object, Handler As String)
-        Dim M As MethodInfo = Target.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Try
-            M.Invoke(Target, New Object() {Target, EventArgs.Empty})
-        Catch ex As TargetInvocationException
-            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-        End Try
-    End Sub
-
-    ''' <summary>Closes the message boxes shown while Action runs and returns their texts.</summary>
-    Private Shared Function AnswerBoxes(Action As Action) As List(Of String)
-        Dim Texts As New List(Of String)
-        Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
-                                       Texts.Add(String.Join("|", F.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(F)))))
-                                       F.DialogResult = DialogResult.OK
-                                       F.Close()
-                                   End If
-                               Next
-                           End Sub
-        T.Start()
-        Try
-            Action()
-        Finally
-            T.Dispose()
-        End Try
-        Return Texts
     End Function
 
     ''' <summary>
@@ -168,7 +114,7 @@ Public Class SerialTests
     Private Shared Function TransferByForm(Device As SerialStandIn, Radio As String, First As Integer, Files() As String, Board As String, Setup As Action(Of Object)) As List(Of String)
         Dim Texts As List(Of String) = Nothing
         Dim Kept As New Dictionary(Of String, Byte())
-        Ui(Sub()
+        UiThread.Run(Sub()
                ' The program opens the dialog from its main window, which sets up the settings.
                MainWindow()
                Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
@@ -206,7 +152,7 @@ Public Class SerialTests
     Public Sub SerialLink_MainWindowScansAndSwitchesBaudRate_ShowsStatus()
         Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
         Using Device As New SerialStandIn(False, "m=" & Mode.ToString("X2") & "000000")
-            Ui(Sub()
+            UiThread.Run(Sub()
                    Dim F As Form = MainWindow()
                    ' The link settings of the other tests are put back afterwards.
                    Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
