@@ -88,8 +88,8 @@ Public Class MotorTests
     <Fact>
     Public Sub DebugValue_PollsTheRawValues_AndWritesTheMessageLength()
         ' "[": 5 peaks and 10 currents (bytes), TMS and motor temperature, link, speeds, pump ID,
-        ' three sensitivities, a spare word and the controller temperature.
-        Dim Measure As String = "[=" & New String("0"c, 30) & "01230045" & "0000" & "0000" & "00" & "0000" & "000A000A000A" & "0000" & "0030"
+        ' three sensitivities and the controller temperature: the 68 characters Measure reads.
+        Dim Measure As String = "[=" & New String("0"c, 30) & "01230045" & "0000" & "0000" & "00" & "0000" & "000A000A000A" & "0030"
         Using Device As New StandIn("e=00FA", "D=4B2D640A0BB8140BB8", Measure)
             RunLinked(Device,
                 Sub()

@@ -261,7 +261,8 @@ Public Class Measure
         _Spd(ItemIndex.SpdSpv).Set(Value.Substring(Offset, Item.Int16Item.Length), True)
         Offset = Offset + Item.Int16Item.Length
         '
-        Offset = Offset + Item.Int16Item.Length
+        ' The three sensitivities read above lie between the supervisor speed and the controller
+        ' temperature.
         Offset = Offset + Item.Int16Item.Length
         Offset = Offset + Item.Int16Item.Length
         Offset = Offset + Item.Int16Item.Length
