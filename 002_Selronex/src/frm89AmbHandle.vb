@@ -1383,7 +1383,7 @@ Partial Public Class frm89AmbHandle
 
     Private Sub UpdateInticationHandleError(ByVal Value As Integer)
         ' The bit count comes from the list, eight labels. List index equals bit number.
-        Call Stp.UI.Obj.UpdateBitList(Me._lblSt, Me._lblSt.Count, Value, Stp.UI.Defined.ColorStateOff, Stp.UI.Defined.ColorStateFailure(False))
+        Call Stp.UI.Obj.UpdateBitList(Me._lblSt, Me._lblSt.Count, Value, Stp.UI.Defined.ColorStateFailure(False), Stp.UI.Defined.ColorStateOff)
         Dim SbObj As StringBuilder = New StringBuilder
         Dim StBin As String = Stp.Conv.Cast.ToBin(Value, Me._lblSt.Count)
         ' The tooltip shows the value in hex and decimal; for example, 165 gives "A5" and "165".

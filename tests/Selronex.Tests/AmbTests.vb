@@ -132,6 +132,13 @@ Public Class AmbTests
                     Run(Frm, "dgvAmbHandle_CellClick", Grid, New DataGridViewCellEventArgs(3, 3))
                     Assert.True(WaitFor(Function() Grid.Enabled AndAlso CStr(Grid(2, 3).Value).Length > 0), "read")
                     Assert.StartsWith("2100" & "0000" & "0010FFF0", CStr(Grid(2, 3).Value))
+                    ' Error byte 00: no error lamp lit.
+                    Assert.Equal(Stp.UI.Defined.ColorStateOff, Ctl(Of Label)(Frm, "lblSt00").BackColor)
+                    ' Row 12 holds the identification parameter, which goes out with the read.
+                    Grid(2, 12).Value = "0001"
+                    Run(Frm, "dgvAmbHandle_CellClick", Grid, New DataGridViewCellEventArgs(3, 12))
+                    Assert.True(WaitFor(Function() Grid.Enabled AndAlso CStr(Grid(2, 13).Value).Length > 0), "identification")
+                    Assert.Equal("?@A240001" & Stp.Protocol.AmbHandle.Base.Checksum("240001"), Device.Received("?@A24")(0))
                     Grid(2, 1).Value = "1234"
                     Run(Frm, "dgvAmbHandle_CellClick", Grid, New DataGridViewCellEventArgs(3, 1))
                     Assert.True(WaitFor(Function() Grid.Enabled AndAlso CStr(Grid(2, 2).Value).Length > 0), "write")
@@ -208,7 +215,9 @@ Public Class AmbTests
                     Run(Frm, "RunLogging", True)
                     Assert.True(WaitFor(Function() Log.TotalFileCount >= 3), "log")
                     Run(Frm, "RunLogging", False)
-                    Assert.True(WaitFor(Function() Not Log.IsBusy), "stop")
+                    ' The log has ended when Stop returns, so the Alternative Command items are offered again.
+                    Dim AltCmd As ToolStripMenuItem = CType(Ctl(Of ToolStripDropDownButton)(Frm, "tsddbOpt").DropDownItems(0), ToolStripMenuItem)
+                    Assert.True(AltCmd.DropDownItems(0).Enabled, "stop")
                     Frm.Close()
                 End Sub)
         End Using

@@ -107,6 +107,8 @@ Public MustInherit Class Base
     ''' <summary>書込みパラメータを16進文字列(ワード 1 から)で直接設定</summary>
     Public Sub SetWriteParamHandle(ByVal Value As String)
         _ParamText(ArIndex.Write) = Value
+        ' A handle that is only read (Identification) sends this text with its read.
+        If _Handle(ArIndex.Write) = 0 Then _ParamText(ArIndex.Read) = Value
     End Sub
 
     ''' <summary>読込み (ハンドルとパラメータから要求を組み立てて送信)</summary>

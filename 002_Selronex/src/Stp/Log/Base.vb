@@ -212,12 +212,15 @@ Public MustInherit Class Base
     End Sub
 
     ''' <summary>
-    ''' Requests the end of logging; IsBusy turns False when the worker has ended.
+    ''' Ends logging; returns when the worker has ended, so IsBusy is False after it.
     ''' </summary>
     Public Sub [Stop]()
         If bgwLog.IsBusy Then
             bgwLog.CancelAsync()
         End If
+        While bgwLog.IsBusy
+            Stp.Defined.Method.Wait(_POLL_PERIOD)
+        End While
     End Sub
 
     ''' <summary>
