@@ -2,8 +2,9 @@
 ' It is not the device and holds none of its firmware. For runs and tests on machines without
 ' the device, it listens on 127.0.0.1 at the port given on its command line and answers the
 ' frames that Protocol.Transmission.Layer sends, by generic rules over stored data:
-' - a write (" CMD" + params) stores the params under its command and answers ACK (the output
-'   tests and debug variables answer " CMD" + the data held before);
+' - a write (" CMD" + params) replaces the leading part of the data stored under its command
+'   (what follows stays) and answers ACK (the output tests and debug variables answer " CMD" +
+'   the data held before);
 ' - a read ("?CMD" + params) answers " CMD" + the echoed params + the stored data, padded with
 '   "0" to the length that the command's class reads (Commands.txt);
 ' - ">" (memory), 90005 (RAM image) and 90006/90007 (EEPROM) read and write byte memory maps
@@ -459,7 +460,10 @@ Module Program
                 If Not _Stored.TryGetValue(cmd, before) Then before = String.Empty
                 Answer = " " & cmd & before.PadRight(_ReadLength(cmd), "0"c)
             End If
-            _Stored(cmd) = prm
+            ' The write replaces the leading part of the stored data; what follows it stays.
+            Dim held As String = Nothing
+            If Not _Stored.TryGetValue(cmd, held) OrElse held.Length < prm.Length Then held = prm
+            _Stored(cmd) = prm & held.Substring(prm.Length)
         End If
         Return True
     End Function

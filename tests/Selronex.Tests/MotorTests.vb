@@ -86,6 +86,28 @@ Public Class MotorTests
     End Sub
 
     <Fact>
+    Public Sub UserOption_SpeedWrite_KeepsTheDeviceLimits()
+        ' "00010": set point 800 Hz, upper limit 800 Hz, lower limit 500 Hz; a write carries the set point only.
+        Using Device As New StandIn("00010=0320032001F4")
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89UserOption()
+                    Frm.Show()
+                    Dim Apply As Button = Ctl(Of Button)(Frm, "btnApply")
+                    Assert.True(WaitFor(Function() Apply.Enabled AndAlso Device.Received("?00010").Count = 1, 15000), Device.ToString())
+                    Ctl(Of TabControl)(Frm, "tbcOpt").SelectedIndex = 1
+                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudEdit")(0).Value = 700
+                    Apply.PerformClick()
+                    ' Apply reads, writes what changed, then reads everything again.
+                    Assert.True(WaitFor(Function() Device.Received("?00010").Count = 3 AndAlso Apply.Enabled, 15000), Device.ToString())
+                    Assert.Equal(" 0001002BC", Device.Received(" 00010").Single())
+                    Assert.Equal("Speed Set Point [Hz]  (500 - 800)", Ctl(Of List(Of Label))(Frm, "_lblItem")(0).Text)
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DebugValue_PollsTheRawValues_AndWritesTheMessageLength()
         ' "[": 5 peaks and 10 currents (bytes), TMS and motor temperature, link, speeds, pump ID,
         ' three sensitivities and the controller temperature: the 68 characters Measure reads.
