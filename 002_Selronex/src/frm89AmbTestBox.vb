@@ -33,14 +33,12 @@ Partial Public Class frm89AmbTestBox
     Private Const _NUM_WORD As Integer = 16
 
     Private _Dialog As Stp.UI.Dialog
-    Private WithEvents tmrMsg As System.Windows.Forms.Timer
     Private tsslMsg As System.Windows.Forms.ToolStripStatusLabel
 
 #End Region
 
     Private Sub frmObj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me._Dialog = New Stp.UI.Dialog()
-        Me.tmrMsg = New System.Windows.Forms.Timer() With {.Interval = Stp.UI.Defined.CycleMessageUpdated}
         Me.tsslMsg = New System.Windows.Forms.ToolStripStatusLabel() With {.Text = String.Empty}
         Me.stsInfo.Items.Add(Me.tsslMsg)
 
@@ -92,7 +90,6 @@ Partial Public Class frm89AmbTestBox
     End Sub
 
     Private Sub frmObj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Me.tmrMsg.Stop()
         GlobalVariable._Config.Forms.Form(Stp.Defined.FormIndex.AmbTestBox).SaveFormProperty(Me)
         RemoveHandler GlobalVariable._Stp.Data.AmbHandle.TestBox.ReadProcCompleted, AddressOf ReadProcCompleted_AmbHandleTestBox
         RemoveHandler GlobalVariable._Stp.Data.AmbHandle.TestBox.WriteProcCompleted, AddressOf WriteProcCompleted_AmbHandleTestBox
@@ -109,11 +106,6 @@ Partial Public Class frm89AmbTestBox
 
     Private Sub btnQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuit.Click
         Call Me.Close()
-    End Sub
-
-    Private Sub tmrMsg_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrMsg.Tick
-        ' A failure message blinks once and stays.
-        Me.tmrMsg.Stop()
     End Sub
 
     Private Sub ReadProcCompleted_AmbHandleTestBox(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -208,7 +200,6 @@ Partial Public Class frm89AmbTestBox
     Private Sub UpdateMessage(ByVal Value As String, Optional ByVal IsFailed As Boolean = False)
         Me.tsslMsg.Text = Value
         Me.tsslMsg.BackColor = If(IsFailed, Stp.UI.Defined.ColorFailureMessage, Color.Transparent)
-        If IsFailed Then Me.tmrMsg.Start() Else Me.tmrMsg.Stop()
     End Sub
 
 #End Region

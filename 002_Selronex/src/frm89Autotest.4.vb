@@ -394,7 +394,7 @@ Partial Public Class frm89Autotest
     End Sub
 
     ''' <summary>
-    ''' Ends the WriteInit procedure. Success ends it at once, and a NAK or other failure ends it
+    ''' Ends the WriteInitEep procedure. Success ends it at once, and a NAK or other failure ends it
     ''' with a message.
     ''' </summary>
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N1.PumpIdentification)
@@ -429,8 +429,8 @@ Partial Public Class frm89Autotest
     End Sub
 
     ''' <summary>
-    ''' A successful switch does not end the procedure. It queues the DebugModeSwitchEnter step, and
-    ''' the Debug procedure stays open.
+    ''' A successful switch does not end the procedure. It queues the WriteForcedReboot step, and
+    ''' the Reboot procedure stays open.
     ''' </summary>
     Private Sub CheckCommWrite(ByVal Comm As Protocol.N9.DebugModeSwitch)
 

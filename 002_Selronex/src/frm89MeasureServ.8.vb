@@ -90,8 +90,8 @@ Partial Public Class frm89MeasureServ
                 _Stp.Data.PumpOperation.SetWriteParamCommandReset()
                 Index = ProcIndex.WritePumpCmd
             Case Keys.F5, Keys.F6, Keys.F7
-                ' X2 REMOTE, X3 COM and X5 STP-LINK in the order of OpPort.Values.
-                _Stp.Data.OperationPort.SetWriteParamPort(Stp.Defined.OpPort.Values(KeyCode - Keys.F5))
+                ' X2 REMOTE, X3 COM and X5 STP-LINK: OpPort.Values entries 0, 1 and 5.
+                _Stp.Data.OperationPort.SetWriteParamPort(Stp.Defined.OpPort.Values({0, 1, 5}(KeyCode - Keys.F5)))
                 Index = ProcIndex.WriteOpPort
             Case Keys.F9, Keys.F10
                 If Not Me.tsddbOpt.DropDownItems(MenuOptIndex.SpdSel).Enabled Then Return

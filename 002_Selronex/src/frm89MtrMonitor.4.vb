@@ -502,7 +502,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrLinkCurrent
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
             End With
 
             Index = 2
@@ -510,7 +510,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrLinkVoltage
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
             End With
 
             Index = 3
@@ -520,7 +520,7 @@ Partial Public Class frm89MtrMonitor
                 ' The label shows the raw signed value, while Indication stores the divided one.
                 ' The two are not on the same scale.
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             For i As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
@@ -531,7 +531,7 @@ Partial Public Class frm89MtrMonitor
                 With .MtrPhaseCurrent(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .SignedDivided.ToString("F1")
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, True, False))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, , True))
                 End With
             Next
 
@@ -540,7 +540,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrMotorTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 8
@@ -548,7 +548,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrCtrlTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 9
@@ -556,7 +556,7 @@ Partial Public Class frm89MtrMonitor
             With .MtrBaseTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 10
@@ -568,7 +568,7 @@ Partial Public Class frm89MtrMonitor
                 _lblValue(Index).Text = .Unsigned.ToString()
 
                 Text.Clear()
-                Text.AppendLine(.InfoUnsigned(True, True, False, False, False))
+                Text.AppendLine(.InfoUnsigned(True, True))
                 Text.AppendLine($"Recognized: {Stp.Defined.PumpIdResistor.DecodeRecognized(.Hex)}")
                 Text.AppendLine($"Pump Type: {Stp.Defined.PumpIdResistor.DecodeDrawing(.Hex)}")
                 Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex, True)}")
@@ -582,7 +582,7 @@ Partial Public Class frm89MtrMonitor
                 With .MtrReserved(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .Signed.ToString()
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
                 End With
             Next
         End With
@@ -618,7 +618,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkCurrent
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
             End With
 
             Index = 2
@@ -626,7 +626,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkVoltage
                 _Crnt.Indication(Index) = .UnsignedDivided
                 _lblValue(Index).Text = .UnsignedDivided.ToString("F1")
-                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoUnsigned(True, True))
             End With
 
             Index = 3
@@ -634,7 +634,7 @@ Partial Public Class frm89MtrMonitor
             With .LinkPower
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             For i As Integer = 0 To Stp.Item.Motor.Defined.NumPhase - 1
@@ -643,7 +643,7 @@ Partial Public Class frm89MtrMonitor
                 With .PhaseCurrent(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .SignedDivided.ToString("F1")
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, True, False))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, , True))
                 End With
             Next
 
@@ -652,7 +652,7 @@ Partial Public Class frm89MtrMonitor
             With .MotorTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 8
@@ -660,7 +660,7 @@ Partial Public Class frm89MtrMonitor
             With .CtrlTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 9
@@ -668,7 +668,7 @@ Partial Public Class frm89MtrMonitor
             With .BaseTemp
                 _Crnt.Indication(Index) = .SignedDivided
                 _lblValue(Index).Text = .Signed.ToString()
-                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
             End With
 
             Index = 10
@@ -678,7 +678,7 @@ Partial Public Class frm89MtrMonitor
                 _lblValue(Index).Text = .Unsigned.ToString()
 
                 Text.Clear()
-                Text.AppendLine(.InfoUnsigned(True, True, False, False, False))
+                Text.AppendLine(.InfoUnsigned(True, True))
                 Text.AppendLine($"Recognized: {Stp.Defined.PumpIdResistor.DecodeRecognized(.Hex)}")
                 Text.AppendLine($"Pump Type: {Stp.Defined.PumpIdResistor.DecodeDrawing(.Hex)}")
                 Text.AppendLine($"Resistor: {Stp.Defined.PumpIdResistor.Decode(.Hex, True)}")
@@ -691,7 +691,7 @@ Partial Public Class frm89MtrMonitor
                 With .Reserved(i)
                     _Crnt.Indication(Index) = .SignedDivided
                     _lblValue(Index).Text = .Signed.ToString()
-                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True, False, False, False))
+                    tipComm.SetToolTip(_lblValue(Index), .InfoSigned(True, True))
                 End With
             Next
         End With
@@ -706,7 +706,7 @@ Partial Public Class frm89MtrMonitor
 
         With Value
             Obj.UpdateBitList(_lblSt(Index), _lblSt(Index).Count, .Int32, CurrentBC, CurrentFC)
-            tipComm.SetToolTip(_gbxSt(Index), .InfoUnsigned(True, True, True, False, False))
+            tipComm.SetToolTip(_gbxSt(Index), .InfoUnsigned(True, True, True))
         End With
     End Sub
 End Class

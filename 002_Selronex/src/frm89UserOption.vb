@@ -2267,15 +2267,15 @@ Public Class frm89UserOption
 
             '項目
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.OpPort.Port.InfoUnsigned(True, True, False, False, False))
+            sbInfo.AppendLine(_Crnt.OpPort.Port.InfoUnsigned(True, True))
             tipComm.SetToolTip(_lblValue(0), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).Timeout.InfoUnsigned(True, True, False, False, False))
+            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).Timeout.InfoUnsigned(True, True))
             tipComm.SetToolTip(_lblValue(2), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).ProfibusAddress.InfoUnsigned(True, True, False, False, False))
+            sbInfo.AppendLine(_Crnt.ComSet.Ports(Def.ComCfgIndex).ProfibusAddress.InfoUnsigned(True, True))
             tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
         End If
 
@@ -2532,12 +2532,12 @@ Public Class frm89UserOption
             ' Both flags are read from WarningFunction0; the tooltip adds their bit numbers from
             ' Def.
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
             sbInfo.AppendLine(Def.BitInfo1stDmg)
             tipComm.SetToolTip(_lblValue(2), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
             sbInfo.AppendLine(Def.BitInfoImb)
             tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
         End If
@@ -2648,7 +2648,7 @@ Public Class frm89UserOption
             Dim sbInfo As New Text.StringBuilder
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
             sbInfo.AppendLine(Def.BitInfoRuntime)
             tipComm.SetToolTip(_lblValue(0), sbInfo.ToString)
 
@@ -2657,20 +2657,20 @@ Public Class frm89UserOption
             tipComm.SetToolTip(_lblValue(1), sbInfo.ToString)
 
             sbInfo.Clear()
-            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True, False, False))
+            sbInfo.AppendLine(_Crnt.WarnSet.WarningFunction0.InfoUnsigned(True, True, True))
             sbInfo.AppendLine(Def.BitInfoOverload)
             tipComm.SetToolTip(_lblValue(3), sbInfo.ToString)
 
             With _Crnt.WarnSet.CurrentCeilingRate
                 sbInfo.Clear()
-                sbInfo.AppendLine(.InfoUnsigned(True, True, False, False, False))
+                sbInfo.AppendLine(.InfoUnsigned(True, True))
                 sbInfo.AppendLine(String.Format("%: {0}", _
                                                 .UnsignedDivided.ToString("F1")))
                 tipComm.SetToolTip(_lblValue(4), sbInfo.ToString)
             End With
             With _Crnt.WarnSet.SpeedFloorRate
                 sbInfo.Clear()
-                sbInfo.AppendLine(.InfoUnsigned(True, True, False, False, False))
+                sbInfo.AppendLine(.InfoUnsigned(True, True))
                 sbInfo.AppendLine(String.Format("%: {0}", _
                                                 .UnsignedDivided.ToString("F1")))
                 tipComm.SetToolTip(_lblValue(5), sbInfo.ToString)
@@ -2870,12 +2870,12 @@ Public Class frm89UserOption
 
         If IsUpdated AndAlso GlobalVariable._IsServiceMode Then
             With _Crnt.ComSet.Ports(Index)
-                tipComm.SetToolTip(_lblValue(0), .BaudRate.InfoUnsigned(True, True, False, False, False))
-                tipComm.SetToolTip(_lblValue(1), .DataBits.InfoUnsigned(True, True, False, False, False))
-                tipComm.SetToolTip(_lblValue(2), .StopBits.InfoUnsigned(True, True, False, False, False))
-                tipComm.SetToolTip(_lblValue(3), .Parity.InfoUnsigned(True, True, False, False, False))
-                tipComm.SetToolTip(_lblValue(4), .DriverType.InfoUnsigned(True, True, False, False, False))
-                tipComm.SetToolTip(_lblValue(5), .RS485Id.InfoUnsigned(True, True, False, False, False))
+                tipComm.SetToolTip(_lblValue(0), .BaudRate.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(1), .DataBits.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(2), .StopBits.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(3), .Parity.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(4), .DriverType.InfoUnsigned(True, True))
+                tipComm.SetToolTip(_lblValue(5), .RS485Id.InfoUnsigned(True, True))
                 tipComm.SetToolTip(_lblValue(6), .Terminator.Info)
             End With
         End If

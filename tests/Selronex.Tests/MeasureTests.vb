@@ -99,6 +99,9 @@ Public Class MeasureTests
                            Assert.Equal(CDbl(limits.DisturbanceThreshold(1).UnsignedDivided), CDbl(H8Ui.Prop(conf.GetValue(item), "ThresholdUpperFailure")), 6)
                        Next
 
+                       ' Word 82 of the run info, code 6, by the library's OpPort.
+                       Assert.Equal("STP-LINK(CU)", frm.Controls.Find("lblMiscOpPort", True)(0).Text)
+
                        H8Ui.Call(frm, "BeginCommProc", Keys.F2)
                        H8Ui.WaitUntil(Function() CInt(H8Ui.Prop(H8Ui.Fld(frm, "_Dialog"), "ProcIndex")) = 0, 10000)
                        Assert.True(GlobalVariable._Stp.Data.PumpOperation.IsWriteSucceeded)
@@ -117,8 +120,9 @@ Public Class MeasureTests
                        ' the service log
                        Dim serv As Log.Measurement = DirectCast(H8Ui.Fld(GlobalVariable._Log, "Serv"), Log.Measurement)
                        serv.UserConfig.StorageFolder = folder
+                       serv.UserConfig.IsEachItemLogged = serv.UserConfig.IsEachItemLogged.Select(Function(x) True).ToArray()
                        H8Ui.Call(frm, "RunLogging", True)
-                       H8Ui.WaitUntil(Function() IO.Directory.GetFiles(folder).Length > 0, 10000)
+                       H8Ui.WaitUntil(Function() IO.Directory.GetFiles(folder).Any(Function(f) IO.File.ReadAllText(f).Contains(",6:STP-LINK(CU),")), 15000)
                        H8Ui.Call(frm, "RunLogging", False)
                        H8Ui.WaitUntil(Function() Not serv.IsBusy, 5000)
 

@@ -1,129 +1,111 @@
-Imports Selronex.Stp
-
 Namespace Defined
-''' <summary>
-''' Operation port (available port selection depends on device).
-''' </summary>
-Public Class OpPort
 
-    Private Shared _Values As Integer() = {1, 2, 6}
+  Public Class OpPort
+
+
     ''' <summary>
-    ''' Available values.
+    ''' Parallel to _Strings: index i names code _Values(i), so both arrays must keep the same
+    ''' length and order.
     ''' </summary>
+    Private Shared ReadOnly _Values As Integer() = _
+    New Integer() {1, 2, 3, 4, 5, 6, 7, 8}
+
+    Private Shared ReadOnly _Strings As String() = _
+    New String() {"REMOTE", "COM1", Text.Undefined, Text.Undefined, "COM2", "STP-LINK(CU)", "STP-LINK(PSU)", "USB"}
+
     Public Shared ReadOnly Property Values() As Integer()
-        Get
-            ' Returns the shared array itself, so changing an element changes what Decode and
-            ' DataTable use.
-            Return _Values
-        End Get
+      Get
+        Values = _Values
+      End Get
     End Property
 
-    Private Shared _Strings As String() = {"X2 REMOTE", "X3 COM1", "X5 STP-LINK"}
-    ''' <summary>
-    ''' The string collection representing operation ports of pump.
-    ''' </summary>
     Public Shared ReadOnly Property Strings() As String()
-        Get
-            Return _Strings
-        End Get
+      Get
+        Strings = _Strings
+      End Get
     End Property
 
-    ''' <summary>
-    ''' A DataTable contains the available selection of Operation source of pump.
-    ''' </summary>
-    Public Shared ReadOnly Property DataTable(Optional ByVal Selectable As Integer = -1) As DataTable
-        Get
-            Using rResult As New DataTable
-                rResult.Columns.Add(Text.ValueMember, GetType(Integer))
-                rResult.Columns.Add(Text.DisplayMember, GetType(String))
-                Dim nRow As DataRow
-                For I As Integer = 0 To _Values.Length - 1
-                    ' Selectable is a bit mask over indexes, so 5 (binary 101) gives values 1 and
-                    ' 6. The default -1 has every bit set and lists all ports.
-                    If ((Selectable >> I) And 1) = 1 Then
-                        nRow = rResult.NewRow()
-                        nRow(Text.ValueMember) = _Values(I)
-                        nRow(Text.DisplayMember) = _Strings(I)
-                        rResult.Rows.Add(nRow)
-                    End If
-                Next
-                ' Marks every row Unchanged, so the new rows are not reported as pending changes.
-                rResult.AcceptChanges()
-                Return rResult
-            End Using
-        End Get
+
+    Public Shared ReadOnly Property DataTable(Optional ByVal Selectable As Int32 = -1) As DataTable
+      Get
+        Using dt As New DataTable
+          dt.Columns.Add(Text.ValueMember, GetType(Int32))
+          dt.Columns.Add(Text.DisplayMember, GetType(String))
+          Dim dr As DataRow
+          For i As Integer = 0 To _Values.Length - 1
+            ' Bit i of Selectable picks entry i. The default -1 sets every bit and lists all
+            ' eight; &H81 lists only REMOTE and USB.
+            If ((Selectable >> i) And 1) = 1 Then
+              dr = dt.NewRow()
+              dr.Item(Text.ValueMember) = _Values(i)
+              dr.Item(Text.DisplayMember) = _Strings(i)
+              dt.Rows.Add(dr)
+            End If
+          Next i
+          dt.AcceptChanges()
+          Return dt
+        End Using
+      End Get
     End Property
 
-#Region "Decode: From ADC value"
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
     Public Shared Function Decode(ByVal Value As String) As String
-        Dim rResult As String
-        If String.IsNullOrEmpty(Value) Then
-            rResult = Text.Undefined
-        ElseIf Value.Length > Integer.MaxValue.ToString("X").Length Then
-            rResult = Text.Undefined
-        Else
-            Dim LocalValue As Integer = 0
-            ' -1 is not in _Values, so unparsable input ends as Text.Undefined.
-            If Not Integer.TryParse(Value, Globalization.NumberStyles.HexNumber, Nothing, LocalValue) Then
-                LocalValue = -1
-            End If
-            ' Input is hex: "6" gives "X5 STP-LINK", while "10" is 16 and matches no port.
-            Dim Index As Integer = Array.IndexOf(_Values, LocalValue)
-            If Index < 0 Then
-                rResult = Text.Undefined
-            Else
-                rResult = _Strings(Index)
-            End If
+      If String.IsNullOrEmpty(Value) Then
+        Return Text.Undefined
+      ElseIf Value.Length > Int32.MaxValue.ToString("X").Length Then
+        Return Text.Undefined
+      Else
+        Dim i As Integer = 0
+        ' Parsed as hex, so "10" means code 16, not 10. Unparsable text becomes -1, which matches
+        ' no entry.
+        If Not Integer.TryParse(Value, Globalization.NumberStyles.HexNumber, Nothing, i) Then
+          i = -1
         End If
-        Return rResult
+
+        Dim Index As Int32 = Array.IndexOf(Of Integer)(_Values, i)
+        If Index < 0 Then
+          Return Text.Undefined
+        Else
+          Return _Strings(Index)
+        End If
+      End If
     End Function
 
     ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
+    ''' A negative value formats as two's complement hex, so SByte -1 becomes "FF" (255), which
+    ''' matches no code.
     ''' </summary>
     Public Shared Function Decode(ByVal Value As SByte) As String
-        Return Decode(Value.ToString("X"))
+      Return Decode(Value.ToString("X"))
     End Function
 
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
     Public Shared Function Decode(ByVal Value As Byte) As String
-        Return Decode(Value.ToString("X"))
+      Return Decode(Value.ToString("X"))
     End Function
 
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
-    Public Shared Function Decode(ByVal Value As Short) As String
-        Return Decode(Value.ToString("X"))
+    Public Shared Function Decode(ByVal Value As Int16) As String
+      Return Decode(Value.ToString("X"))
     End Function
 
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
-    Public Shared Function Decode(ByVal Value As UShort) As String
-        Return Decode(Value.ToString("X"))
+    Public Shared Function Decode(ByVal Value As UInt16) As String
+      Return Decode(Value.ToString("X"))
     End Function
 
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
-    Public Shared Function Decode(ByVal Value As Integer) As String
-        Return Decode(Value.ToString("X"))
+    Public Shared Function Decode(ByVal Value As Int32) As String
+      Return Decode(Value.ToString("X"))
     End Function
 
-    ''' <summary>
-    ''' Decode the ADC value to the string representing the designated operation source.
-    ''' </summary>
-    Public Shared Function Decode(ByVal Value As UInteger) As String
-        Return Decode(Value.ToString("X"))
+    Public Shared Function Decode(ByVal Value As UInt32) As String
+      Return Decode(Value.ToString("X"))
     End Function
 
-#End Region
+    Public Shared Function Decode(ByVal Value As Int64) As String
+      Return Decode(Value.ToString("X"))
+    End Function
 
-End Class
+    Public Shared Function Decode(ByVal Value As UInt64) As String
+      Return Decode(Value.ToString("X"))
+    End Function
+
+  End Class
+
 End Namespace

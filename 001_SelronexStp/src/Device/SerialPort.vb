@@ -32,7 +32,8 @@ Public Class SerialPort
         Try
 
             ' Reads exactly what is waiting now. Later bytes raise another event because the
-            ' threshold is 1. The lock keeps the event and the poll from reading at once.
+            ' threshold is 1, its default: Open does not set ReceivedBytesThreshold, as Mono refuses it.
+            ' The lock keeps the event and the poll from reading at once.
             SyncLock _Device
                 Dim cnt As Integer = _Device.BytesToRead
                 Dim Buf(0) As Byte

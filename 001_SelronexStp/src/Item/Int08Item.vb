@@ -249,9 +249,9 @@ Namespace Item
         Public ReadOnly Property InfoUnsigned( _
             ByVal Hex As Boolean, _
             ByVal UInt As Boolean, _
-            ByVal Bin As Boolean, _
-            ByVal UMag As Boolean, _
-            ByVal Text As Boolean _
+            Optional ByVal Bin As Boolean = False, _
+            Optional ByVal UMag As Boolean = False, _
+            Optional ByVal Text As Boolean = False _
         ) As String
             Get
                 ' Same flags and line order as InfoSigned, but the Dec and Mag lines use the

@@ -876,9 +876,9 @@ Public Class Display
                 End If
                 Select Case item
                     ' These Case values are read from OpPort.Values at run time. Only entries 0, 1
-                    ' and 2 are shown by name; any other value shows OpPort.Decode(-1) with an
+                    ' and 5 are shown by name; any other value shows OpPort.Decode(-1) with an
                     ' asterisk appended.
-                    Case OpPort.Values(0), OpPort.Values(1), OpPort.Values(2)
+                    Case OpPort.Values(0), OpPort.Values(1), OpPort.Values(5)
                         ReturnValue = OpPort.Decode(item)
                     Case Else
                         ReturnValue = OpPort.Decode(-1) & "*"
