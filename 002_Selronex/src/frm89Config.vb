@@ -411,7 +411,7 @@ Partial Public Class frm89Config
             .DropDownStyle = ComboBoxStyle.DropDownList
             .ValueMember = Defined.Text.ValueMember
             .DataSource = Defined.StopBits.DataTable(-1)
-            .SelectedValue = Defined.StopBits.Values(0)
+            .SelectedValue = CInt(Defined.StopBits.Values(0))
 
         End With
 
@@ -422,7 +422,7 @@ Partial Public Class frm89Config
             .DropDownStyle = ComboBoxStyle.DropDownList
             .ValueMember = Defined.Text.ValueMember
             .DataSource = Defined.Parity.DataTable(-1)
-            .SelectedValue = Defined.Parity.Values(0)
+            .SelectedValue = CInt(Defined.Parity.Values(0))
 
         End With
 
@@ -731,7 +731,7 @@ Partial Public Class frm89Config
 
             Try
 
-                Me.cboComStopBits.SelectedValue = .StopBits
+                Me.cboComStopBits.SelectedValue = CInt(.StopBits)
 
             Catch ex As Exception
 
@@ -741,7 +741,7 @@ Partial Public Class frm89Config
 
             Try
 
-                Me.cboComParity.SelectedValue = .Parity
+                Me.cboComParity.SelectedValue = CInt(.Parity)
 
             Catch ex As Exception
 
@@ -811,8 +811,8 @@ Partial Public Class frm89Config
         Me.chkBaudRateSwitch.Checked = Config.Link.DefaultSwitchBaudRateUsed
         Me.cboComBaudRateSwitch.SelectedValue = Config.Link.DefaultBaudRateSwitch
         Me.cboComDataBits.SelectedValue = Config.Link.DefaultDataBits
-        Me.cboComStopBits.SelectedValue = Config.Link.DefaultStopBits
-        Me.cboComParity.SelectedValue = Config.Link.DefaultParity
+        Me.cboComStopBits.SelectedValue = CInt(Config.Link.DefaultStopBits)
+        Me.cboComParity.SelectedValue = CInt(Config.Link.DefaultParity)
         Me.cboComRs485Id.SelectedValue = Config.Link.DefaultRs485Id
         Me.txtSckAddr.Text = Config.Link.DefaultIpAddress
         Me.txtSckPort.Text = Config.Link.DefaultIpPort.ToString()

@@ -190,14 +190,15 @@ Public Class FoundationTests
 
     ''' <summary>
     ''' The EEPROM and memory views show device codes through Conv.Display; the serial settings
-    ''' are stored as positions in BaudRateIndex, ParityIndex and DriverTypeBit order.
+    ''' are stored as positions in BaudRateIndex and DriverTypeBit order, the parity as its
+    ''' System.IO.Ports.Parity value.
     ''' </summary>
     <Fact>
     Public Sub DisplayConvert16_DecodesSerialSettingCodes()
         Assert.Equal("9600", Conv.Display.Convert16("0003", Conv.TypeIndex.BaudRate))
         Assert.Equal("921600", Conv.Display.Convert16("000D", Conv.TypeIndex.BaudRate))
         Assert.Equal(Text.Undefined, Conv.Display.Convert16("000E", Conv.TypeIndex.BaudRate))
-        Assert.Equal("Odd", Conv.Display.Convert16("0002", Conv.TypeIndex.Parity))
+        Assert.Equal("Even", Conv.Display.Convert16("0002", Conv.TypeIndex.Parity))
         Assert.Equal("Network Option", Conv.Display.Convert16("0010", Conv.TypeIndex.DriverType))
         Assert.Equal(Text.Undefined, Conv.Display.Convert16("0003", Conv.TypeIndex.DriverType))
     End Sub

@@ -265,6 +265,43 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FreshStart_IsNotLinked_ExitIsAllowed()
+        UiThread.Run(Sub()
+               Dim F As Form = Main()
+               ' The globals as the main window's Load makes them at start, before any link.
+               Selronex.GlobalVariable.InitializeGlobalVariable()
+               Dim Closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+               Calls(F, "frmObj_FormClosing", F, Closing)
+               Assert.False(Closing.Cancel)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ManualSend_RepeatWhileUnlinked_EndsWhenUnchecked()
+        Using Dev As New StandIn()
+            UiThread.Run(Sub()
+                   Dim F As Form = Main()
+                   With LinkConfig()
+                       .IsSocketLinked = True
+                       .IpAddress = "127.0.0.1"
+                       .IpPort = Dev.Port
+                   End With
+                   Ctl(F, "cboManu00").Text = "?V"
+                   Dim Repeat As CheckBox = CType(Ctl(F, "chkManu00"), CheckBox)
+                   Repeat.Checked = True
+                   ' The window must take input while the row repeats: a timer unchecks Repeat.
+                   Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
+                   AddHandler T.Tick, Sub() Repeat.Checked = Dev.Received("?V").Count < 3
+                   T.Start()
+                   Calls(F, "btnManu_Click", Ctl(F, "btnManu00"), EventArgs.Empty)
+                   T.Dispose()
+                   Assert.False(Member(Selronex.GlobalVariable._Stp.Socket, "_TcpClient").Connected)
+                   Assert.True(Selronex.GlobalVariable._Stp.IsAborted)
+               End Sub)
+        End Using
+    End Sub
+
 #End Region
 
 #Region " Operation "
@@ -469,6 +506,48 @@ Public Class MainWindowTests
                    Assert.Single(Texts)
                    Assert.DoesNotContain(Texts, Function(t) t.Contains("Succeeded"))
                    Cfg.Close()
+               End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PcConfig_ShowsSavedStopBitsAndParity_ApplyKeepsThem()
+        UiThread.Run(Sub()
+               Main()
+               Dim Link As Object = LinkConfig()
+               Dim Was() As Object = {Link.StopBits, Link.Parity, Link.IsOtherComConfigUsed}
+               Link.StopBits = IO.Ports.StopBits.Two
+               Link.Parity = IO.Ports.Parity.Even
+               Link.IsOtherComConfigUsed = True
+               Try
+                   Dim Cfg As Form = Frm("frm89Config")
+                   Cfg.Show()
+                   Assert.Equal("2 Even", Ctl(Cfg, "cboComStopBits").Text & " " & Ctl(Cfg, "cboComParity").Text)
+                   Click(Cfg, "btnApply_Click")
+                   Assert.Equal("Two Even", Link.StopBits.ToString & " " & Link.Parity.ToString)
+               Finally
+                   Link.StopBits = Was(0)
+                   Link.Parity = Was(1)
+                   Link.IsOtherComConfigUsed = Was(2)
+                   Link.SaveXml(Link, Nothing)
+               End Try
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UserOption_ComParityEven_ReadsBackEven()
+        Using Dev As New StandIn()
+            LinkedFormTests.RunLinked(Dev, Sub()
+                   Dim Opt As Form = Frm("frm89UserOption")
+                   Opt.Show()
+                   WaitFor(Function() Dev.Received("?70015").Count = 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings read")
+                   CType(Ctl(Opt, "tbcOpt"), TabControl).SelectedIndex = 4
+                   Member(Opt, "_cboEdit")(3).Text = "Even"
+                   Click(Opt, "btnApply_Click")
+                   ' Apply reads, writes the changed block, then reloads all five.
+                   WaitFor(Function() Dev.Received(" 70015").Count = 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings written and reloaded", 15000)
+                   Assert.Equal("Even", Member(Opt, "_lblValue")(3).Text)
+                   Opt.Close()
                End Sub)
         End Using
     End Sub

@@ -156,14 +156,15 @@ Public Class SerialTests
                    Dim F As Form = MainWindow()
                    ' The link settings of the other tests are put back afterwards.
                    Dim Link As Object = Member(Selronex.GlobalVariable._Config, "Link")
-                   Dim Was() As Object = {Link.IsSocketLinked, Link.PortName}
+                   Dim Was() As Object = {Link.IsSocketLinked, Link.PortName, Link.Rs485Id}
                    Link.IsSocketLinked = False
                    Link.PortName = Device.PortName
+                   Link.Rs485Id = 3
                    Dim Seen As String = Nothing
                    Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
                    Dim Watch As Stopwatch = Stopwatch.StartNew
                    AddHandler T.Tick, Sub()
-                                          If Device.Lines("<- ?m").Count < 2 AndAlso Watch.ElapsedMilliseconds < 15000 Then Return
+                                          If Device.Lines("<- [ID 03] ?m").Count < 2 AndAlso Watch.ElapsedMilliseconds < 15000 Then Return
                                           T.Stop()
                                           Seen = CType(Member(F, "lblLcdUp"), Label).Text & "|" & CType(Member(F, "btnLink"), Button).Text
                                           Click(F, "btnLink_Click")
@@ -175,14 +176,16 @@ Public Class SerialTests
                        T.Dispose()
                        Link.IsSocketLinked = Was(0)
                        Link.PortName = Was(1)
+                       Link.Rs485Id = Was(2)
                    End Try
                    Assert.StartsWith("NORMAL", Seen)
                    Assert.EndsWith("|Disconnect", Seen)
                    Assert.Equal("Link to >>", CType(Member(F, "btnLink"), Button).Text)
                End Sub)
-            ' The scan finds the application by " T", then switches the baud rate (90008) and polls.
+            ' The scan finds the application by " T" (its first entry is a loader's, without the ID),
+            ' then switches the baud rate (90008) and polls, both with the RS485 ID again.
             Assert.NotEmpty(Device.Lines("<-  T"))
-            Assert.NotEmpty(Device.Lines("<-  90008"))
+            Assert.NotEmpty(Device.Lines("<- [ID 03]  90008"))
         End Using
     End Sub
 

@@ -1,7 +1,7 @@
 Namespace Defined
 ''' <summary>
-''' Data bits settings in DataBitsIndex order (8 first). A device code is the position; Values
-''' holds the bit count.
+''' Data bits settings in DataBitsIndex order (8 first). Values holds the
+''' bit count, which is the device code.
 ''' </summary>
 Public Class DataBits
 
@@ -49,8 +49,8 @@ Public Class DataBits
 
 
     ''' <summary>
-    ''' Value is the code as hexadecimal text. The code is the position in the table (the
-    ''' DataBitsIndex order); a code outside the table gives Text.Undefined.
+    ''' Value is the code as hexadecimal text. The code is looked up in Values; a code that is
+    ''' not there gives Text.Undefined.
     ''' </summary>
     Public Shared Function Decode(ByVal Value As String) As String
         If String.IsNullOrEmpty(Value) Then
@@ -66,8 +66,8 @@ Public Class DataBits
     End Function
 
     Public Shared Function Decode(ByVal Value As Integer) As String
-        Dim Index As Integer = Value
-        If Index < 0 OrElse Index >= _Strings.Length Then
+        Dim Index As Integer = Array.IndexOf(_Values, Value)
+        If Index < 0 Then
             Return Text.Undefined
         End If
         Return _Strings(Index)

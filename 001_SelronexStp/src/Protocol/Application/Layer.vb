@@ -460,8 +460,8 @@ Public Class Layer
         Dim ComTimeout As Long = 0
         Dim i As Integer = 0
         ' The configured ID is captured once, so later entries and passes use it even after a
-        ' loader entry has set RS485ID to -1. On success, RS485ID keeps the value set for the
-        ' matching entry.
+        ' loader entry has set RS485ID to -1. RS485ID is set back to it after each try, so it
+        ' holds the configured value on success or failure.
         Dim ID As Integer = _TransLayer.Settings.RS485ID
 
         ' The abort flag is cleared once for the whole scan. The per-rate Open(False) calls leave
@@ -499,6 +499,7 @@ Public Class Layer
 
                 'スキャン
                 Call SendOnce(ProcessIndex.WriteTest, ComTimeout)
+                _TransLayer.Settings.RS485ID = ID
 
                 '通信に成功したら、
                 If _Data.Test.IsWriteSucceeded Then

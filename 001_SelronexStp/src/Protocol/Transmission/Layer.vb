@@ -31,7 +31,7 @@ Namespace Protocol.Transmission
         Private _Elapsed As ElapsedTime
         Private _Information As String
         Private _Message As String
-        Private _IsAborted As Boolean
+        Private _IsAborted As Boolean = True
         ''' <summary>デバイスから取り出した未処理の受信バイト</summary>
         Private _Rcv As Generic.Queue(Of Byte)
 
@@ -382,6 +382,7 @@ Namespace Protocol.Transmission
                     Return False
                 Else
                     Threading.Thread.Sleep(1)
+                    System.Windows.Forms.Application.DoEvents()
                 End If
             Loop
         End Function
