@@ -885,8 +885,8 @@ Partial Public Class frm89Config
 
                 If Me.cboComStopBits.SelectedIndex <> -1 Then
 
-                    ' The data table must hold values of type StopBits. A boxed Integer would make
-                    ' DirectCast throw InvalidCastException.
+                    ' The data table holds the code as Int32 (the enum's underlying type), which
+                    ' DirectCast unboxes to StopBits.
                     .StopBits = DirectCast(Me.cboComStopBits.SelectedValue, System.IO.Ports.StopBits)
 
                 End If
@@ -899,7 +899,7 @@ Partial Public Class frm89Config
 
                 If Me.cboComParity.SelectedIndex <> -1 Then
 
-                    ' Likewise, the Parity table must hold values of type System.IO.Ports.Parity.
+                    ' Likewise, the Parity table's Int32 code unboxes to System.IO.Ports.Parity.
                     .Parity = DirectCast(Me.cboComParity.SelectedValue, System.IO.Ports.Parity)
 
                 End If
