@@ -13,7 +13,7 @@
 '   TransH8 (see "Loaders" below), storing what is written;
 ' - AMB "@A" handles keep blocks of 18 words; the data handles read and write a word memory at
 '   the address set by the data-setting handles;
-' - an unknown command answers NAK. Every exchange is printed.
+' - an unknown command, or one refused by a start value "NAK CMD", answers NAK. Every exchange is printed.
 ' Start: mono DeviceStandIn.exe PORT [--loader] [--data FILE]
 Imports System.Collections.Generic
 Imports System.Globalization
@@ -119,7 +119,8 @@ Module Program
     ''' Start data, lines "KEY=DATA": KEY a command ("m", "10104"), or a command + its read params
     ''' ("10107" + "01"); "&gt;@ADDR", "90005@ADDR", "90006@ADDR" (EEPROM) put hex bytes into a memory
     ''' map; "@A@ADDR" puts hex words into the AMB word memory; "@AHH" (HH = read handle, optionally
-    ''' followed by the param words of a read) sets the 18 hex words of a handle block. "#" starts a comment line.
+    ''' followed by the param words of a read) sets the 18 hex words of a handle block; "NAK CMD" refuses
+    ''' command CMD. "#" starts a comment line.
     ''' </summary>
     Private Sub LoadData(ByVal FileName As String)
         Dim count As Integer = 0
@@ -409,7 +410,8 @@ Module Program
         For Each known As String In _ReadLength.Keys
             If body.StartsWith(known, StringComparison.Ordinal) AndAlso (cmd Is Nothing OrElse known.Length > cmd.Length) Then cmd = known
         Next
-        If cmd Is Nothing Then Return False
+        ' A start value "NAK CMD" refuses the command, as the device refuses what it cannot take now.
+        If cmd Is Nothing OrElse _Stored.ContainsKey("NAK " & cmd) Then Return False
         Dim prm As String = body.Substring(cmd.Length)
         Select Case cmd
             Case "T"

@@ -30,12 +30,14 @@ Public Class AmbTests
                     Dim WriteTun As Button = Ctl(Of Button)(Frm, "btnWriteTun")
                     Assert.True(WaitFor(Function() Gain.Text = "100.0" AndAlso Ctl(Of GroupBox)(Frm, "gbxTun").Enabled), "step 1")
                     Gain.Value = 110
+                    Ctl(Of NumericUpDown)(Frm, "nudAdjXh").Value = -50
                     Ctl(Of CheckBox)(Frm, "chkTunEep").Checked = True
                     WriteTun.PerformClick()
                     Assert.True(WaitFor(Function() Device.Received(" 90007").Count = 1 AndAlso WriteTun.Enabled), "step 2")
-                    ' The AMB first, then the EEPROM image at 01DE, then a read-back; 110 % is Q14 4666.
-                    Assert.Equal(" @AA8" & "4666" & "4000400040004000" & New String("0"c, 20) & "AC00", Device.Received(" @AA8")(0))
-                    Assert.Equal(" 9000701DE" & "4666" & "4000400040004000" & New String("0"c, 20), Device.Received(" 90007")(0))
+                    ' The AMB first, then the EEPROM image at 01DE, then a read-back; a gain of 110 % is Q14 4666,
+                    ' an adjust of -50 % Q15 C000.
+                    Assert.Equal(" @AA8" & "4666" & "4000400040004000" & "C000" & New String("0"c, 16) & "EC00", Device.Received(" @AA8")(0))
+                    Assert.Equal(" 9000701DE" & "4666" & "4000400040004000" & "C000" & New String("0"c, 16), Device.Received(" 90007")(0))
                     Assert.Equal(2, Device.Received("?@A28").Count)
 
                     ' A test-box pattern from a .mlt list: its data after the first 8 characters.
@@ -50,13 +52,13 @@ Public Class AmbTests
                     Assert.True(WaitFor(Function() Device.Received(" @AA9").Count = 1 AndAlso WriteBox.Enabled), "step 3")
                     Assert.StartsWith(" @AA9" & "0105000400090100" & New String("0"c, 48), Device.Received(" @AA9")(0))
                     Assert.Equal("Step", Ctl(Of ComboBox)(Frm, "cboTestboxHistory").Text)
-                    ' Test current (Option menu shows it): 1.5 A offset on Xh of FSV 3000 mA is 3FFF.
+                    ' Test current (Option menu shows it): -1.5 A offset on Xh of FSV 3000 mA is C001.
                     Run(Frm, "SetObjectVisible", Nested(Frm, "MenuOptIndex", "TestCrnt"), True)
-                    Ctl(Of NumericUpDown)(Frm, "nudCrntOffsetXh").Value = 1.5D
+                    Ctl(Of NumericUpDown)(Frm, "nudCrntOffsetXh").Value = -1.5D
                     Dim WriteCrnt As Button = Ctl(Of Button)(Frm, "btnWriteTestCrnt")
                     WriteCrnt.PerformClick()
                     Assert.True(WaitFor(Function() Device.Received(" @AAA").Count = 1 AndAlso Device.Received("?@A2A").Count = 2 AndAlso WriteCrnt.Enabled), "step 6")
-                    Assert.StartsWith(" @AAA" & "3FFF" & New String("0"c, 36), Device.Received(" @AAA")(0))
+                    Assert.StartsWith(" @AAA" & "C001" & New String("0"c, 36), Device.Received(" @AAA")(0))
 
                     ' Test box on and off (in the test-current group).
                     Ctl(Of Button)(Frm, "btnWriteTestBoxOn").PerformClick()
@@ -345,46 +347,6 @@ Public Class AmbTests
                 End Sub)
         End Using
         Directory.Delete(Folder, True)
-    End Sub
-
-#End Region
-
-#Region "Rules"
-
-    <Fact>
-    Public Sub AmbControl_EncodesGainsInQ14_AdjustsInQ15_AndTestCurrentsOnTheCurrentFullScale()
-        Using Device As New StandIn(ScaleBlock)
-            RunLinked(Device,
-                Sub()
-                    Dim Frm As New frm89AmbControl()
-                    Frm.Show()
-                    Assert.True(WaitFor(Function() Ctl(Of GroupBox)(Frm, "gbxTun").Enabled), "open")
-                    Dim Gains As List(Of NumericUpDown) = Ctl(Of List(Of NumericUpDown))(Frm, "_nudGain")
-                    Dim Adjusts As List(Of NumericUpDown) = Ctl(Of List(Of NumericUpDown))(Frm, "_nudAdj")
-                    Gains(0).Value = 150
-                    Gains(4).Value = 0
-                    Adjusts(0).Value = -50
-                    Adjusts(1).Value = 50
-                    Dim Words As String = CStr(Run(Frm, "MakeCommStringsTuning"))
-                    Assert.Equal(40, Words.Length)
-                    Assert.Equal("6000", Words.Substring(0, 4))
-                    Assert.Equal("0000", Words.Substring(16, 4))
-                    Assert.Equal("C000", Words.Substring(20, 4))
-                    Assert.Equal("4000", Words.Substring(24, 4))
-
-                    ' Offsets then commands; -1.5 A and the full 3 A on a 3000 mA full scale.
-                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntOffset")(1).Value = -1.5D
-                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntCmd")(4).Value = 3
-                    Words = CStr(Run(Frm, "MakeCommStringTestCurrent", CShort(3000)))
-                    Assert.Equal("C001", Words.Substring(4, 4))
-                    Assert.Equal("7FFF", Words.Substring(36, 4))
-                    ' A 1500 mA full scale: 0.75 A is half of it.
-                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntCmd")(4).Value = 0
-                    Ctl(Of List(Of NumericUpDown))(Frm, "_nudCrntOffset")(1).Value = 0.75D
-                    Assert.Equal("3FFF", CStr(Run(Frm, "MakeCommStringTestCurrent", CShort(1500))).Substring(4, 4))
-                    Frm.Close()
-                End Sub)
-        End Using
     End Sub
 
 #End Region

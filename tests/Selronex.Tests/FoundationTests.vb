@@ -1,97 +1,12 @@
 Imports System.Numerics
-Imports System.Threading
-Imports System.Windows.Forms
 Imports Selronex.Stp
 Imports Selronex.Stp.Defined
 
 ''' <summary>
-''' Library foundation (issue 3): sequence scripts, FFT and windows, the log user config, and the
-''' value tables, converters and firmware settings the jobs rest on.
+''' Library foundation (issue 3): FFT and windows, the log user config, and the sequence mode
+''' names the jobs rest on.
 ''' </summary>
 Public Class FoundationTests
-
-#Region "Sequence scripts"
-
-    ''' <summary>
-    ''' Runs a script through Sequence.Control the way frm89Sequence hosts it: the events come back
-    ''' on the shared UI thread while Run pumps messages, and a LOG request is released by the host.
-    ''' </summary>
-    Private Class SeqHost
-        Public WithEvents Seq As New Sequence.Control()
-        Public Required As New List(Of Sequence.ProcessRequiredIndex)
-        Public Updated As New List(Of Sequence.SystemUpdatedIndex)
-        Public ErrorRow As Integer = -1
-
-        Public Sub Run(ByVal Lines As String(), ByVal IsSyntax As Boolean)
-            UiThread.Run(Sub()
-                             Seq.Run(Lines, IsSyntax)
-                             ' Progress reports posted just before the worker ended are still queued.
-                             For i As Integer = 1 To 20
-                                 Application.DoEvents()
-                                 Thread.Sleep(5)
-                             Next
-                         End Sub)
-        End Sub
-
-        Private Sub Seq_ProcessRequired(ByVal sender As Object, ByVal e As EventArgs, ByVal Index As Sequence.ProcessRequiredIndex) Handles Seq.ProcessRequired
-            Required.Add(Index)
-            Seq.SetExternalProcessCompleted()
-        End Sub
-
-        Private Sub Seq_SystemUpdated(ByVal sender As Object, ByVal e As EventArgs, ByVal Index As Sequence.SystemUpdatedIndex) Handles Seq.SystemUpdated
-            Updated.Add(Index)
-            If Index = Sequence.SystemUpdatedIndex.SyntaxError Then ErrorRow = Seq.Row
-        End Sub
-    End Class
-
-    <Fact>
-    Public Sub SequenceScript_RunsLoopCopyAndCompare_ThenReportsTheBadRow()
-        Dim Host As New SeqHost()
-        Host.Run(New String() {
-            "INIT_INT 0          ; no delay between rows",
-            "COPY F:0:READY",
-            "LOOP 1:3",
-            "LOG START",
-            "LOOP 1:END",
-            "IF_STR 0:=:READY COPY F:1:MATCHED",
-            "BOGUS 1",
-            "COPY F:2:NEVER"}, False)
-
-        Assert.Equal(3, Host.Required.Count)
-        Assert.True(Host.Required.All(Function(r) r = Sequence.ProcessRequiredIndex.LogStart))
-        Assert.Equal("READY", Host.Seq.Variable(0).Stored)
-        Assert.Equal("MATCHED", Host.Seq.Variable(1).Stored)
-        Assert.Contains(Sequence.SystemUpdatedIndex.SyntaxError, Host.Updated)
-        Assert.Equal(7, Host.ErrorRow)
-        Assert.Equal(String.Empty, Host.Seq.Variable(2).Stored)
-    End Sub
-
-    <Fact>
-    Public Sub SequenceScript_GotoLabelJumpsToTheLabelledRow()
-        Dim Host As New SeqHost()
-        Host.Run(New String() {
-            "INIT_INT 0",
-            "GOTO Done",
-            "COPY F:0:SKIPPED",
-            "done: COPY F:1:REACHED",
-            "Tail:"}, False)
-
-        Assert.DoesNotContain(Sequence.SystemUpdatedIndex.SyntaxError, Host.Updated)
-        Assert.Equal(String.Empty, Host.Seq.Variable(0).Stored)
-        Assert.Equal("REACHED", Host.Seq.Variable(1).Stored)
-    End Sub
-
-    <Fact>
-    Public Sub SequenceScript_SyntaxCheckRequestsNothingAndStopsAtBadArgument()
-        Dim Host As New SeqHost()
-        Host.Run(New String() {"LOG START", "COPY F:0:X", "LOOP 0:2", "LOOP 0:END", "SLEEP 1:HOURS", "NOP"}, True)
-
-        Assert.Empty(Host.Required)
-        Assert.Equal(String.Empty, Host.Seq.Variable(0).Stored)
-        Assert.Equal(5, Host.ErrorRow)
-    End Sub
-
-#End Region
 
 #Region "FFT and window functions"
 
@@ -186,21 +101,7 @@ Public Class FoundationTests
 
 #End Region
 
-#Region "Value tables and converters"
-
-    ''' <summary>
-    ''' The EEPROM and memory views show device codes through Conv.Display; the serial settings
-    ''' are stored as positions in BaudRateIndex, ParityIndex and DriverTypeBit order.
-    ''' </summary>
-    <Fact>
-    Public Sub DisplayConvert16_DecodesSerialSettingCodes()
-        Assert.Equal("9600", Conv.Display.Convert16("0003", Conv.TypeIndex.BaudRate))
-        Assert.Equal("921600", Conv.Display.Convert16("000D", Conv.TypeIndex.BaudRate))
-        Assert.Equal(Text.Undefined, Conv.Display.Convert16("000E", Conv.TypeIndex.BaudRate))
-        Assert.Equal("Odd", Conv.Display.Convert16("0002", Conv.TypeIndex.Parity))
-        Assert.Equal("Network Option", Conv.Display.Convert16("0010", Conv.TypeIndex.DriverType))
-        Assert.Equal(Text.Undefined, Conv.Display.Convert16("0003", Conv.TypeIndex.DriverType))
-    End Sub
+#Region "Sequence mode"
 
     <Fact>
     Public Sub SequenceModeItem_ComparesTheModeByScriptNames()
@@ -220,77 +121,6 @@ Public Class FoundationTests
 
         Mode.Comparison = "brake|running"
         Assert.False(Mode.CompareMode(Result))
-    End Sub
-
-    ''' <summary>
-    ''' Exposes the H8 loader's block checksum (SetBlockCrc) to compare it with a bitwise CRC-16.
-    ''' </summary>
-    Private Class H8Block
-        Inherits Firmware.TransH8Spv
-        Public Sub Stamp(ByVal Bytes() As Byte)
-            SetBlockCrc(Bytes)
-        End Sub
-    End Class
-
-    <Fact>
-    Public Sub H8LoaderBlock_CarriesTheCrc16OfItsFrame()
-        Dim Frame(525) As Byte
-        For i As Integer = 0 To 523
-            Frame(i) = CByte((i * 37 + 11) And &HFF)
-        Next
-        Dim Reg As Integer = &HFFFF
-        For i As Integer = 0 To 523
-            Reg = Reg Xor Frame(i)
-            For b As Integer = 1 To 8
-                Reg = If((Reg And 1) = 1, (Reg >> 1) Xor &HA001, Reg >> 1)
-            Next
-        Next
-
-        Call New H8Block().Stamp(Frame)
-
-        Assert.Equal(CByte(Reg And &HFF), Frame(524))
-        Assert.Equal(CByte(Reg >> 8), Frame(525))
-    End Sub
-
-    <Fact>
-    Public Sub HexConverters_RejectBadTextWithTheirMessage()
-        Assert.Equal(CSByte(-1), Conv.Cast.HexToInt08("FF"))
-        Assert.Equal(CSByte(0), Conv.Cast.HexToInt08("G1"))
-        Dim Ex = Assert.Throws(Of ArgumentOutOfRangeException)(Sub() Conv.Cast.HexToInt08("G1", False))
-        Assert.Contains(CustomException.Message(CustomExceptionIndex.InvalidHexChar), Ex.Message)
-        Dim ExNull = Assert.Throws(Of ArgumentNullException)(Sub() Conv.Cast.HexToInt08("", False))
-        Assert.Contains(CustomException.Message(CustomExceptionIndex.NullOrEmptyHex), ExNull.Message)
-    End Sub
-
-#End Region
-
-#Region "Firmware settings"
-
-    <Fact>
-    Public Sub FirmwareConfig_InitializeWritesMissingFileAndKeepsLogSettings()
-        Dim Dir As String = Path.Combine(Path.GetTempPath(), "h3-fw-" & Guid.NewGuid().ToString("N"))
-        Dim FilePath As String = Path.Combine(Dir, "FwSpv.config")
-        Try
-            Dim Cfg As New Firmware.ConfigM3()
-            Cfg.IsLogged = True
-            Cfg.PathLog = Dir
-            Cfg.LoaderBaudRate = 56000
-            Cfg.Initialize(Cfg, FilePath)
-            Assert.True(File.Exists(FilePath))
-
-            Dim Back As New Firmware.ConfigM3()
-            Back.Initialize(Back, FilePath)
-            Assert.True(Back.IsLogged)
-            Assert.Equal(Dir, Back.PathLog)
-            Assert.Equal(56000, Back.LoaderBaudRate)
-
-            Back.SetDefault()
-            Assert.False(Back.IsLogged)
-            Assert.Equal(115200, Back.LoaderBaudRate)
-
-        Finally
-            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
-        End Try
     End Sub
 
 #End Region

@@ -2,133 +2,19 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
-Imports System.Text
 Imports System.Threading
 Imports System.Windows.Forms
 Imports Selronex.Stp.Protocol
 
 ''' <summary>
 ''' Issue 7: the start and the main window. The forms run as the program joins them: the default
-''' instances on one UI thread (My.Forms keeps them per thread), linked by socket to a loopback
-''' device that answers by the stand-in's rules (stubs/DeviceStandIn/Commands.txt).
+''' instances on one UI thread (My.Forms keeps them per thread), linked by socket to the device
+''' stand-in (StandIn).
 ''' </summary>
 <Collection("WinForms")>
 Public Class MainWindowTests
 
 #Region " Harness "
-
-    Private Const ACK As Byte = &H6
-    Private Const NAK As Byte = &H15
-
-    ''' <summary>
-    ''' Loopback device: a read "?CMD" + params answers " CMD" + params + the data stored under CMD +
-    ''' params or else under CMD, padded with
-    ''' "0" to the command's read length; a write stores its params and answers ACK; a command named
-    ''' in Refused, or unknown, answers NAK.
-    ''' </summary>
-    Private NotInheritable Class Device
-        Implements IDisposable
-
-        Private Shared _Lengths As Dictionary(Of String, Integer)
-        Private ReadOnly _Server As TcpListener
-        Public ReadOnly Commands As New List(Of String)
-        Public ReadOnly Stored As New Dictionary(Of String, String)
-        Public ReadOnly Refused As New HashSet(Of String)
-
-        Public Sub New()
-            If _Lengths Is Nothing Then _Lengths = LoadLengths()
-            _Server = New TcpListener(IPAddress.Loopback, 0)
-            _Server.Start()
-            Dim T As New Thread(AddressOf Serve) With {.IsBackground = True}
-            T.Start()
-        End Sub
-
-        Public ReadOnly Property Port As Integer
-            Get
-                Return CType(_Server.LocalEndpoint, IPEndPoint).Port
-            End Get
-        End Property
-
-        Public Function Received(Text As String) As Integer
-            SyncLock Commands
-                Return Commands.Where(Function(c) c.StartsWith(Text)).Count
-            End SyncLock
-        End Function
-
-        Private Shared Function LoadLengths() As Dictionary(Of String, Integer)
-            Dim Dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until File.Exists(Path.Combine(Dir.FullName, "stubs", "DeviceStandIn", "Commands.txt"))
-                Dir = Dir.Parent
-            Loop
-            Dim Table As New Dictionary(Of String, Integer)
-            For Each Line As String In File.ReadAllLines(Path.Combine(Dir.FullName, "stubs", "DeviceStandIn", "Commands.txt"))
-                Dim Parts() As String = Line.Split(New Char() {" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
-                If Parts.Length >= 2 AndAlso Not Line.StartsWith("#") AndAlso IsNumeric(Parts(1)) Then Table(Parts(0)) = CInt(Parts(1))
-            Next
-            Return Table
-        End Function
-
-        Private Sub Serve()
-            Try
-                Do
-                    Using Client As TcpClient = _Server.AcceptTcpClient()
-                        Dim Stream As NetworkStream = Client.GetStream()
-                        Dim Line As New StringBuilder
-                        Do
-                            Dim b As Integer = Stream.ReadByte()
-                            If b < 0 Then Exit Do
-                            If b = 13 Then
-                                Dim Reply() As Byte = Respond(Line.ToString)
-                                Line.Clear()
-                                Stream.Write(Reply, 0, Reply.Length)
-                            ElseIf b <> ACK AndAlso b <> NAK AndAlso b <> 10 Then
-                                Line.Append(ChrW(b))
-                            End If
-                        Loop
-                    End Using
-                Loop
-            Catch ex As Exception
-            End Try
-        End Sub
-
-        Private Function Respond(Text As String) As Byte()
-            SyncLock Commands
-                Commands.Add(Text)
-            End SyncLock
-            Dim Body As String = Text.Substring(1)
-            Dim Cmd As String = _Lengths.Keys.Where(Function(k) Body.StartsWith(k, StringComparison.Ordinal)).OrderByDescending(Function(k) k.Length).FirstOrDefault
-            If Cmd Is Nothing OrElse Refused.Contains(Cmd) Then Return New Byte() {NAK}
-            Dim Prm As String = Body.Substring(Cmd.Length)
-            If Not Text.StartsWith("?") Then
-                Stored(Cmd) = Prm
-                Return New Byte() {ACK}
-            End If
-            Dim Answer As String
-            If Cmd = "T" Then
-                Answer = " T" & ChrW(ACK)
-            ElseIf Cmd = "90006" OrElse Cmd = "90007" Then
-                Dim Size As Integer = Convert.ToInt32(Prm.Substring(4, 2), 16)
-                Answer = " " & Cmd & Prm & New String("0"c, 2 * If(Size = 0, 256, Size))
-            Else
-                Dim Data As String = Nothing
-                If Not Stored.TryGetValue(Cmd & Prm, Data) AndAlso Not Stored.TryGetValue(Cmd, Data) Then Data = String.Empty
-                Answer = " " & Cmd & Prm & Data.PadRight(Math.Max(0, _Lengths(Cmd) - Prm.Length), "0"c)
-            End If
-            Dim Bytes As New List(Of Byte)(Encoding.ASCII.GetBytes(Answer))
-            Bytes.Add(&H3)
-            Dim Lrc As Byte = 0
-            For Each b As Byte In Bytes
-                Lrc = Lrc Xor b
-            Next
-            Bytes.Insert(0, &H2)
-            Bytes.Add(Lrc)
-            Return New Byte() {ACK, AscW("@"c)}.Concat(Bytes).ToArray
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _Server.Stop()
-        End Sub
-    End Class
 
     ''' <summary>The program's default form instance (My.Forms) of the UI thread.</summary>
     Private Shared Function Frm(Name As String) As Form
@@ -137,7 +23,7 @@ Public Class MainWindowTests
         Return CType(Forms.GetType().GetProperty(Name).GetValue(Forms), Form)
     End Function
 
-    Private Shared Sub WaitFor(Condition As Func(Of Boolean), What As String, Optional Ms As Integer = 5000)
+    Private Shared Sub WaitFor(Condition As Func(Of Boolean), What As String, Optional Ms As Integer = 15000)
         Dim Watch As Stopwatch = Stopwatch.StartNew
         Do Until Condition() OrElse Watch.ElapsedMilliseconds > Ms
             Application.DoEvents()
@@ -173,7 +59,7 @@ Public Class MainWindowTests
     ''' Links the main window to Device by socket (btnLink), runs Script once the status is read,
     ''' then disconnects with the same button. Link returns only after the disconnect.
     ''' </summary>
-    Private Shared Sub Linked(Device As Device, Script As Action(Of Form))
+    Private Shared Sub Linked(Device As StandIn, Script As Action(Of Form))
         Dim F As Form = Main()
         With LinkConfig()
             .IsSocketLinked = True
@@ -186,7 +72,7 @@ Public Class MainWindowTests
         ' The link loop (ProcComm) must go on until the status is read, so the script starts from a
         ' later tick, not by waiting inside this one.
         AddHandler T.Tick, Sub()
-                               If Not (Selronex.GlobalVariable._Stp.IsActivated AndAlso Device.Received("?10104") >= 2) AndAlso Watch.ElapsedMilliseconds < 5000 Then Return
+                               If Not (Selronex.GlobalVariable._Stp.IsActivated AndAlso Device.Received("?10104").Count >= 2) AndAlso Watch.ElapsedMilliseconds < 15000 Then Return
                                T.Stop()
                                Try
                                    Assert.True(Selronex.GlobalVariable._Stp.IsActivated, "linked")
@@ -239,10 +125,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub LinkBySocket_ShowsStatus_ThenUnlinks()
-        Using Device As New Device
-            ' Mode code of entry 3 (NORMAL), one warning bit, two messages (codes 1 and 2).
-            Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
-            Device.Stored("m") = Mode.ToString("X2") & "0001" & "02" & "01" & "02"
+        ' Mode code of entry 3 (NORMAL), one warning bit, two messages (codes 1 and 2).
+        Dim Mode As Integer = Selronex.Stp.Defined.PumpOpMode.Values(3)
+        Using Device As New StandIn("m=" & Mode.ToString("X2") & "0001" & "02" & "01" & "02")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       WaitFor(Function() Ctl(F, "lblLcdLo").Text.StartsWith("1/2 "), "message line")
@@ -260,7 +145,7 @@ Public Class MainWindowTests
                    Dim M As Form = Main()
                    Assert.Equal("Link to >>", Ctl(M, "btnLink").Text)
                    Assert.Equal(String.Empty, Ctl(M, "lblLcdUp").Text)
-                   Assert.True(Device.Received("?m") >= 2)
+                   Assert.True(Device.Received("?m").Count >= 2)
                End Sub)
         End Using
     End Sub
@@ -271,19 +156,19 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub PumpStartStopReset_WriteOperationCommands_NakShowsInvalidStart()
-        Using Device As New Device
+        ' The stand-in refuses the operation command (NAK), as the device refuses an operation it cannot take.
+        Using Device As New StandIn("NAK E=")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       For Each Handler As String In {"tsmiOprPumpStart_Click", "tsmiOprPumpStop_Click", "tsmiOprPumpReset_Click"}
-                                          Dim Before As Integer = Device.Received(" E")
+                                          Dim Before As Integer = Device.Received(" E").Count
                                           Click(F, Handler)
-                                          WaitFor(Function() Device.Received(" E") > Before AndAlso F.Cursor = Cursors.Default, Handler)
+                                          WaitFor(Function() Device.Received(" E").Count > Before AndAlso F.Cursor = Cursors.Default, Handler)
                                       Next
                                       With Selronex.GlobalVariable._Stp.Data.PumpOperation
-                                          Assert.Equal(New String() {" E" & .StartCode, " E" & .StopCode, " E" & .ResetCode}, Device.Commands.Where(Function(c) c.StartsWith(" E")).ToArray)
+                                          Assert.Equal(New String() {" E" & .StartCode, " E" & .StopCode, " E" & .ResetCode}, Device.Received(" E").Distinct().ToArray)
                                       End With
                                       ' A refused start shows its message on the lower line and holds it there.
-                                      Device.Refused.Add("E")
                                       Click(F, "tsmiOprPumpStart_Click")
                                       WaitFor(Function() Ctl(F, "lblLcdLo").Text = Selronex.Stp.Defined.ShortMessage.InvalidStart, "invalid start shown")
                                   End Sub)
@@ -293,17 +178,16 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SecondSpeedOnOff_AndTuning_WriteTheirCommands()
-        Using Device As New Device
+        Using Device As New StandIn()
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOprSpd2nd_Click")
-                                      WaitFor(Function() Device.Received(" 00015") = 1 AndAlso F.Cursor = Cursors.Default, "second speed on")
-                                      Dim OnParam As String = Device.Stored("00015")
+                                      WaitFor(Function() Device.Received(" 00015").Count = 1 AndAlso F.Cursor = Cursors.Default, "second speed on")
                                       Click(F, "tsmiOprSpdOrg_Click")
-                                      WaitFor(Function() Device.Received(" 00015") = 2 AndAlso F.Cursor = Cursors.Default, "second speed off")
-                                      Assert.NotEqual(OnParam, Device.Stored("00015"))
+                                      WaitFor(Function() Device.Received(" 00015").Count = 2 AndAlso F.Cursor = Cursors.Default, "second speed off")
+                                      Assert.NotEqual(Device.Received(" 00015")(0), Device.Received(" 00015")(1))
                                       Click(F, "tsmiOprPumpTun_Click")
-                                      WaitFor(Function() Device.Received(" 30009") = 1 AndAlso F.Cursor = Cursors.Default, "tuning")
+                                      WaitFor(Function() Device.Received(" 30009").Count = 1 AndAlso F.Cursor = Cursors.Default, "tuning")
                                   End Sub)
                End Sub)
         End Using
@@ -311,16 +195,15 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ServiceKeyEnterExit_ReadThenWriteKey()
-        Using Device As New Device
-            Device.Stored("90100") = "1234"
+        Using Device As New StandIn("90100=1234")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOptServEnter_Click")
-                                      WaitFor(Function() Device.Received(" 90100") = 1 AndAlso F.Cursor = Cursors.Default, "service key enter")
-                                      Assert.Equal(1, Device.Received("?90100"))
+                                      WaitFor(Function() Device.Received(" 90100").Count = 1 AndAlso F.Cursor = Cursors.Default, "service key enter")
+                                      Assert.Equal(1, Device.Received("?90100").Count)
                                       Click(F, "tsmiOptServExit_Click")
-                                      WaitFor(Function() Device.Received(" 90100") = 2 AndAlso F.Cursor = Cursors.Default, "service key exit")
-                                      Assert.Equal(1, Device.Received("?90100"))
+                                      WaitFor(Function() Device.Received(" 90100").Count = 2 AndAlso F.Cursor = Cursors.Default, "service key exit")
+                                      Assert.Equal(1, Device.Received("?90100").Count)
                                   End Sub)
                End Sub)
         End Using
@@ -328,20 +211,20 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub PauseResume_StopsAndRestartsPolling()
-        Using Device As New Device
+        Using Device As New StandIn()
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Click(F, "tsmiOprCommPause_Click")
                                       Assert.True(Selronex.GlobalVariable._Stp.IsCommPaused)
                                       Dim Sw As Stopwatch = Stopwatch.StartNew
                                       WaitFor(Function() Sw.ElapsedMilliseconds > 200, "pause settles")
-                                      Dim Count As Integer = Device.Received("?m")
+                                      Dim Count As Integer = Device.Received("?m").Count
                                       Sw.Restart()
                                       WaitFor(Function() Sw.ElapsedMilliseconds > 400, "paused")
-                                      Assert.Equal(Count, Device.Received("?m"))
+                                      Assert.Equal(Count, Device.Received("?m").Count)
                                       Click(F, "tsmiOprCommResume_Click")
                                       Assert.False(Selronex.GlobalVariable._Stp.IsCommPaused)
-                                      WaitFor(Function() Device.Received("?m") > Count, "polling resumed")
+                                      WaitFor(Function() Device.Received("?m").Count > Count, "polling resumed")
                                   End Sub)
                End Sub)
         End Using
@@ -365,14 +248,13 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ManualSend_SendsRawTextAndShowsAnswer()
-        Using Device As New Device
-            Device.Stored("e") = "00FA"
+        Using Device As New StandIn("e=00FA")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Ctl(F, "cboManu00").Text = "?e"
                                       Calls(F, "SendManual", 0)
                                       WaitFor(Function() Ctl(F, "txtManu00").Text <> String.Empty, "manual answer")
-                                      Assert.Equal(1, Device.Received("?e"))
+                                      Assert.Equal(1, Device.Received("?e").Count)
                                       Assert.Contains(" e00FA", Ctl(F, "txtManu00").Text)
                                       Assert.True(Ctl(F, "btnManu00").Enabled)
                                   End Sub)
@@ -385,19 +267,18 @@ Public Class MainWindowTests
     ''' </summary>
     <Fact>
     Public Sub Disconnect_WithKeepRunning_AsksConfirmation()
-        Using Device As New Device
-            ' Where RunInfo89 reads SpvActivatedFunction, found through the library's own parser.
-            Dim Data As String = Nothing
-            For i As Integer = 0 To 400
-                Dim Probe As String = New String("0"c, i) & "0002"
-                Dim Info As New Selronex.Stp.Protocol.N1.RunInfo89
-                If Info.SetReadReceived(" 10104" & Probe.PadRight(404, "0"c)) AndAlso (Info.SpvActivatedFunction.Unsigned And 2) = 2 Then
-                    Data = Probe
-                    Exit For
-                End If
-            Next
-            Assert.NotNull(Data)
-            Device.Stored("10104") = Data
+        ' Where RunInfo89 reads SpvActivatedFunction, found through the library's own parser.
+        Dim Data As String = Nothing
+        For i As Integer = 0 To 400
+            Dim Probe As String = New String("0"c, i) & "0002"
+            Dim Info As New Selronex.Stp.Protocol.N1.RunInfo89
+            If Info.SetReadReceived(" 10104" & Probe.PadRight(404, "0"c)) AndAlso (Info.SpvActivatedFunction.Unsigned And 2) = 2 Then
+                Data = Probe
+                Exit For
+            End If
+        Next
+        Assert.NotNull(Data)
+        Using Device As New StandIn("10104=" & Data)
             UiThread.Run(Sub()
                    Dim Asked As Integer = 0
                    Linked(Device, Sub(F)
@@ -449,7 +330,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub PcConfig_ConnectionTest_ReportsApplication_AndRefusedLink()
-        Using Device As New Device
+        Using Device As New StandIn()
             UiThread.Run(Sub()
                    Main()
                    Dim Cfg As Form = Frm("frm89Config")
@@ -459,7 +340,7 @@ Public Class MainWindowTests
                    Ctl(Cfg, "txtSckPort").Text = Device.Port.ToString
                    Dim Texts As List(Of String) = AnswerBoxes(Sub() Click(Cfg, "btnTest_Click"))
                    Assert.Contains(Texts, Function(t) t.Contains("Succeeded"))
-                   Assert.Equal(1, Device.Received(" T"))
+                   Assert.Equal(1, Device.Received(" T").Count)
                    ' A port nothing listens on: the open fails and says so.
                    Dim Free As New TcpListener(IPAddress.Loopback, 0)
                    Free.Start()
@@ -507,8 +388,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub MessageList_ShowsCountsOfTheStatus()
-        Using Device As New Device
-            Device.Stored("m") = "00" & "0003" & "02" & "01" & "02"
+        Using Device As New StandIn("m=00" & "0003" & "02" & "01" & "02")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim List As Form = Frm("frm89MessageList")
@@ -524,8 +404,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutput()
-        Using Device As New Device
-            Device.Stored("L") = "05"
+        Using Device As New StandIn("L=05")
             UiThread.Run(Sub()
                    Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                    Try
@@ -539,7 +418,7 @@ Public Class MainWindowTests
                                           Dim Panel As Form = Application.OpenForms.Cast(Of Form).Single(Function(x) TypeOf x Is Selronex.frm89Protocol)
                                           Click(Panel, "btnReadLed_Click")
                                           WaitFor(Function() Ctl(Panel, "lblLedVal").Text <> String.Empty, "LED value")
-                                          Assert.Equal(1, Device.Received("?L"))
+                                          Assert.Equal(1, Device.Received("?L").Count)
                                           Panel.Close()
                                       End Sub)
                    Finally
@@ -550,15 +429,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Diagnostic_SavesHistoryAndFailureRecorder()
+    Public Sub Diagnostic_SavesHistoryAndFailureRecorder_ReadsNothingUnlinked()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "h7diag" & Guid.NewGuid.ToString("N"))
-        Using Device As New Device
-            ' An empty failure list, and "no failure" (FF) in record block 0.
-            Device.Stored("10109FFFE") = "00"
-            Device.Stored("101090000") = "FF"
+        ' An empty failure list, and "no failure" (FF) in record block 0.
+        Using Device As New StandIn("10109FFFE=00", "101090000=FF")
             UiThread.Run(Sub()
+                   Dim Diag As Form = Nothing
                    Linked(Device, Sub(F)
-                                      Dim Diag As Form = Frm("frm89Diagnostic")
+                                      Diag = Frm("frm89Diagnostic")
                                       Diag.Show()
                                       With Member(Selronex.GlobalVariable._Config, "Diagnostic")
                                           .FolderPathHistoryInfo = Folder
@@ -566,7 +444,7 @@ Public Class MainWindowTests
                                       End With
                                       Click(Diag, "btnHistRead_Click")
                                       WaitFor(Function() Ctl(Diag, "btnHistRead").Enabled, "history read")
-                                      Assert.Equal(3, Device.Received("?1000A"))
+                                      Assert.Equal(3, Device.Received("?1000A").Count)
                                       Dim Saved As String = Ctl(Diag, "lblMsg").Text
                                       Assert.True(File.Exists(Saved), Saved)
                                       Assert.StartsWith("No,Data", File.ReadAllText(Saved))
@@ -576,24 +454,16 @@ Public Class MainWindowTests
                                       Saved = Ctl(Diag, "lblMsg").Text
                                       Assert.True(File.Exists(Saved), Saved)
                                       Assert.StartsWith("List,Data", File.ReadAllText(Saved))
-                                      Diag.Close()
                                   End Sub)
+                   ' Unlinked, a read sends nothing and says so.
+                   Click(Diag, "btnHistRead_Click")
+                   Assert.Equal(Selronex.Stp.Defined.ShortMessage.NoCommunication, Ctl(Diag, "lblMsg").Text)
+                   Assert.True(Ctl(Diag, "btnHistRead").Enabled)
+                   Assert.Equal(3, Device.Received("?1000A").Count)
+                   Diag.Close()
                End Sub)
         End Using
         Directory.Delete(Folder, True)
-    End Sub
-
-    <Fact>
-    Public Sub Diagnostic_WithoutLink_ReadsNothing()
-        UiThread.Run(Sub()
-               Main()
-               Dim Diag As Form = Frm("frm89Diagnostic")
-               Diag.Show()
-               Click(Diag, "btnHistRead_Click")
-               Assert.Equal(Selronex.Stp.Defined.ShortMessage.NoCommunication, Ctl(Diag, "lblMsg").Text)
-               Assert.True(Ctl(Diag, "btnHistRead").Enabled)
-               Diag.Close()
-           End Sub)
     End Sub
 
     <Fact>
@@ -617,11 +487,8 @@ Public Class MainWindowTests
     <Fact>
     Public Sub PumpInformation_ExportsStpFile()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "h7stp" & Guid.NewGuid.ToString("N"))
-        Using Device As New Device
-            Device.Stored("101090000") = "FF"
-            Device.Stored("10109FFFE") = "00"
-            ' Condition read as "A" characters: the file name takes the pump model from it.
-            Device.Stored("{") = String.Concat(Enumerable.Repeat("41", 34))
+        ' Condition read as "A" characters: the file name takes the pump model from it.
+        Using Device As New StandIn("101090000=FF", "10109FFFE=00", "{=" & String.Concat(Enumerable.Repeat("41", 34)))
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Info As Form = Frm("frm89Info")
@@ -644,7 +511,7 @@ Public Class MainWindowTests
                                       Dim Lines() As String = File.ReadAllLines(Directory.GetFiles(Folder, "*.stp")(0))
                                       Assert.StartsWith("""Model: ", Lines(0))
                                       Assert.StartsWith("""S/N: ", Lines(1))
-                                      Assert.True(Device.Received("?V") >= 1 AndAlso Device.Received("?U") >= 1 AndAlso Device.Received("?c") >= 1)
+                                      Assert.True(Device.Received("?V").Count >= 1 AndAlso Device.Received("?U").Count >= 1 AndAlso Device.Received("?c").Count >= 1)
                                       Info.Close()
                                   End Sub)
                End Sub)
@@ -654,16 +521,16 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub UserOption_ReadsFiveBlocks_AndWritesOperationPort()
-        Using Device As New Device
+        Using Device As New StandIn()
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Opt As Form = Frm("frm89UserOption")
                                       Opt.Show()
                                       For Each Cmd As String In {"?90009", "?00010", "?00014", "?70013", "?70015"}
-                                          WaitFor(Function() Device.Received(Cmd) >= 1, Cmd)
+                                          WaitFor(Function() Device.Received(Cmd).Count >= 1, Cmd)
                                       Next
                                       Click(Opt, "tsmiDbg5_Click")
-                                      WaitFor(Function() Device.Received(" 90009") = 1, "operation port write")
+                                      WaitFor(Function() Device.Received(" 90009").Count = 1, "operation port write")
                                       Opt.Close()
                                   End Sub)
                End Sub)

@@ -149,28 +149,23 @@ Public Class MeasureTests
     End Sub
 
     <Fact>
-    Public Sub SequenceScript_RunsAbortsAndReportsSyntaxError()
+    Public Sub SequenceScript_RunsLoopsJumpsAndPumpRows_ReportsTheBadRow_AndAborts()
         Using dev As New StandIn()
             H8Ui.Run(Sub()
                        H8Ui.Link(dev.Port)
                        Dim frm As New frm89Sequence()
                        frm.Show()
                        Dim txt As TextBox = H8Ui.Fld(Of TextBox)(frm, "txtSeq")
-                       Dim lst As ListBox = H8Ui.Fld(Of ListBox)(frm, "lstSeq")
-                       Dim script() As String = {"PUMP START", "LOG STOP", "PUMP STOP"}
+                       Dim script() As String = {"INIT_INT 0", "COPY F:0:READY", "LOOP 1:2", "PUMP START", "LOOP 1:END", "IF_STR 0:=:READY COPY F:1:MATCHED",
+                                                 "GOTO Done", "COPY F:2:SKIPPED", "done: LOG STOP", "NO_SUCH_COMMAND", "COPY F:2:NEVER"}
                        txt.Lines = script
-                       lst.Items.AddRange(script)
-                       H8Ui.Call(frm, "btnSeqRun_Click", frm, EventArgs.Empty)
-                       Assert.Equal(2, lst.SelectedIndex)
-                       Assert.True(GlobalVariable._Stp.Data.PumpOperation.IsWriteSucceeded)
-
-                       script = {"PUMP START", "NO_SUCH_COMMAND"}
-                       txt.Lines = script
-                       lst.Items.Clear()
-                       lst.Items.AddRange(script)
+                       H8Ui.Fld(Of ListBox)(frm, "lstSeq").Items.AddRange(script)
                        H8Ui.Call(frm, "btnSeqRun_Click", frm, EventArgs.Empty)
                        Dim info As ToolStripStatusLabel = H8Ui.Fld(Of ToolStripStatusLabel)(frm, "tsslInfo")
-                       Assert.Equal("Error: row 2", info.Text)
+                       H8Ui.WaitUntil(Function() info.Text = "Error: row 10", 10000)
+                       Dim vars() As Sequence.VariableItem = DirectCast(H8Ui.Fld(frm, "_Seq"), Sequence.Control).Variable
+                       Assert.Equal(New String() {"READY", "MATCHED", ""}, vars.Take(3).Select(Function(v) v.Stored).ToArray())
+                       Assert.Equal(2, dev.Received(" E").Count)
 
                        ' Abort ends a long wait at once.
                        txt.Lines = {"SLEEP 60:S"}
@@ -377,10 +372,6 @@ Friend Module H8Ui
         GlobalVariable._Stp.Data.RunInfo89.IsReadRepeated = False
         GlobalVariable._Stp.Stop()
         GlobalVariable._Stp.Close()
-        ' The main window stays, as MainWindowTests keeps it open on the same thread.
-        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x IsNot frm89Main).ToArray()
-            f.Dispose()
-        Next
     End Sub
 
     Friend Sub Pump(ms As Integer)

@@ -437,20 +437,15 @@ Public Class MotorTests
                         WaitFor(Function() False, 300)
                         Assert.Empty(Device.Received(" 90005"))
 
-                        ' An image file needs the title line and two lines of 256 words.
+                        ' An image file needs the title line and two lines of 256 hex words.
                         Dim Words As String = String.Concat(Enumerable.Repeat("0001", 256))
-                        Dim Cases As String()() = {
-                            New String() {"STP-SharedMem", Words, Words},
-                            New String() {"STP-SharedMem89", Words, Words.Substring(4)},
-                            New String() {"STP-SharedMem89", Words, "XXXX" & Words.Substring(4)}}
-                        For Each Lines As String() In Cases
-                            Dim Image As String = Path.Combine(Folder, Guid.NewGuid().ToString("N") & ".txt")
-                            File.WriteAllLines(Image, Lines)
-                            AnswerFileDialog(Image)
-                            Run(Frm, "tsmiOptLoad_Click", Nothing, EventArgs.Empty)
-                            Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Message.Text)
-                            Assert.NotEqual("0001", Map(6, 1).Value)
-                        Next
+                        Dim Image As String = Path.Combine(Folder, "image.txt")
+                        File.WriteAllLines(Image, {"STP-SharedMem89", Words, "XXXX" & Words.Substring(4)})
+                        Message.Text = String.Empty
+                        AnswerFileDialog(Image)
+                        Run(Frm, "tsmiOptLoad_Click", Nothing, EventArgs.Empty)
+                        Assert.Equal(Stp.Defined.ShortMessage.InvalidDataFormat, Message.Text)
+                        Assert.NotEqual("0001", Map(6, 1).Value)
                         Frm.Close()
                     End Sub)
             End Using

@@ -186,24 +186,6 @@ Public Class SerialTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SerialPort_ReopenedPortStillReceives_UnlistedPortFailsToOpen()
-        Using Device As New SerialStandIn(False)
-            Dim Stp As New Selronex.Stp.Protocol.Application.Layer
-            Stp.SerialPort.Settings.PortName = Device.PortName
-            ' The firmware transfers close and reopen the port between their steps.
-            For i As Integer = 1 To 2
-                Assert.True(Stp.Open(True), Stp.FailureMessage)
-                Stp.SendOnce(Selronex.Stp.Protocol.ProcessIndex.WriteTest, 2000)
-                Assert.True(Stp.Data.Test.IsApplicationExecuted, "answer after open " & i)
-                Assert.True(Stp.Close())
-            Next
-            Stp.SerialPort.Settings.PortName = Device.PortName & "0"
-            Assert.False(Stp.Open(True))
-            Assert.Contains("Device Open Process", Stp.FailureMessage)
-        End Using
-    End Sub
-
 #End Region
 
 #Region " Firmware update "

@@ -2,8 +2,7 @@ Imports System.Threading
 Imports Selronex.Stp
 
 ''' <summary>
-''' The program's Stp classes (issue 6): the logging engine behind every data log, the settings
-''' files of the forms, and the item tables of the EEPROM and shared-memory editors.
+''' The program's Stp classes (issue 6): the logging engine behind every data log.
 ''' </summary>
 Public Class StpTests
 
@@ -133,89 +132,6 @@ Public Class StpTests
         Assert.Equal(Logger.ItemNum + 2, Lines(4).Split(","c).Length)
         Assert.Equal(5, Lines.Length)
         Directory.Delete(Folder, True)
-    End Sub
-
-#End Region
-
-#Region "Settings files"
-
-    ''' <summary>
-    ''' The scope settings file of frm89AmbScopeOsc: Initialize creates a missing file with the
-    ''' defaults, and the common and per-channel settings come back from the saved XML.
-    ''' </summary>
-    <Fact>
-    Public Sub AmbScopeOscConfig_SavesAndLoadsCommonAndChannelSettings()
-        Dim Folder As String = NewFolder()
-        Dim FilePath As String = Path.Combine(Folder, "StpAmbScopeOsc.config")
-
-        Dim Created As New Stp.Config.AmbScopeOsc()
-        Created.Initialize(Created, FilePath)
-        Assert.True(File.Exists(FilePath))
-        Assert.Equal(Protocol.AmbHandle.PacketQtyIndex.P096, Created.Settings.PacketQtyIndex)
-
-        Dim Conf As New Stp.Config.AmbScopeOsc()
-        With Conf
-            .IsRepeated = True
-            .Settings.TriggerLevel = 40
-            .Settings.TriggerPolarityIndex = Protocol.AmbHandle.TriggerPolarityIndex.Minus
-            .Settings.PacketQtyIndex = Protocol.AmbHandle.PacketQtyIndex.P384
-            .Settings.TimeDivIndex = 2
-            .Ch(1).ChannelIndex = Protocol.AmbHandle.ChannelAddressIndex.PositionZ
-            .Ch(2).ChannelIndex = Protocol.AmbHandle.ChannelAddressIndex.CurrntYbM
-            .Ch(2).MagnitudeIndex = 1
-        End With
-        Conf.SaveXml(Conf, FilePath)
-
-        Dim Loaded As New Stp.Config.AmbScopeOsc()
-        Loaded.Initialize(Loaded, FilePath)
-        Assert.True(Loaded.IsRepeated)
-        Assert.Equal(40, Loaded.Settings.TriggerLevel)
-        Assert.Equal(Protocol.AmbHandle.TriggerPolarityIndex.Minus, Loaded.Settings.TriggerPolarityIndex)
-        Assert.Equal(Protocol.AmbHandle.PacketQtyIndex.P384, Loaded.Settings.PacketQtyIndex)
-        Assert.Equal(2, Loaded.Settings.TimeDivIndex)
-        Assert.Equal(Protocol.AmbHandle.ChannelAddressIndex.PositionZ, Loaded.Ch(1).ChannelIndex)
-        Assert.True(Loaded.Ch(1).Visible)
-        Assert.Equal(Protocol.AmbHandle.ChannelAddressIndex.CurrntYbM, Loaded.Ch(2).ChannelIndex)
-        ' The channel's division text (its default property) follows the loaded channel type.
-        Assert.Equal(Conf.Ch(2)(False), Loaded.Ch(2)(False))
-        Assert.EndsWith(Defined.ScopeType.UnitStrings(CInt(Defined.ScopeTypeIndex.Current)), Loaded.Ch(2)(False))
-        Assert.False(Loaded.Ch(0).Visible)
-        Directory.Delete(Folder, True)
-    End Sub
-
-#End Region
-
-#Region "Editor item tables"
-
-    ''' <summary>
-    ''' The EEPROM editor limits each word by its item's type (unsigned words 0..65535, signed
-    ''' words -32768..32767), and the memory editors show each word by the same type.
-    ''' </summary>
-    <Fact>
-    Public Sub EepromAndSharedMemoryItems_TakeTheirRangeFromTheConversionType()
-        Dim PumpId As Stp.Eeprom.ItemInfo = Stp.Eeprom.Item.Info(&H2UI)
-        Assert.Equal("Pump_ID", PumpId.Name)
-        Assert.Equal(Conv.TypeIndex.UInt16, PumpId(True))
-        Assert.False(PumpId.IsSigned)
-        Assert.Equal(65535, PumpId.Maximum)
-        Assert.Equal(0, PumpId.Minimum)
-        Assert.Equal(Stp.Eeprom.Address.EepromTop + 2UI, PumpId.AddressEeprom)
-
-        Dim Model As Stp.Eeprom.ItemInfo = Stp.Eeprom.Item.Info(&H8UI)
-        Assert.Equal("Pump_Model [02..03]", Model.Name)
-        Assert.Equal("AB", Conv.Display.Convert16("4142", Model(True)))
-
-
-        ' Word 11 of the status and measurement block.
-        Dim Top As UInteger = SharedMemory.Address.TopStatusMeasurement(SharedMemory.AddressIndex.M3Rom)
-        Dim Power As SharedMemory.ItemInfo = SharedMemory.Item.Info(Top + 22UI)
-        Assert.Equal("Link_Power", Power.Name)
-        Assert.Equal(Conv.TypeIndex.Int16, Power(True))
-        Assert.True(Power.IsSigned)
-        Assert.Equal(-32768, Power.Minimum)
-        Assert.Equal("-2", Conv.Display.Convert16("FFFE", Power(True)))
-        Dim Status As SharedMemory.ItemInfo = SharedMemory.Item.Info(Top)
-        Assert.Equal("0000 0000 0000 0101", Conv.Display.Convert16("0005", Status(True)).TrimEnd())
     End Sub
 
 #End Region

@@ -36,6 +36,7 @@ Friend Module UiThread
         ' Not disposed: a body that overruns still sets it later.
         Dim Done As New ManualResetEventSlim()
         Work.Add(Sub()
+                     Dim Before As Form() = Application.OpenForms.Cast(Of Form)().ToArray()
                      Try
                          SynchronizationContext.SetSynchronizationContext(_Context)
                          Body()
@@ -43,14 +44,26 @@ Friend Module UiThread
                          Failure = ExceptionDispatchInfo.Capture(ex)
                      Finally
                          StopAnswering()
+                         ' The forms the test left open go with it; the main window stays for the other tests.
+                         For Each Left As Form In Application.OpenForms.Cast(Of Form)().Except(Before).Where(Function(f) TypeOf f IsNot Selronex.frm89Main).ToArray()
+                             Left.Dispose()
+                         Next
                          Done.Set()
                      End Try
                  End Sub)
         If Not Done.Wait(120000) Then
-            ' The hung thread is left behind; the next test gets a thread of its own.
-            SyncLock _Lock
-                _Thread = Nothing
-            End SyncLock
+            ' The dialogs the test waits in are cancelled, so that it ends and the thread serves the next test.
+            _Context.Post(Sub(State)
+                              For Each Modal As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                  Modal.DialogResult = DialogResult.Cancel
+                              Next
+                          End Sub, Nothing)
+            If Not Done.Wait(60000) Then
+                ' The hung thread is left behind; the next test gets a thread of its own.
+                SyncLock _Lock
+                    _Thread = Nothing
+                End SyncLock
+            End If
             Throw New TimeoutException("the UI thread did not finish")
         End If
         If Failure IsNot Nothing Then Failure.Throw()
@@ -75,39 +88,46 @@ Friend Module UiThread
     Private _Answer As System.Windows.Forms.Timer
 
     ''' <summary>
-    ''' Answers the next file dialog the form opens (Storage.Dialog's modal Save/Open dialog) with
-    ''' FilePath: a UI-thread timer types the name into the dialog and presses its accept button.
-    ''' The next call, or the end of the test's Run, stops it.
+    ''' Answers the file dialog the form opens next (Storage.Dialog's modal Save/Open dialog) with
+    ''' FilePath: a UI-thread timer types the name into the dialog and presses its accept button,
+    ''' and presses again on a later tick while the dialog stays open, however slow it is to come up
+    ''' or to take the name; a box the dialog raises is confirmed the same way. It stops once the
+    ''' dialog has closed, or at the next call or the end of the test's Run.
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal FilePath As String)
         StopAnswering()
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
         _Answer = Tick
-        Dim Clicked As Boolean = False
-        Dim Idle As Integer = 0
-        Dim Seen As Integer = 0
+        Dim Pressing As New List(Of Form)
+        Dim Pressed As Boolean = False
         AddHandler Tick.Tick,
             Sub()
-                For Each Dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
-                    Dim Buttons As List(Of Button) = AllControls(Dlg).OfType(Of Button)().ToList()
-                    Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                    Dim Accept As Button = Buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "OK")
+                Dim Dialogs As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso Not f.GetType().FullName.StartsWith("Selronex.")).ToList()
+                If Pressed AndAlso Dialogs.Count = 0 Then Tick.Stop()
+                For Each Dlg As Form In Dialogs.Except(Pressing)
+                    Dim Accept As Button = AllControls(Dlg).OfType(Of Button)().FirstOrDefault(Function(b) {"Save", "Open", "OK"}.Contains(b.Text.Replace("&", "")))
                     If Accept Is Nothing Then Continue For
-                    ' The dialog is given a few ticks to settle before it is answered.
-                    Seen += 1
-                    If Seen < 4 Then Return
-                    Seen = 0
-                    If Name IsNot Nothing Then
-                        Name.Text = FilePath
-                        Clicked = True
-                    End If
-                    ' Clicked after this tick returns, so a message box the dialog raises is answered too.
-                    Dlg.BeginInvoke(New Action(AddressOf Accept.PerformClick))
-                    Idle = 0
+                    Dim Name As ComboBox = AllControls(Dlg).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    ' The dialog starts in the given folder, else in the one it last showed, else on the
+                    ' Desktop, and refuses any name while its folder is missing: its Personal place
+                    ' (HOME) is chosen first.
+                    Dim Personal As Control = AllControls(Dlg).FirstOrDefault(Function(c) c.GetType().Name = "PopupButton" AndAlso c.Text = "Personal")
+                    Pressing.Add(Dlg)
+                    Pressed = Pressed OrElse Name IsNot Nothing
+                    ' Pressed after this tick returns, so that the next ticks answer a box the press raises.
+                    Dlg.BeginInvoke(New Action(Sub()
+                                                   Try
+                                                       If Personal IsNot Nothing Then Calls(Personal, "OnClick", EventArgs.Empty)
+                                                       If Name IsNot Nothing Then Name.Text = FilePath
+                                                       Accept.PerformClick()
+                                                   Catch ex As Exception
+                                                       ' Tried again: the dialog keeps its recent files under HOME, which other runs write too.
+                                                   Finally
+                                                       Pressing.Remove(Dlg)
+                                                   End Try
+                                               End Sub))
                     Return
                 Next
-                Idle += 1
-                If Clicked AndAlso Idle > 10 Then Tick.Stop()
             End Sub
         Tick.Start()
     End Sub
@@ -310,16 +330,11 @@ Public MustInherit Class LinkedFormTests
                     .Data.RunInfo89.IsReadRepeated = True
                     .Enqueue(Stp.Protocol.ProcessIndex.ReadRunInfo89)
                 End With
-                Dim Before As Form() = Application.OpenForms.Cast(Of Form)().ToArray()
                 Try
                     Body()
                 Finally
                     GlobalVariable._Stp.Stop()
                     GlobalVariable._Stp.Close()
-                    ' The forms the test left open go with it, as they would with a thread of its own.
-                    For Each Left As Form In Application.OpenForms.Cast(Of Form)().Except(Before).ToArray()
-                        Left.Dispose()
-                    Next
                 End Try
             End Sub)
     End Sub
