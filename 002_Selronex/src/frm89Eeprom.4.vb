@@ -26,7 +26,6 @@ Partial Public Class frm89Eeprom
 #Region "Me"
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
         Me.StartPosition = FormStartPosition.Manual
-        Me.Size = New Size(1140, 680)
         ' Escape presses Quit, which is why that button is kept on the form even though its group
         ' box is placed off screen.
         Me.CancelButton = btnQuit
@@ -629,7 +628,9 @@ Partial Public Class frm89Eeprom
                 .ToolTipText = FormItem.ToolTipTextSlider
             }
 
+            ' AutoSize False restores the height last set, which Mono's autoscale has left at 0.
             .AutoSize = False
+            .Height = 22
             .BackColor = UI.Defined.ColorStatusStrip
             .SizingGrip = False
             .Text = String.Empty

@@ -282,6 +282,8 @@ Partial Class frm89Eeprom
         _IsEdit = True
         Value = _nudAddr(_EditIndex).Text
         If UInteger.TryParse(Value, Globalization.NumberStyles.HexNumber, Nothing, Address) = True Then
+            ' Value is what PrepareComm reads; under Mono it does not follow Text.
+            _nudAddr(_EditIndex).Value = Address
             '----------------------------------------------------------------------------------------------------
             With _nudHex(_EditIndex)
                 .BackColor = BackColor
@@ -307,6 +309,10 @@ Partial Class frm89Eeprom
             Value = dgvObj.Item(3, Index).Value.ToString
         End If
         _nudDec(_EditIndex).Text = Value
+        If UInteger.TryParse(_nudHex(_EditIndex).Text, Globalization.NumberStyles.HexNumber, Nothing, Address) = True Then
+            _nudHex(_EditIndex).Value = Address
+            _nudDec(_EditIndex).Value = Stp.Defined.Method.SyncHex16ToDec(_nudHex(_EditIndex).Value, _nudDec(_EditIndex).Minimum, _nudDec(_EditIndex).Maximum)
+        End If
         _IsEdit = False
     End Sub
 
@@ -333,6 +339,7 @@ Partial Class frm89Eeprom
             End With
         End If
         _nudDec(Index).Text = Value.ToString
+        _nudDec(Index).Value = Value
         _IsEdit = False
     End Sub
 

@@ -1238,7 +1238,9 @@ Partial Public Class frm89MtrMemory
             .ToolTipText = Defined.FormItem.ToolTipTextSlider
          End With
 
+         ' AutoSize False restores the height last set, which Mono's autoscale has left at 0.
          .AutoSize = False
+         .Height = 22
          .BackColor = UI.Defined.ColorStatusStrip                '枠に対する背景色
          .Font = UI.Defined.Font(8)
          .SizingGrip = False
@@ -1373,13 +1375,13 @@ Partial Public Class frm89MtrMemory
       UpdateMessage(Nothing, False)
       tspbProg.Visible = False
 
-      'データの表示設定を再設定する
-      SelectIndicationData(MenuOptIndiIndex.Comm, IsUpdated:=False)
-
       'コマンド指令実施に対して設定前記録を行う
       If Not PrepareComm(Index) Then
          EndCommProc(False)
       End If
+
+      'データの表示設定を再設定する
+      If Index <> ProcIndex.WriteAll Then SelectIndicationData(MenuOptIndiIndex.Comm, IsUpdated:=False)
 
    End Sub
 
@@ -1506,6 +1508,7 @@ Partial Public Class frm89MtrMemory
                      If _Dialog.Wait(UI.Defined.WaitCommCompleted) Then
                         _Dialog.ProcCount = 0
                         SpecialFunctions.UpdateProgressValue(tspbProg, 0, Def.NumAllProc * 2, True)       'ProgBarをreset / 最大値(ROMとRAMの読込)
+                        SelectIndicationData(MenuOptIndiIndex.Comm, IsUpdated:=False)
                         '書込み後に全体を読み直す
                         If Not PrepareComm(ProcIndex.ReadAllRom) Then
                            EndCommProc(False)

@@ -224,6 +224,10 @@ Public Class MeasureTests
                          Dim dlg As Object = H8Ui.Fld(frm, "_Dialog")
                          Dim idle As Func(Of Boolean) = Function() CInt(H8Ui.Prop(dlg, "ProcIndex")) = 0
                          H8Ui.WaitUntil(Function() CBool(H8Ui.Prop(dlg, "Activated")) AndAlso idle(), 10000)
+                         ' the status strip (menus) and the right-hand group lie inside the window
+                         Dim sts As StatusStrip = H8Ui.Fld(Of StatusStrip)(frm, "stsInfo")
+                         Assert.True(sts.Height > 0 AndAlso sts.Bottom <= frm.ClientSize.Height, sts.Bounds.ToString())
+                         Assert.True(H8Ui.Fld(Of GroupBox)(frm, "gbxSum").Right <= frm.ClientSize.Width, frm.ClientSize.ToString())
                          H8Ui.Call(frm, "SelectCommData", Stp.Eeprom.DataIndex.EepImg, True)
                          Dim data()() As String = DirectCast(H8Ui.Fld(frm, "_Data"), String()())
 
@@ -233,8 +237,13 @@ Public Class MeasureTests
                          Assert.Equal("1234", data(Stp.Eeprom.DataIndex.EepImg)(0))
                          Assert.Equal("5678", data(Stp.Eeprom.DataIndex.EepImg)(1))
 
-                         ' write item 1 (address 2) from the first editor, then read it back
-                         DirectCast(DirectCast(H8Ui.Fld(frm, "_nudAddr"), IList)(0), NumericUpDown).Value = 2
+                         ' read item 25 (address 32), then write item 1 (address 2) from the first editor, both
+                         ' selected in the grid, and read it back
+                         Dim map0 As DataGridView = H8Ui.Fld(Of DataGridView)(frm, "dgvMap0")
+                         map0.CurrentCell = map0(1, 25)
+                         H8Ui.Call(frm, "btnRead_Click", frm, EventArgs.Empty)
+                         H8Ui.WaitUntil(idle, 10000)
+                         map0.CurrentCell = map0(1, 1)
                          DirectCast(DirectCast(H8Ui.Fld(frm, "_nudDec"), IList)(0), NumericUpDown).Value = &HBCD
                          H8Ui.Call(frm, "btnWrite_Click", frm, EventArgs.Empty)
                          H8Ui.WaitUntil(idle, 10000)

@@ -346,6 +346,8 @@ Public Class MotorTests
                         Dim ReadBoth As Button = Ctl(Of Button)(Frm, "btnReadBoth")
                         Assert.True(WaitFor(Function() ReadBoth.Enabled))
                         Dim Map As DataGridView = Ctl(Of DataGridView)(Frm, "dgvMap")
+                        Dim Strip As StatusStrip = Ctl(Of StatusStrip)(Frm, "stsInfo")
+                        Assert.True(Strip.Height > 0 AndAlso Strip.Bottom <= Frm.ClientSize.Height, Strip.Bounds.ToString())
 
                         ' Read all: two ROM and two RAM blocks of 256 bytes.
                         ReadBoth.PerformClick()
@@ -399,7 +401,7 @@ Public Class MotorTests
                         Assert.Equal("STP-SharedMem89", Lines(0))
                         Assert.StartsWith("1234", Lines(1))
                         Assert.StartsWith("5678", Lines(2))
-                        Lines(2) = "9999" & Lines(2).Substring(4)
+                        Lines(2) = "9999" & Lines(2).Substring(4, Lines(2).Length - 8) & "8888"
                         File.WriteAllLines(Image, Lines)
                         AnswerFileDialog(Image)
                         Run(Frm, "tsmiOptLoad_Click", Nothing, EventArgs.Empty)
@@ -407,6 +409,13 @@ Public Class MotorTests
                         Run(Frm, "tsmiOptCompFile_Click", Nothing, EventArgs.Empty)
                         Assert.Equal(System.Drawing.Color.MistyRose, Map(5, 0).Style.BackColor)
                         Assert.Equal(System.Drawing.Color.Honeydew, Map(5, 1).Style.BackColor)
+
+                        ' Write all sends the loaded image, both blocks.
+                        Dim Writes As Integer = Device.Received(" 90005").Count
+                        Run(Frm, "tsmiCommWriteAll_Click", Nothing, EventArgs.Empty)
+                        Assert.True(WaitFor(Function() Device.Received(" 90005").Count = Writes + 2 AndAlso ReadBoth.Enabled, 15000), Device.ToString())
+                        Assert.StartsWith(" 900052007F8009999", Device.Received(" 90005")(Writes))
+                        Assert.EndsWith("8888", Device.Received(" 90005")(Writes + 1))
                         Frm.Close()
                     End Sub)
             End Using
