@@ -756,7 +756,6 @@ Partial Public Class frm89MtrMemory
       '位置とサイズを仮設定する
       Me.FormBorderStyle = FormBorderStyle.FixedSingle
       Me.StartPosition = FormStartPosition.Manual
-      Me.Size = New Size(1080, 680)
 
       '通常のプロパティを設定する(仮設定)
       Me.AutoScroll = False

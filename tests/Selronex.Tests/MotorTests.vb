@@ -370,6 +370,7 @@ Public Class MotorTests
                         Dim Map As DataGridView = Ctl(Of DataGridView)(Frm, "dgvMap")
                         Dim Strip As StatusStrip = Ctl(Of StatusStrip)(Frm, "stsInfo")
                         Assert.True(Strip.Height > 0 AndAlso Strip.Bottom <= Frm.ClientSize.Height, Strip.Bounds.ToString())
+                        Assert.True(Frm.ClientRectangle.Contains(Frm.RectangleToClient(ReadBoth.RectangleToScreen(ReadBoth.ClientRectangle))) AndAlso Map.Bottom <= Strip.Top, Frm.ClientSize.ToString())
 
                         ' Read all: two ROM and two RAM blocks of 256 bytes.
                         ReadBoth.PerformClick()
