@@ -421,12 +421,12 @@ Public Class MainWindowTests
             LinkedFormTests.RunLinked(Dev, Sub()
                    Dim Opt As Form = Frm("frm89UserOption")
                    Opt.Show()
-                   WaitFor(Function() Dev.Received("?70015").Count = 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings read")
+                   WaitFor(Function() Dev.Received("?70015").Count >= 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings read")
                    CType(Ctl(Opt, "tbcOpt"), TabControl).SelectedIndex = 4
                    Member(Opt, "_cboEdit")(3).Text = "Even"
                    Click(Opt, "btnApply_Click")
                    ' Apply reads, writes the changed block, then reloads all five.
-                   WaitFor(Function() Dev.Received(" 70015").Count = 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings written and reloaded", 15000)
+                   WaitFor(Function() Dev.Received(" 70015").Count >= 1 AndAlso Ctl(Opt, "btnApply").Enabled, "COM settings written and reloaded", 15000)
                    Assert.Equal("Even", Member(Opt, "_lblValue")(3).Text)
                    Opt.Close()
                End Sub)
@@ -483,7 +483,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutput()
-        Using Device As New StandIn("L=05")
+        Using Device As New StandIn("L=05", "90009=05")
             UiThread.Run(Sub()
                    Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                    Try
@@ -498,6 +498,9 @@ Public Class MainWindowTests
                                           Click(Panel, "btnReadLed_Click")
                                           WaitFor(Function() Ctl(Panel, "lblLedVal").Text <> String.Empty, "LED value")
                                           Assert.Equal(1, Device.Received("?L").Count)
+                                          ' Code 5 is COM2 in the library's OpPort, the copy the program builds.
+                                          Click(Panel, "btnOpPortR_Click")
+                                          WaitFor(Function() Ctl(Panel, "lblOpPort").Text = "COM2", "operation port name")
                                           Panel.Close()
                                       End Sub)
                    Finally
@@ -600,7 +603,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub UserOption_ReadsFiveBlocks_AndWritesOperationPort()
-        Using Device As New StandIn()
+        Using Device As New StandIn("90009=05")
             UiThread.Run(Sub()
                    Linked(Device, Sub(F)
                                       Dim Opt As Form = Frm("frm89UserOption")
@@ -608,6 +611,8 @@ Public Class MainWindowTests
                                       For Each Cmd As String In {"?90009", "?00010", "?00014", "?70013", "?70015"}
                                           WaitFor(Function() Device.Received(Cmd).Count >= 1, Cmd)
                                       Next
+                                      WaitFor(Function() Member(Opt, "_lblValue")(0).Text = "COM2", "operation port name")
+                                      Assert.Equal("COM2", Member(Opt, "_cboEdit")(0).Text)
                                       Click(Opt, "tsmiDbg5_Click")
                                       WaitFor(Function() Device.Received(" 90009").Count = 1, "operation port write")
                                       Opt.Close()

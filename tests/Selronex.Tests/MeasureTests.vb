@@ -122,9 +122,11 @@ Public Class MeasureTests
                        serv.UserConfig.StorageFolder = folder
                        serv.UserConfig.IsEachItemLogged = serv.UserConfig.IsEachItemLogged.Select(Function(x) True).ToArray()
                        H8Ui.Call(frm, "RunLogging", True)
-                       H8Ui.WaitUntil(Function() IO.Directory.GetFiles(folder).Any(Function(f) IO.File.ReadAllText(f).Contains(",6:STP-LINK(CU),")), 15000)
+                       ' The file is read once logging has ended: a read while the logger appends makes its write fail.
+                       H8Ui.WaitUntil(Function() serv.TotalFileCount >= 1, 15000)
                        H8Ui.Call(frm, "RunLogging", False)
-                       H8Ui.WaitUntil(Function() Not serv.IsBusy, 5000)
+                       Assert.False(serv.IsBusy)
+                       Assert.Contains(",6:STP-LINK(CU),", IO.File.ReadAllText(IO.Directory.GetFiles(folder).Single()))
 
                        H8Ui.Call(frm, "SwitchAngleIndication", True)
                        Assert.True(CBool(H8Ui.Prop(H8Ui.Fld(H8Ui.Fld(frm, "_Crnt"), "RunInfo"), "IsAmbAngle360")))

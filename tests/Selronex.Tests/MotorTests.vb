@@ -488,28 +488,4 @@ Public Class MotorTests
 
 #End Region
 
-#Region "Operation port names"
-
-    <Fact>
-    Public Sub UserOptionAndDebugProtocol_NameTheOperationPortRead()
-        ' Code 5 is COM2 in the library's OpPort, the copy the program builds.
-        Using Device As New StandIn("90009=05")
-            RunLinked(Device,
-                Sub()
-                    Dim Opt As New frm89UserOption()
-                    Opt.Show()
-                    Assert.True(WaitFor(Function() Ctl(Of List(Of Label))(Opt, "_lblValue")(0).Text = "COM2"), Device.ToString())
-                    Assert.Equal("COM2", Ctl(Of List(Of ComboBox))(Opt, "_cboEdit")(0).Text)
-                    Opt.Close()
-                    Dim Dbg As New frm89Protocol()
-                    Dbg.Show()
-                    Click(Dbg, "btnOpPortR_Click")
-                    Assert.True(WaitFor(Function() Ctl(Of Label)(Dbg, "lblOpPort").Text = "COM2"), Device.ToString())
-                    Dbg.Close()
-                End Sub)
-        End Using
-    End Sub
-
-#End Region
-
 End Class

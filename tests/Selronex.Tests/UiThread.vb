@@ -53,12 +53,16 @@ Friend Module UiThread
                  End Sub)
         If Not Done.Wait(120000) Then
             ' The dialogs the test waits in are cancelled, so that it ends and the thread serves the next test.
-            _Context.Post(Sub(State)
-                              For Each Modal As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
-                                  Modal.DialogResult = DialogResult.Cancel
-                              Next
-                          End Sub, Nothing)
-            If Not Done.Wait(60000) Then
+            ' A thread that never came to serve (no context yet) is left at once.
+            Dim Context As ControlContext = _Context
+            If Context IsNot Nothing Then
+                Context.Post(Sub(State)
+                                 For Each Modal As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                     Modal.DialogResult = DialogResult.Cancel
+                                 Next
+                             End Sub, Nothing)
+            End If
+            If Context Is Nothing OrElse Not Done.Wait(60000) Then
                 ' The hung thread is left behind; the next test gets a thread of its own.
                 SyncLock _Lock
                     _Thread = Nothing
