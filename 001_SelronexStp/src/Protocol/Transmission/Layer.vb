@@ -382,7 +382,9 @@ Namespace Protocol.Transmission
                     Return False
                 Else
                     Threading.Thread.Sleep(1)
-                    System.Windows.Forms.Application.DoEvents()
+                    ' On the window's thread (SendOnce without the worker) the window keeps answering; the
+                    ' worker (a pool thread) leaves the window's messages to that thread, as Delay does.
+                    If Not Threading.Thread.CurrentThread.IsThreadPoolThread Then System.Windows.Forms.Application.DoEvents()
                 End If
             Loop
         End Function
