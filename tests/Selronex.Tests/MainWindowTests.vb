@@ -55,17 +55,23 @@ Public Class MainWindowTests
         Return Member(Selronex.GlobalVariable._Config, "Link")
     End Function
 
-    ''' <summary>
-    ''' Links the main window to Device by socket (btnLink), runs Script once the status is read,
-    ''' then disconnects with the same button. Link returns only after the disconnect.
-    ''' </summary>
-    Private Shared Sub Linked(Device As StandIn, Script As Action(Of Form))
+    ''' <summary>The main window with its link settings pointed at Device by socket (not yet linked).</summary>
+    Private Shared Function MainPointedAt(Device As StandIn) As Form
         Dim F As Form = Main()
         With LinkConfig()
             .IsSocketLinked = True
             .IpAddress = "127.0.0.1"
             .IpPort = Device.Port
         End With
+        Return F
+    End Function
+
+    ''' <summary>
+    ''' Links the main window to Device by socket (btnLink), runs Script once the status is read,
+    ''' then disconnects with the same button. Link returns only after the disconnect.
+    ''' </summary>
+    Private Shared Sub Linked(Device As StandIn, Script As Action(Of Form))
+        Dim F As Form = MainPointedAt(Device)
         Dim Failure As Exception = Nothing
         Dim Watch As Stopwatch = Stopwatch.StartNew
         Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
@@ -166,12 +172,7 @@ Public Class MainWindowTests
     Public Sub ManualSend_RepeatWhileUnlinked_EndsWhenUnchecked()
         Using Dev As New StandIn()
             UiThread.Run(Sub()
-                   Dim F As Form = Main()
-                   With LinkConfig()
-                       .IsSocketLinked = True
-                       .IpAddress = "127.0.0.1"
-                       .IpPort = Dev.Port
-                   End With
+                   Dim F As Form = MainPointedAt(Dev)
                    Ctl(F, "cboManu00").Text = "?V"
                    Dim Repeat As CheckBox = CType(Ctl(F, "chkManu00"), CheckBox)
                    Repeat.Checked = True
