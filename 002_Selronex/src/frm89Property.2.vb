@@ -81,8 +81,8 @@ Partial Public Class frm89Property
         Select Case Index
             Case Stp.Defined.FormIndex.AmbMonitor
                 GlobalVariable._Config.AmbMonitor.SetDefault()
-                ' Assigning SelectedObject again makes the grid show the values SetDefault just
-                ' changed.
+                ' SetDefault changes the same object in place; the Refresh below makes the grid
+                ' show the new values (assigning the same object again does not redraw it).
                 PropertyGrid.SelectedObject = GlobalVariable._Config.AmbMonitor
             Case Stp.Defined.FormIndex.MTRDRVMonitor
                 GlobalVariable._Config.MTRDRVMonitor.SetDefault()
@@ -94,6 +94,7 @@ Partial Public Class frm89Property
                 GlobalVariable._Config.Eeprom.SetDefault()
                 PropertyGrid.SelectedObject = GlobalVariable._Config.Eeprom
         End Select
+        PropertyGrid.Refresh()
     End Sub
 
 

@@ -483,8 +483,8 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutput()
-        Using Device As New StandIn("L=05", "90009=05")
+    Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutputAndSecondSpeedOption()
+        Using Device As New StandIn("L=05", "90009=05", "00014=157C00FF1388")
             UiThread.Run(Sub()
                    Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                    Try
@@ -502,6 +502,10 @@ Public Class MainWindowTests
                                           ' Code 5 is COM2 in the library's OpPort, the copy the program builds.
                                           Click(Panel, "btnOpPortR_Click")
                                           WaitFor(Function() Ctl(Panel, "lblOpPort").Text = "COM2", "operation port name")
+                                          ' Option word 00FF is the enabled state, shown beside set 5500 and current 5000.
+                                          Click(Panel, "btn2ndSpdR_Click")
+                                          WaitFor(Function() Ctl(Panel, "lbl2ndSpdCrnt").Text = "5000", "2nd speed")
+                                          Assert.Equal("Enable", Ctl(Panel, "lbl2ndSpdOpt").Text)
                                           Panel.Close()
                                       End Sub)
                    Finally

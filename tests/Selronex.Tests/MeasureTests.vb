@@ -155,6 +155,23 @@ Public Class MeasureTests
     End Sub
 
     <Fact>
+    Public Sub PropertyGrid_Default_ShowsTheChartDefaults()
+        H8Ui.Run(Sub()
+                   H8Ui.Init()
+                   Dim chart As Config.MtrDrvChart = DirectCast(H8Ui.Fld(GlobalVariable._Config, "MtrDrvChart"), Config.MtrDrvChart)
+                   chart.TimeRange = 20
+                   Using dlg As frm89Property = H8Ui.Make(Of frm89Property)(Stp.Defined.FormIndex.MtrDrvChart)
+                       dlg.Show()
+                       ' The grid shows the selected row (Time Range) in its edit box.
+                       Dim shown As TextBox = AllControls(H8Ui.Fld(Of PropertyGrid)(dlg, "PropertyGrid")).OfType(Of TextBox)().First()
+                       Assert.Equal("20", shown.Text)
+                       H8Ui.Call(dlg, "btnDefault_Click", dlg, EventArgs.Empty)
+                       Assert.Equal("10", shown.Text)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SequenceScript_RunsLoopsJumpsAndPumpRows_ReportsTheBadRow_AndAborts()
         Using dev As New StandIn()
             H8Ui.Run(Sub()

@@ -241,6 +241,7 @@ Namespace Protocol.N0
 
             ' ### ｵﾌﾟｼｮﾝ
             _Opt.Set(Value.Substring(Recv, Item.Int16Item.Length))
+            _Opt.ConvertedText = _Opt.State
             Recv += Item.Int16Item.Length
 
             ' ### 現在値
