@@ -1211,9 +1211,9 @@ Namespace Conv
                 Case Is <= 2 'SByte
                     Dim indError As SByte = 0
 
-                    If Value < Convert.ToDouble(SByte.MinValue) Then
+                    If __Value < Convert.ToDouble(SByte.MinValue) Then
                         indError = SByte.MinValue
-                    ElseIf Value > Convert.ToDouble(SByte.MaxValue) Then
+                    ElseIf __Value > Convert.ToDouble(SByte.MaxValue) Then
                         indError = SByte.MaxValue
                     Else
                         indError = Convert.ToSByte(__Value)
@@ -1224,9 +1224,9 @@ Namespace Conv
                 Case Is <= 4 'Int16
                     Dim indError As Int16 = 0
 
-                    If Value < Convert.ToDouble(Int16.MinValue) Then
+                    If __Value < Convert.ToDouble(Int16.MinValue) Then
                         indError = Int16.MinValue
-                    ElseIf Value > Convert.ToDouble(Int16.MaxValue) Then
+                    ElseIf __Value > Convert.ToDouble(Int16.MaxValue) Then
                         indError = Int16.MaxValue
                     Else
                         indError = Convert.ToInt16(__Value)
@@ -1248,7 +1248,7 @@ Namespace Conv
                     __Rtn = indError.ToString(__Format)
 
                 Case Else
-                    __Rtn = __Value.ToString(__Format)
+                    __Rtn = Convert.ToInt64(__Value).ToString(__Format)
 
             End Select
 
@@ -2087,9 +2087,7 @@ Namespace Conv
                 End If
             End If
 
-            ' ExceptionIgnored is not forwarded, so through this path a zero Sensitivity always
-            ' gives 0.0.
-            Return MicronS2M(Convert.ToDouble(__Rtn), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(__Rtn), Sensitivity, ExceptionIgnored)
 
         End Function
 
@@ -2103,7 +2101,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As SByte,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2116,7 +2114,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As Byte,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2129,7 +2127,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As Int16,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2142,7 +2140,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As UInt16,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2155,7 +2153,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As Int32,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2168,7 +2166,7 @@ Namespace Conv
         Public Shared Function MicronS2M(ByVal Value As UInt32,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronS2M(Convert.ToDouble(Value), Sensitivity)
+            Return MicronS2M(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2221,7 +2219,7 @@ Namespace Conv
                 End If
             End If
 
-            Return MicronEJL(Convert.ToDouble(__Rtn), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(__Rtn), Sensitivity, ExceptionIgnored)
 
         End Function
 
@@ -2235,7 +2233,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As SByte,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2248,7 +2246,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As Byte,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2261,7 +2259,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As Int16,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2274,7 +2272,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As UInt16,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2287,7 +2285,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As Int32,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2300,7 +2298,7 @@ Namespace Conv
         Public Shared Function MicronEJL(ByVal Value As UInt32,
                                          ByVal Sensitivity As Int32,
                                          Optional ByVal ExceptionIgnored As Boolean = True) As Double
-            Return MicronEJL(Convert.ToDouble(Value), Sensitivity)
+            Return MicronEJL(Convert.ToDouble(Value), Sensitivity, ExceptionIgnored)
         End Function
 
         ''' <summary>
@@ -2505,7 +2503,7 @@ Namespace Conv
             ' butterfly below overwrite Real in place, so callers that still need the raw samples
             ' must pass a copy.
             Dim FFT_DataReal() As Double = Real
-            Dim FFT_DataImaginaly() As Double = Nothing
+            Dim FFT_DataImaginaly() As Double = Imaginary
             ' Only bins 0 to Num/2 − 1 are returned, so Num = 8 gives bins 0 to 3. Bin Num/2 is
             ' not part of the result.
             Dim rtnFFT((Num >> 1) - 1) As Numerics.Complex
