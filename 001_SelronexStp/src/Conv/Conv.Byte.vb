@@ -25,7 +25,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(2S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(2S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -72,7 +72,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(2S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(2S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -116,7 +116,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(2S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(2S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -161,7 +161,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(2S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(2S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
