@@ -74,8 +74,8 @@ Namespace Conv
             ' Nothing for an Integer is 0, so a zero or negative width falls back to the default.
             If (Digits <= Nothing) Then Digits = 8S
             ' Convert.ToString has no SByte overload that takes a base, so the value is widened to
-            ' Short. A negative value is sign-extended, and -1 gives 16 one-digits.
-            Return Convert.ToString(CShort(Value), 2).PadLeft(Digits, "0"c)
+            ' Short and masked to its low 8 bits, so -1 gives 8 one-digits.
+            Return Convert.ToString(CShort(Value) And &HFFS, 2).PadLeft(Digits, "0"c)
         End Function
         'Convert a Byte Value to Bin
         ''' <summary>
@@ -220,10 +220,9 @@ Namespace Conv
         Public Shared Function ToHex(ByVal Value As SByte, Optional ByVal Length As Integer = 2S) As String
             ' A zero or negative length falls back to the default of 2.
             If (Length <= Nothing) Then Length = 2S
-            ' The value is widened to Short because there is no SByte overload that takes a base.
-            ' -1 therefore gives "FFFF", which is four characters. ToUpper is applied because
-            ' Convert.ToString emits lowercase hex letters.
-            Return Convert.ToString(CShort(Value), 16).ToUpper.PadLeft(Length, "0"c)
+            ' The "X" format writes the 8-bit two's complement pattern in uppercase, so -1
+            ' gives "FF".
+            Return Value.ToString("X").PadLeft(Length, "0"c)
         End Function
         'Convert a Byte Value to Hex
         ''' <summary>
@@ -322,9 +321,9 @@ Namespace Conv
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Shared Function ToHex(ByVal Value As ULong, Optional ByVal Length As Integer = 16S) As String
-            ' Convert.ToInt64 raises OverflowException for values above Long.MaxValue
-            ' (9223372036854775807). Such values never reach the formatting step.
-            Dim ConvertedValue As Long = Convert.ToInt64(Value)
+            ' The bits are reinterpreted as Long, so values above Long.MaxValue
+            ' (9223372036854775807) give the same 16 hex digits as their unsigned form.
+            Dim ConvertedValue As Long = BitConverter.ToInt64(BitConverter.GetBytes(Value), 0)
             If (Length <= Nothing) Then Length = 16S
             Return Convert.ToString(ConvertedValue, 16).ToUpper.PadLeft(Length, "0"c)
         End Function
