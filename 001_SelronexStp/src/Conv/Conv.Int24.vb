@@ -23,7 +23,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(6S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(6S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -31,9 +31,9 @@ Namespace Conv
 
             ' TryParse resets this to 0 on failure. That 0 is the result when errors are ignored.
             Dim ConvertedValue As Int32 = 0
-            ' Value is parsed as a whole Int32, so up to eight significant digits are accepted and
-            ' "FFFFFFFF" gives -1.
-            If (Int32.TryParse(Value, NumberStyles.HexNumber, Nothing, ConvertedValue) = False) AndAlso (ExceptionIgnored = False) Then
+            ' SubString holds the rightmost six digits, which are read as a 24 bit signed value, so
+            ' "FFFFFF" gives -1.
+            If (Int32.TryParse(SubString, NumberStyles.HexNumber, Nothing, ConvertedValue) = False) AndAlso (ExceptionIgnored = False) Then
                 ' Build It End Point ToString
                 Dim ErrorMessageBuilder As New StringBuilder
                 With ErrorMessageBuilder
@@ -45,6 +45,9 @@ Namespace Conv
             Else
             End If
 
+            If (ConvertedValue And &H800000) <> 0 Then
+                ConvertedValue = ConvertedValue - &H1000000
+            End If
 
             Return ConvertedValue
         End Function
@@ -66,7 +69,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(6S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(6S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
