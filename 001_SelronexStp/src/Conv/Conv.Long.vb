@@ -23,7 +23,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(12S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(12S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -31,9 +31,9 @@ Namespace Conv
 
             ' TryParse resets this to 0 on failure. That 0 is the result when errors are ignored.
             Dim ConvertedValue As Int64 = 0
-            ' Value is parsed as a whole Int64, so up to 16 significant digits are accepted.
-            ' Sixteen-digit text with the top bit set, such as "FFFFFFFFFFFFFFFF", gives -1.
-            If (Int64.TryParse(Value, NumberStyles.HexNumber, Nothing, ConvertedValue) = False) AndAlso (ExceptionIgnored = False) Then
+            ' SubString holds the rightmost 12 digits, so the result never exceeds FFFFFFFFFFFF,
+            ' which is 281474976710655, and is never negative.
+            If (Int64.TryParse(SubString, NumberStyles.HexNumber, Nothing, ConvertedValue) = False) AndAlso (ExceptionIgnored = False) Then
                 ' Build It End Point ToString
                 Dim ErrorMessageBuilder As New StringBuilder
                 With ErrorMessageBuilder
@@ -66,7 +66,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(12S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(12S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -110,7 +110,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(16S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(16S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -153,7 +153,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(16S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(16S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
