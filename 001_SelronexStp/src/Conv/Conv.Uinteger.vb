@@ -23,7 +23,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(8S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(8S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -66,7 +66,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(8S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(8S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -112,7 +112,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(8S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(8S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -155,7 +155,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(8S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(8S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
