@@ -34,11 +34,11 @@ Namespace Conv
             Return Rpm
         End Function
         Public Shared Function HzToRpm(ByVal Hz As String) As Double
-            Dim Num As Integer = 0
+            Dim Num As UInteger = 0
             ' The text is read as hexadecimal. Null, empty or non-hex text, or more digits than
             ' fit in 32 bits, leaves Num at 0 and returns 0 rpm. For example, "1F4" is 500 Hz,
             ' which gives 30000 rpm.
-            Int32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
+            UInt32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
             Return HzToRpm(Convert.ToDouble(Num))
         End Function
         Public Shared Function HzToRpm(ByVal Hz As SByte) As Double
@@ -92,10 +92,10 @@ Namespace Conv
             Return (Convert.ToInt32(Convert.ToInt64(wRpm) \ 500) * 500)
         End Function
         Public Shared Function HzToRpm500(ByVal Hz As String) As Integer
-            Dim Num As Integer = 0
+            Dim Num As UInteger = 0
             ' Gives 0 on non-hex, empty or null text, the same as the plain HzToRpm string
             ' overload.
-            Int32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
+            UInt32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
             Return HzToRpm500(Convert.ToDouble(Num))
         End Function
         Public Shared Function HzToRpm500(ByVal Hz As SByte) As Integer
@@ -145,9 +145,9 @@ Namespace Conv
             Return (Convert.ToInt32(Convert.ToInt64(wRpm) \ 5000) * 5000)
         End Function
         Public Shared Function HzToRpm5000(ByVal Hz As String) As Integer
-            Dim Num As Integer = 0
+            Dim Num As UInteger = 0
             ' Non-hex, empty or null text is read as 0 Hz and returns 0.
-            Int32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
+            UInt32.TryParse(Hz, System.Globalization.NumberStyles.HexNumber, Nothing, Num)
             Return HzToRpm5000(Convert.ToDouble(Num))
         End Function
         Public Shared Function HzToRpm5000(ByVal Hz As SByte) As Integer
