@@ -146,14 +146,14 @@ Namespace Custom
 
                     Case Is > 4
                         If val > Convert.ToDecimal(Int32.MaxValue) Then
-                            Me.Text = Convert.ToUInt32(Me.Value).ToString("X").PadLeft(_Length, "0"c)
+                            Me.Text = Convert.ToUInt64(Me.Value).ToString("X").PadLeft(_Length, "0"c)
                         Else
                             Me.Text = Convert.ToInt32(Me.Value).ToString("X").PadLeft(_Length, "0"c)
                         End If
                         Exit Select
                     Case Else
                         If val > Convert.ToDecimal(Short.MaxValue) Then
-                            Me.Text = Convert.ToUInt16(Me.Value).ToString("X").PadLeft(_Length, "0"c)
+                            Me.Text = Convert.ToUInt64(Me.Value).ToString("X").PadLeft(_Length, "0"c)
                         Else
                             Me.Text = Convert.ToInt16(Me.Value).ToString("X").PadLeft(_Length, "0"c)
                         End If
