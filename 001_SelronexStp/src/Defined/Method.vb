@@ -112,7 +112,7 @@ Public Class Method
             Return buffer
         End If
 
-        Dim bm As Integer = CType(Math.Pow(2, Bit), Integer)
+        Dim bm As Integer = 1 << Bit
 
         If IsOn = True Then
             Return buffer Or bm
