@@ -124,8 +124,8 @@ Public Class Socket
 
         Try
 
-            ' Close Connection
-            If _TcpClient.Connected Then
+            ' Close Connection (also a dropped one, whose receive worker may still be running)
+            If _TcpClient.Connected OrElse _bgwRcv.IsBusy Then
 
                 _bgwRcv.CancelAsync()
                 Do While _bgwRcv.IsBusy
@@ -137,6 +137,11 @@ Public Class Socket
                     Thread.Sleep(1)
                 Loop
                 _NetStream.Close()
+                _TcpClient.Close()
+
+            Else
+
+                If _NetStream IsNot Nothing Then _NetStream.Close()
                 _TcpClient.Close()
 
             End If
@@ -216,7 +221,7 @@ Public Class Socket
                     End If
 
                     Dim AvlNum As Integer = _TcpClient.Available
-                    If AvlNum > 0 Then
+                    If AvlNum > 0 AndAlso Not _bgwRcv.IsBusy Then
                         Dim Discard(AvlNum - 1) As Byte
                         _NetStream.Read(Discard, 0, AvlNum)
                     End If
