@@ -290,6 +290,7 @@ Public Class ConfigM3
     ''' </summary>
     Public Overrides Sub SetDefault()
         MyBase.SetDefault()
+        _PathFw = ""
         _WaitTest = _DEF_WAIT_TEST
         _WaitLdrBoot = _DEF_WAIT_LDR_BOOT
         _WaitFlsBoot = _DEF_WAIT_FLS_BOOT
