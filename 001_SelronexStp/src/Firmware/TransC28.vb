@@ -479,6 +479,12 @@ Namespace Firmware
 
       Dim b(Def.SendByteNum - 1) As Byte
 
+      ' The header step sends the first ApplicationHeaderNum bytes of the application image.
+      If _AppData.Length < Def.ApplicationHeaderNum Then
+        UpdateFailMsg(Defined.FailureInvalidFileData)
+        Return False
+      End If
+
       ' ------------------------------------
       ' 1. Baud Rate Adjustment With Loader For Loader Program
       ' ------------------------------------
@@ -593,6 +599,8 @@ Namespace Firmware
       _Log.AppendLine(String.Format("> {0}", Proc))
 
       UpdateProcInfo(Proc)               ' Update Process Information
+
+      _IsLastByte = False
 
       b(0) = Def.BaudRateAdjCode
       _Verify = b(0)
@@ -911,6 +919,7 @@ Namespace Firmware
         Else
           UpdateFailMsg(Defined.FailureLoaderBoot)
         End If
+        Return False
       End If
 
       ' ------------------------------------
