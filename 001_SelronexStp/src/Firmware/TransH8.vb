@@ -608,7 +608,7 @@ Namespace Firmware
                 End If
                 SetBlockCrc(BytesData)
                 ' BytesData is reused for every block, so each list entry needs its own copy.
-                Dim Buf(BytesData.Length) As Byte
+                Dim Buf(BytesData.Length - 1) As Byte
                 For n As Integer = 0 To BytesData.Length - 1 Step 1
                     Buf(n) = BytesData(n)
                 Next n
