@@ -532,7 +532,12 @@ Namespace Firmware
             _Log.AppendLine(Def.ProcLoadFileMake)
             ' The CRC is stamped before padding, so the added 0xFF bytes are not part of it.
             If _WithCrc = True Then
-                Call SetFlashCrc()
+                Try
+                    Call SetFlashCrc()
+                Catch ex As Exception
+                    Call UpdateFailMsg(ex.ToString())
+                    Return False
+                End Try
             End If
 
             Dim Size As Integer = _FlashData.Length
