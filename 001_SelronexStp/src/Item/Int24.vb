@@ -88,7 +88,7 @@ Namespace Item
         ReadOnly Property Signed( _
         ) As Int32
             Get
-                Return Me.Int32
+                Return Me.Int24
             End Get
         End Property
 
@@ -102,7 +102,7 @@ Namespace Item
         ReadOnly Property SignedDivided( _
         ) As Double
             Get
-                Return Stp.Conv.Calc.Divide(Me.Int32, _Mag, True)
+                Return Stp.Conv.Calc.Divide(Me.Int24, _Mag, True)
             End Get
         End Property
 
@@ -116,7 +116,7 @@ Namespace Item
         ReadOnly Property SignedMultiplied( _
         ) As Double
             Get
-                Return Stp.Conv.Calc.Multiply(Me.Int32, _Mag)
+                Return Stp.Conv.Calc.Multiply(Me.Int24, _Mag)
             End Get
         End Property
 
