@@ -277,7 +277,7 @@ Namespace Item
                 Dim dayValue As Double = Me.Day
                 Dim hourValue As Double = Me.Hour Mod 24.0
                 Dim minValue As Double = Me.Min Mod 60.0
-                Dim secValue As Double = Me.Sec Mod 60.0
+                Dim secValue As Double = Math.Floor(Me.Sec Mod 60.0)
                 ' Mod 100 keeps the two digits below a whole second, which are hundredths.
                 Dim msecValue As Double = Me.UInt64 Mod 100.0
                 If WithMsec Then
