@@ -60,17 +60,18 @@ Namespace Item
         ''' <param name="Src">元データ</param>
         ''' <remarks>
         ''' メンバ変数       : 更新対象  : 読み出し     : 書き込み
-        ''' _Len             : 除外      :               : 
+        ''' _Len             :           :               : 
         ''' _Mag             :           : UI,Text,List : List
         ''' _Calc            :           : UI,Text,List : List
         ''' _Txt             :           : UI,Text      : List
         ''' _Hex             :           : UI     , List,Recv
         ''' </remarks>
         Public Sub New(ByVal Src As IntItem)
-            ' _Len is not taken from Src. The derived copy constructors call MyBase.New(_LEN_DATA)
+            ' _Len is taken from Src. The derived copy constructors call MyBase.New(_LEN_DATA)
             ' first, so their width comes from their own constant before the other fields are
             ' copied.
             With Src
+                _Len = ._Len
                 _Mag = .Magnification
                 _Calc = .CalcType
                 _Txt = .ConvertedText
