@@ -90,9 +90,10 @@ Namespace Item
                 Dim MAX As Integer = Convert.ToInt32(2 ^ (_BitLen - 1)) - 1
                 Dim MIN As Integer = Convert.ToInt32(2 ^ _BitLen)
 
-                ' Parses the whole hex string with no masking to _BitLen, so any digits above that
-                ' width go straight into the sign test.
+                ' Parses the whole hex string, then keeps only the low _BitLen bits so that any
+                ' digits above that width do not reach the sign test.
                 Dim Hex_Int32 As Integer = Convert.ToInt32(_Hex, &H10)
+                Hex_Int32 = Hex_Int32 And (MIN - 1)
                 '16進数の値を10進数に変換
                 If Hex_Int32 > MAX Then
                     '負数の設定
