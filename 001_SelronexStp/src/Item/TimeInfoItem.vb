@@ -42,8 +42,8 @@ Namespace Item
         End Property
 
         ''' <summary>
-        ''' Type 1 rebuilds the type, clock and reserved text. Any other type rebuilds the type and
-        ''' the two counters.
+        ''' Type 1 rebuilds the type, clock and reserved text. Type 2 rebuilds the type and the raw
+        ''' RTC text. Any other type rebuilds the type and the two counters.
         ''' </summary>
         Public ReadOnly Property CombinedData As String
             Get
@@ -52,6 +52,8 @@ Namespace Item
                 If _Type.Int32 = 1 Then
                     Builder.Append(_Clock.CombinedData)
                     Builder.Append(_Rsrvd)
+                ElseIf _Type.Int32 = 2 Then
+                    Builder.Append(_SetData.Substring(Int08Item.Length, RtcItem.Length))
                 Else
                     Builder.Append(_CntPump.Hex)
                     Builder.Append(_CntCtrl.Hex)
