@@ -238,11 +238,13 @@ Namespace Log
             If Not Text(FileRowIndex.FileTitle) = Def.TextTitle Then
                 Return False
             End If
-            ' This only switches to Tsv or Min. Any other text keeps the value already held, not
+            ' This sets Csv or Tsv and Sec or Min. Any other text keeps the value already held, not
             ' the default. The comparison ignores case, while the title and the "1" flags must
             ' match exactly.
             If Text(FileRowIndex.FileType).ToLower = Def.TextTsv.ToLower Then
                 _FileType = FileTypeIndex.Tsv
+            ElseIf Text(FileRowIndex.FileType).ToLower = Def.TextCsv.ToLower Then
+                _FileType = FileTypeIndex.Csv
             End If
             If Integer.TryParse(Text(FileRowIndex.LogNum), KeyID) Then
                 _LogNum = KeyID
@@ -252,6 +254,8 @@ Namespace Log
             End If
             If Text(FileRowIndex.IntUnit).ToLower = Def.TextMin.ToLower Then
                 _IntUnit = IntervalUnitIndex.Min
+            ElseIf Text(FileRowIndex.IntUnit).ToLower = Def.TextSec.ToLower Then
+                _IntUnit = IntervalUnitIndex.Sec
             End If
 
             _IsManually = Text(FileRowIndex.IsManually) = Def.TextTrue
@@ -272,7 +276,7 @@ Namespace Log
         ''' Writes the whole file anew. The last item line has no line break, which Load accepts.
         ''' With no items, the file ends after the IsManually line.
         ''' </summary>
-        Public Function Save(Optional Message As String = Nothing) As Boolean
+        Public Function Save(Optional ByRef Message As String = Nothing) As Boolean
             Dim TextValue As String = String.Empty
             Dim Buffer As New StringBuilder
             Buffer.AppendLine(Def.TextTitle)
