@@ -146,7 +146,7 @@ Namespace Protocol.AmbHandle
 
                 Case Else
 
-                    v = Conv.Cast.ToHex(Value, Item.Int32Item.Length, True)
+                    v = iv.ToString("X8")
 
             End Select
 
