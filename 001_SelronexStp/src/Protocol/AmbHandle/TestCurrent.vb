@@ -134,7 +134,7 @@ Namespace Protocol.AmbHandle
         '*< Method: SetWriteParamXXX() >*
         ' Offset
         Public Sub SetWriteParamOffset(ByVal Index As Item.Amb.Axis, ByVal Value As Short)
-            If Index > 0 AndAlso Index < Item.Amb.Defined.NumAxis Then
+            If Index >= 0 AndAlso Index < Item.Amb.Defined.NumAxis Then
                 ' The raw word goes straight into the write buffer at 1 + Index (OffsetXh onward).
                 ' No conversion is applied, and ApplyWriteParam must still be called to send it.
                 _WordData(0)(1 + Index).Set(Value)
@@ -144,7 +144,7 @@ Namespace Protocol.AmbHandle
         End Sub
         ' Command
         Public Sub SetWriteParamCommand(ByVal Index As Item.Amb.Axis, ByVal Value As Short)
-            If Index > 0 AndAlso Index < Item.Amb.Defined.NumAxis Then
+            If Index >= 0 AndAlso Index < Item.Amb.Defined.NumAxis Then
                 ' Command slots start at 6 (CmdXh), directly after the five offset slots.
                 _WordData(0)(6 + Index).Set(Value)
             Else
