@@ -498,6 +498,8 @@ Public Class Collection
         OscilloSetting.Initialize()
         OscilloData.Initialize()
         OscilloStop.Initialize()
+        DspConfigR.Initialize()
+        DspConfigW.Initialize()
         DspMemory.Initialize()
         RunInfo49.Initialize()
         Test.Initialize()
