@@ -456,7 +456,13 @@ Public MustInherit Class Frame
         ClearReadReceivedStrings(False)
         ' Clearing happens before the call. If DoCommunication throws, the previous reply stays
         ' unless the each-cleared flag is set.
-        Dim StrRecv As String = TransLayer.DoCommunication(StrSent)
+        Dim StrRecv As String = Nothing
+        Try
+            StrRecv = TransLayer.DoCommunication(StrSent)
+        Catch
+            _IsCommProcessing(ArIndex.Read) = False
+            Throw
+        End Try
         'Response.
         _IsNakRes = False
         ' The raw reply is stored before parsing. SetReadReceived is passed False so it does not
@@ -485,7 +491,13 @@ Public MustInherit Class Frame
         _CommSent(ArIndex.Write) = StrSent
         'Communication.
         ClearWriteReceivedStrings(False)
-        Dim StrRecv As String = TransLayer.DoCommunication(StrSent)
+        Dim StrRecv As String = Nothing
+        Try
+            StrRecv = TransLayer.DoCommunication(StrSent)
+        Catch
+            _IsCommProcessing(ArIndex.Write) = False
+            Throw
+        End Try
         'Response.
         _IsNakRes = False
         _CommRecv(ArIndex.Write) = StrRecv
@@ -516,6 +528,7 @@ Public MustInherit Class Frame
             Exit Sub
         End If
         _CommParamDirect(ArIndex.Read) = String.Empty
+        If Value Is Nothing Then Exit Sub
         ' A value or requested Length longer than Item.Int32Item.Length is stored as given.
         ' Shorter ones go through Cast.ToHex with Length.
         If Length > Item.Int32Item.Length OrElse Value.Length > Item.Int32Item.Length Then
