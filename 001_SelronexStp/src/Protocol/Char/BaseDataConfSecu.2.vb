@@ -787,6 +787,8 @@ Namespace Protocol.Char
         p += Item.Int08Item.Length
         Me._P049Min.Set(Value.Substring(p, Item.Int08Item.Length), True)
         p += Item.Int08Item.Length
+        Me._P049RecordPointer.Set(Value.Substring(p, Item.Int08Item.Length), True)
+        p += Item.Int08Item.Length
       Else
         Me._P076NbStored.Set(Value.Substring(p, Item.Int08Item.Length), True)
         p += Item.Int08Item.Length
