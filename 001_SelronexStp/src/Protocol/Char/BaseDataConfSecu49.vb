@@ -644,7 +644,7 @@ Namespace Protocol.Char
         ''' <summary>Check the Type of Output data between P049 and P076</summary>
         ReadOnly Property IsP049RecType() As Boolean
             Get
-                ' Set by each SetReadReceived call that gets past the minimum-length check. It is
+                ' Set by each SetReadReceived call that gets past the length and prefix checks. It is
                 ' True after construction or Initialize.
                 Return _IsP049RecType
             End Get
@@ -705,7 +705,7 @@ Namespace Protocol.Char
                 builder.Append(_RadialHCurrentOffset.Hex)
                 builder.Append(_RadialBCurrentOffset.Hex)
                 builder.Append(_AccelCurrent.Hex)
-                ' Uses the format of the last reply that passed the minimum-length check. After
+                ' Uses the format of the last reply that passed the length and prefix checks. After
                 ' construction or Initialize it is True, so the short layout is produced before
                 ' any read.
                 If Me._IsP049RecType Then
@@ -749,11 +749,12 @@ Namespace Protocol.Char
                         builder.Append(_P049HistRec(ii).Min.Bcd)
                     Next
                 Else
-                    ' Mirrors the long-record read order: Normal comes first, and DriverP is not
-                    ' part of this layout.
+                    ' Mirrors the long-record read order: Normal comes first, and DriverP follows
+                    ' Settle.
                     builder.Append(_NormalCurrent.Hex)
                     builder.Append(_BrakeCurrent.Hex)
                     builder.Append(_P076SettleCurrent.Hex)
+                    builder.Append(_DriverPValue.Hex)
                     builder.Append(_DriverIValue.Hex)
                     builder.Append(_P076AccelSpeedThreshold.Hex)
                     builder.Append(_P076BrakeSpeedThreshold.Hex)
@@ -937,15 +938,15 @@ Namespace Protocol.Char
             ' The short format is chosen only when the reply is exactly the prefix plus 328
             ' characters. Any longer reply is taken as the long format and must reach the prefix
             ' plus 872. For a prefix of n characters, n+328 is short, n+872 or more is long, and
-            ' anything from n+329 to n+871 is rejected. The flag is updated here even if the
-            ' prefix check below then fails, so CombinedData follows the length of that rejected
-            ' reply.
-            _IsP049RecType = Value.Length = pos + _LEN_READ_MIN
-            If Not _IsP049RecType Then
+            ' anything from n+329 to n+871 is rejected. The flag is updated only after the
+            ' prefix check below has also passed.
+            Dim isP049 As Boolean = Value.Length = pos + _LEN_READ_MIN
+            If Not isP049 Then
                 If Value.Length < pos + _LEN_READ Then Return False
             End If
 
             If Not Value.StartsWith(Me.StartWithReadCheck) Then Return False
+            _IsP049RecType = isP049
             ' This is the payload without the command prefix, stored before any field is decoded.
             MyBase._CommData(0) = Value.Substring(pos)
 
@@ -1023,7 +1024,7 @@ Namespace Protocol.Char
             pos += Item.Int16Item.Length
             ' The two formats put the shared tuning fields in different orders. The short record
             ' starts Brake, DriverP, DriverI, Normal, while the long one starts Normal, Brake,
-            ' Settle, DriverI. Any change here must be matched in the same branch of CombinedData.
+            ' Settle, DriverP. Any change here must be matched in the same branch of CombinedData.
             ' Fields that belong only to the other format are not touched by this read and keep
             ' the value they held before.
             If Me._IsP049RecType Then
@@ -1100,12 +1101,14 @@ Namespace Protocol.Char
                 Next
             Else
                 ' Settle current and the two speed thresholds exist only in this layout. DriverP
-                ' is not read here and keeps its earlier value.
+                ' follows Settle here.
                 Me._NormalCurrent.Set(Value.Substring(pos, Item.Int16Item.Length), True)
                 pos += Item.Int16Item.Length
                 Me._BrakeCurrent.Set(Value.Substring(pos, Item.Int16Item.Length), True)
                 pos += Item.Int16Item.Length
                 Me._P076SettleCurrent.Set(Value.Substring(pos, Item.Int16Item.Length), True)
+                pos += Item.Int16Item.Length
+                Me._DriverPValue.Set(Value.Substring(pos, Item.Int16Item.Length), True)
                 pos += Item.Int16Item.Length
                 Me._DriverIValue.Set(Value.Substring(pos, Item.Int16Item.Length), True)
                 pos += Item.Int16Item.Length
