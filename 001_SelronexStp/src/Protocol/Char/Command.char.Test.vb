@@ -162,7 +162,7 @@ Namespace Protocol.Char
 
             'データ部
 
-            _CommRecv(1) = Value
+            _CommData(1) = Value.Substring(offset)
 
             If Value.StartsWith(Me.StartWithReadCheck) Then
                 _IsLd = True
