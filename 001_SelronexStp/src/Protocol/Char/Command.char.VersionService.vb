@@ -19,7 +19,7 @@ Namespace Protocol.Char
         ''' </summary>
         Private Const _LEN_READ As Integer = 82
         ''' <summary>
-        ''' Optional tail, read only when the data part is longer than _LEN_READ.
+        ''' Optional tail, read only when the data part holds all of it after _LEN_READ.
         ''' </summary>
         Private Const _PTYPE_LENP049 As Integer = 40
 
@@ -273,7 +273,7 @@ Namespace Protocol.Char
             offset += _LEN_TYPE
 
             '機種特有下記のデータを読み込む
-            If _CommData(0).Length > _LEN_READ Then
+            If _CommData(0).Length >= _LEN_READ + _PTYPE_LENP049 Then
 
                 _Remaining.Set(Value.Substring(offset, _PTYPE_LENP049))
                 offset += _PTYPE_LENP049
