@@ -168,9 +168,9 @@ Namespace Protocol.Char
 
         ''' <summary>書込要求パラメータ :制御ゲインRa :開始</summary>
         Public Sub SetWriteParamGain(Index As Integer, Value As String)
-            ' Only axis indexes 0 to NumAxis - 1 are accepted; anything else raises a plain
+            ' Only axis indexes 0 to NumAxis - 2 are accepted; anything else raises a plain
             ' Exception.
-            If Index > -1 AndAlso Index < Amb.Defined.NumAxis Then
+            If Index > -1 AndAlso Index < Amb.Defined.NumAxis - 1 Then
                 Call MyBase.SetWriteParam(ParamIndex.GainXh + SwitchAxisIndex(Index), Value, Int16Item.Length, False)
             Else
                 Throw New Exception
