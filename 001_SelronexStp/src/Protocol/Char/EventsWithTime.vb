@@ -81,7 +81,7 @@ Namespace Protocol.Char
         ''' Initialize all configuartion
         ''' </summary>
         ''' <remarks></remarks>
-        Public Sub Initialize()
+        Public Overrides Sub Initialize()
 
             Call MyBase.Initialize()
 
