@@ -419,7 +419,7 @@ Namespace Protocol.Char
                 Dim d As String = String.Format("{1}{0}{2}", Delimiter, Me._Clock.Month.Bcd, Me._Clock.Day.Bcd)
                 Dim t As String = String.Format("{0}:{1}", Me._Clock.Hour.Bcd, Me._Clock.Minute.Bcd)
 
-                Return String.Format("{0}{1}", d, t)
+                Return String.Format("{0} {1}", d, t)
             End Get
         End Property
 
