@@ -18,8 +18,8 @@ Namespace Protocol.Char
         Private _Hist() As History59Item
 
         ''' <summary>
-        ''' The constructor only sizes _Hist, and entries stay Nothing until Initialize calls Clear.
-        ''' Initialize must therefore run before a reply is parsed.
+        ''' The constructor sizes _Hist and fills every entry through Clear, so a reply can be
+        ''' parsed before Initialize runs.
         ''' </summary>
         Public Sub New()
             MyBase.New()
@@ -31,6 +31,7 @@ Namespace Protocol.Char
             InitializeWriteParamNum(0)
             'バッファのリサイズ
             ReDim Preserve _Hist(_NUM_HIST - 1)
+            Clear()
         End Sub
 
         ''' <summary>
