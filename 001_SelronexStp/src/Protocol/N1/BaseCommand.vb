@@ -157,7 +157,8 @@ Namespace Protocol.N1
   Public Class HistoryWithInfo
     Inherits Protocol.Base.Frame
 
-    Private Const _NUM_HIST = 100
+    ' Three blocks of up to 40 records each (block 2 fills slots 80 to 119).
+    Private Const _NUM_HIST = 120
 
     Private Const _LEN_READ_MIN As Integer = 8
 
@@ -284,19 +285,19 @@ Namespace Protocol.N1
       _BlkNo.Set(Value.Substring(ret_ind, Stp.Item.Int16Item.Length), True)
       ret_ind += Stp.Item.Int16Item.Length
 
-      ' The count is stored in the counter that belongs to the block just read, so each of the
-      ' three blocks keeps its own count in _Num.
-      _Num(_BlkNo.Int32).Set(Value.Substring(ret_ind, Stp.Item.Int16Item.Length), True)
-      ret_ind += Stp.Item.Int16Item.Length
-
-      Dim start_ret_ind As Integer
-
       ' Only blocks 0 to 2 are accepted, one for each counter in _Num.
       Select Case _BlkNo.Int32
         Case 0 To 2
         Case Else
           Return (False)
       End Select
+
+      ' The count is stored in the counter that belongs to the block just read, so each of the
+      ' three blocks keeps its own count in _Num.
+      _Num(_BlkNo.Int32).Set(Value.Substring(ret_ind, Stp.Item.Int16Item.Length), True)
+      ret_ind += Stp.Item.Int16Item.Length
+
+      Dim start_ret_ind As Integer
 
       ' A block carries at most 40 records; a count of 0 is valid and leaves the history arrays
       ' untouched.
