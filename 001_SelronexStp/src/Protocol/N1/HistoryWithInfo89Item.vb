@@ -307,7 +307,7 @@ Namespace Protocol.N1
 
             'AMB Vibration
             For i As Integer = 0 To _AmbVib.Length - 1
-                _AmbVib(i) = New Int16Item(10, CalcIndex.None)
+                _AmbVib(i) = New Int16Item(10, CalcIndex.Divide)
             Next
 
             'AMB Current
