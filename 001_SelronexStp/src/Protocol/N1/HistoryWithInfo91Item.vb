@@ -123,6 +123,7 @@ Public Class HistoryWithInfo91Item
             sb.Append(_SetAct.Hex)
             sb.Append(_FuncAct.Hex)
             sb.Append(_Rsrvd.Hex)
+            sb.Append(_CntPump.Hex)
             sb.Append(_CntCtrl.Hex)
             Return sb.ToString()
         End Get
