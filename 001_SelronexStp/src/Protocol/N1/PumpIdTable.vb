@@ -78,15 +78,19 @@ Namespace Protocol.N1
 
             _CommData(0) = Value.Substring(idxDtStart)
 
-            _Num.Set(Value.Substring(idxDtStart, Item.Int16Item.Length), True)
+            Dim countText As String = Value.Substring(idxDtStart, Item.Int16Item.Length)
+            Dim countItem As New Item.Int16Item(1.0, Item.CalcIndex.None)
+            countItem.Set(countText, True)
             idxDtStart += Item.Int16Item.Length
 
             ' The entry count is only known once the count field is parsed, so the full length is
             ' checked in this second step.
-            Dim dataLen As Integer = PumpIdInfoItem.Length * _Num.Int32
+            Dim dataLen As Integer = PumpIdInfoItem.Length * countItem.Int32
             If Value.Length < WriteCommand.Length + _LEN_READ_MIN + dataLen Then
                 Return False
             End If
+
+            _Num.Set(countText, True)
 
             ' The list is cleared only after the length check passes, so a short reply leaves the
             ' earlier entries in place. A count of zero gives an empty list and returns True.
