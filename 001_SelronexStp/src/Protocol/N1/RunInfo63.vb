@@ -796,6 +796,8 @@ Namespace Protocol.N1
                     nextOffset += Item.Int08Item.Length
                     Me._SpvDspOut.Set(Value.Substring(nextOffset, Item.Int08Item.Length), True)
                     nextOffset += Item.Int08Item.Length
+                    Me._SpvFlags.Set(Value.Substring(nextOffset, Item.Int08Item.Length), True)
+                    nextOffset += Item.Int08Item.Length
                     Me._SpvRsrvd.Set(Value.Substring(nextOffset, Item.Int08Item.Length), True)
                     nextOffset += Item.Int08Item.Length
 
