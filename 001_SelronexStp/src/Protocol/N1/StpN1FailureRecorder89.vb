@@ -192,7 +192,7 @@ Namespace Protocol.N1
 
 #Region " Public [Method] "
 
-        Public Overloads Sub Initialize()
+        Public Overrides Sub Initialize()
             MyBase.Initialize()
             Me.Clear()
         End Sub
@@ -365,9 +365,12 @@ Namespace Protocol.N1
                     pos += Int16Item.Length
                 Case _CODE_LIST_BLK
                     ' List Number
-                    _ListNum.Set(Value.Substring(pos, Int08Item.Length), True)
+                    Dim ListNum As New Int08Item(1, CalcIndex.None)
+                    ListNum.Set(Value.Substring(pos, Int08Item.Length), True)
                     pos += Int08Item.Length
                     ' List
+                    If Value.Length < pos + ListNum.Int32 * FailRec89ListItem.Length Then Return False
+                    _ListNum.Set(ListNum.Hex, True)
                     Array.Resize(_FailList, _ListNum.Int32)
                     For i = 0 To _FailList.Length - 1
                         _FailList(i) = New FailRec89ListItem()
@@ -396,6 +399,7 @@ Namespace Protocol.N1
                         Else
                             Dim wFormat As Defined.FailRecFormatIndex = CType(_Fmt.Int32, Defined.FailRecFormatIndex)
                             WaitLength = FailRec89Item.LengthRec(wFormat)
+                            If Value.Length < pos + WaitLength Then Return False
                             If Not _FailRec(_BlockNo.Int32).Set(Value.Substring(pos, WaitLength)) Then
                                 Return False
                             End If
@@ -572,11 +576,14 @@ Namespace Protocol.N1
             If _BlkNo.Hex = _CODE_ALL Then
                 ' BlockNo "FFFF" のとき
                 ' Num
-                _Num.Set(Value.Substring(pos, Int16Item.Length), True)
+                Dim Num As New Int16Item(1, CalcIndex.None)
+                Num.Set(Value.Substring(pos, Int16Item.Length), True)
                 pos += Int16Item.Length
                 ' Checked only after the count is known, since the reply length grows with it.
-                If Value.Length < MyBase.WriteCommand.Length + ReadLength(_Num.Int32) Then Return False
+                If Value.Length < pos + Num.Int32 * ChecksumItem.Length Then Return False
+                _Num.Set(Num.Hex, True)
             Else
+                If Value.Length < pos + ChecksumItem.Length Then Return False
                 _Num.Set(1)
             End If
 
