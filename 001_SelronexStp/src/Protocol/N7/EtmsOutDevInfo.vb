@@ -36,7 +36,7 @@ Namespace Protocol.N7
             Get
                 Dim Data As New System.Text.StringBuilder
                 Data.Append(_Num.Hex)
-                For INDEX As Integer = 0 To _Num.Int32 - 1
+                For INDEX As Integer = 0 To Math.Min(_Num.Int32, _Dev.Length) - 1
                     Data.Append(_Dev(INDEX).CombinedData)
                 Next
 
@@ -84,12 +84,14 @@ Namespace Protocol.N7
 
             _CommData(0) = Value.Substring(offset)
 
-            _Num.Set(Value.Substring(offset, Item.Int08Item.Length), True)
+            Dim Num As New Stp.Item.Int08Item(1.0R, Item.CalcIndex.None)
+            Num.Set(Value.Substring(offset, Item.Int08Item.Length), True)
             offset += Item.Int08Item.Length
 
-            ' Every reported device must be present, even when more than 4 are reported. If this
-            ' fails, _Num already holds the new count while the devices keep their old values.
-            If (Value.Length < WriteCommand.Length + ReadLength(_Num.Int32)) Then Return False
+            ' Every reported device must be present, even when more than 4 are reported. _Num
+            ' takes the new count only when they are.
+            If (Value.Length < WriteCommand.Length + ReadLength(Num.Int32)) Then Return False
+            _Num.Set(Num.Hex, True)
 
             ' Only the first min(Num, 4) blocks are parsed. Entries from Num upward keep values
             ' from an earlier reply or from Clear.
