@@ -2181,6 +2181,9 @@ Public Class Control
 
             ' The result is today at CntH:CntM with seconds 0, and the caller uses only its time
             ' of day.
+            If CntH < 0 OrElse CntH > 23 OrElse CntM < 0 OrElse CntM > 59 Then
+                Return False
+            End If
             Result = New Date(Dttm.Year, Dttm.Month, Dttm.Day, CntH, CntM, 0)
             Return True
         End If
