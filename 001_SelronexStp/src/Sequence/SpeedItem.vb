@@ -248,7 +248,7 @@ Public Class SpeedItem
         Dim Value As Integer = 0
 
         If Not Integer.TryParse(VCont(0), Value) Then
-            Return True
+            Return False
         End If
 
         If String.IsNullOrEmpty(VCont(1)) Then
