@@ -34,6 +34,7 @@ Public Class ChartItem
         _Data = New Queue(Of Double)()
         _Set = New ChartItemSetting()
         Initialize()
+        SetMaxDataNum(MaxNum)
     End Sub
 #End Region
 
