@@ -136,7 +136,7 @@ Public Class Defined
             If IsDark Then
                 Return Color.FromArgb(255, 0, 0, 255) 'Blue
             Else
-                Return Color.FromArgb(255, 65, 105, 33)
+                Return Color.FromArgb(255, 65, 105, 225) 'RoyalBlue
             End If
         End Get
     End Property
