@@ -155,7 +155,7 @@ Public Class Dialog
 
     Public Sub InitializeTickCount(Optional ByVal IsNextZero As Boolean = True)
         _IsNextZero = IsNextZero
-        _TickCount = Environment.TickCount
+        _TickCount = Environment.TickCount And Integer.MaxValue
     End Sub
 
     Public Function GetInterval(Optional ByVal IsReset As Boolean = False) As Integer
