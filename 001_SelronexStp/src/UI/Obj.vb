@@ -259,7 +259,7 @@ Public Class Obj
             Case -1
                 Num = BitList.Count
             Case Is > 16
-                Num = 16
+                Num = Math.Min(16, BitList.Count)
             Case Is > BitList.Count
                 Num = BitList.Count
         End Select
@@ -279,7 +279,7 @@ Public Class Obj
             Case -1
                 Num = BitList.Count
             Case Is > 16
-                Num = 16
+                Num = Math.Min(16, BitList.Count)
             Case Is > BitList.Count
                 Num = BitList.Count
         End Select
@@ -343,10 +343,11 @@ Public Class Obj
             colormatrix.Matrix33 = Ratio
             colormatrix.Matrix44 = 1
             'Set ImageAttributes
-            Dim imgAttr As New System.Drawing.Imaging.ImageAttributes()
-            imgAttr.SetColorMatrix(colormatrix)
-            'Apply ImageAttributes
-            g.DrawImage(Src, New Rectangle(New Point(), Src.Size), 0, 0, Src.Width, Src.Height, GraphicsUnit.Pixel, imgAttr)
+            Using imgAttr As New System.Drawing.Imaging.ImageAttributes()
+                imgAttr.SetColorMatrix(colormatrix)
+                'Apply ImageAttributes
+                g.DrawImage(Src, New Rectangle(New Point(), Src.Size), 0, 0, Src.Width, Src.Height, GraphicsUnit.Pixel, imgAttr)
+            End Using
         End Using
         '------------------ MAIN PROCESS ------------------
 
@@ -363,7 +364,7 @@ Public Class Obj
                                             Optional ByVal NewWidth As Integer = 0,
                                             Optional ByVal NewHeight As Integer = 0) As Image
         ' A width or height of 0 keeps the source dimension.
-        Dim NewBmp As New Bitmap(Src.Width, Src.Height)
+        Dim NewBmp As New Bitmap(If(NewWidth = 0, Src.Width, NewWidth), If(NewHeight = 0, Src.Height, NewHeight))
         Dim imgAttribute As ImageAttributes
         Dim ColorMap(1) As ColorMap
 
@@ -377,9 +378,11 @@ Public Class Obj
             ColorMap(0).OldColor = OldColor
             ColorMap(0).NewColor = NewColor
             imgAttribute = New ImageAttributes
-            ' The remap replaces only pixels whose ARGB exactly equals OldColor, alpha included.
-            imgAttribute.SetRemapTable(ColorMap)
-            g.DrawImage(Src, New Rectangle(0, 0, DestWidth, DestHeight), 0, 0, BaseWidth, BaseHeight, GraphicsUnit.Pixel, imgAttribute)
+            Using imgAttribute
+                ' The remap replaces only pixels whose ARGB exactly equals OldColor, alpha included.
+                imgAttribute.SetRemapTable(ColorMap)
+                g.DrawImage(Src, New Rectangle(0, 0, DestWidth, DestHeight), 0, 0, BaseWidth, BaseHeight, GraphicsUnit.Pixel, imgAttribute)
+            End Using
         End Using
 
         Return NewBmp
