@@ -87,14 +87,14 @@ Public Class Operation
             End If
         End If
         ' With OtherModifierKey, the key code must match exactly. Otherwise a requested key fails
-        ' on a zero KeyCode, and the rest is a bitwise test that e.KeyCode contains every bit of
-        ' _Key. When Key holds no key code (_Key = 0), any key passes.
+        ' on a zero KeyCode, and otherwise e.KeyCode must also equal _Key exactly. When Key holds
+        ' no key code (_Key = 0), any key passes.
         If OtherModifierKey Then
             If e.KeyCode = _Key Then Return True
             Return False
         ElseIf _Key <> 0 AndAlso e.KeyCode = CType(0, Keys) Then
             Return False
-        ElseIf (e.KeyCode And _Key) <> _Key Then
+        ElseIf _Key <> 0 AndAlso e.KeyCode <> _Key Then
             Return False
         End If
         Return True
