@@ -304,10 +304,11 @@ Namespace Stp.Config
                 Return _MagDivIndex(ChannelIndex.A)
             End Get
             Set(value As Integer)
-                ' This writes the array directly, without the clamping and without the channel
-                ' update that the indexed MagDivIndex setter does. XmlSerializer stores the values
+                ' This writes the array directly, without the clamping that the indexed
+                ' MagDivIndex setter does, and keeps the channel setting in step. XmlSerializer stores the values
                 ' through these flattened properties because the indexed one is ignored.
                 Me._MagDivIndex(ChannelIndex.A) = value
+                Me._Ch(ChannelIndex.A).MagnitudeIndex = value
             End Set
         End Property
 
@@ -319,6 +320,7 @@ Namespace Stp.Config
             End Get
             Set(value As Integer)
                 Me._MagDivIndex(ChannelIndex.B) = value
+                Me._Ch(ChannelIndex.B).MagnitudeIndex = value
             End Set
         End Property
 
@@ -541,7 +543,7 @@ Namespace Stp.Config
             End Set
         End Property
 
-        <System.ComponentModel.DefaultValue(3.0R)> _
+        <System.ComponentModel.DefaultValue(0)> _
         Public Property AxisCtrl() As Integer
             Get
                 Return _Axis(1)
@@ -551,7 +553,7 @@ Namespace Stp.Config
             End Set
         End Property
 
-        <System.ComponentModel.DefaultValue(5.0R)> _
+        <System.ComponentModel.DefaultValue(0)> _
         Public Property AxisAmp() As Integer
             Get
                 Return _Axis(2)
@@ -561,7 +563,7 @@ Namespace Stp.Config
             End Set
         End Property
 
-        <System.ComponentModel.DefaultValue(25.0R)> _
+        <System.ComponentModel.DefaultValue(0)> _
         Public Property AxisMr() As Integer
             Get
                 Return _Axis(3)
@@ -810,9 +812,9 @@ Namespace Stp.Config
                 LoadXml(Instance, Path)
             End Try
 
-            ' The path is remembered on Me. An object that LoadXml put into Instance keeps the
-            ' path that its own SetDefault assigned.
+            ' The path is remembered on Me and on the object that LoadXml put into Instance.
             Me._PathMy = Path
+            Instance._PathMy = Path
         End Sub
 
         Public Sub SetDefault()
@@ -821,6 +823,9 @@ Namespace Stp.Config
 
             'Output data save address setting
             _PathTestBox = _DEF_PATH_TEST_BOX
+
+            'Input data save address setting
+            _PathData = _DEF_PATH_DATA
 
             'Selected tab index
             _ListIndex = _DEF_LIST_IDX
