@@ -279,9 +279,9 @@ Namespace Stp.Config
         LoadXml(Instance, Path)
       End Try
 
-      ' Updated only after a successful load, and on this object rather than on the one now in
-      ' Instance.
+      ' Updated only after a successful load, on this object and on the one now in Instance.
       _PathMy = Path
+      Instance.PathMy = Path
 
     End Sub
 
@@ -293,6 +293,8 @@ Namespace Stp.Config
       ' load.
       _PathData = FolderPath.MyDocCompanyStpProduct()
       _IsHandleUsed = _DEF_HANDLE_USED
+      _IsRepeated = _DEF_REPEATED
+      _IsSpct = _DEF_SPCT
       _MaxNumArea = _DEF_MAX_AREA
       _MaxNumDivMag = _DEF_MAX_DIV_MAG
       _MaxNumDivTime = _DEF_MAX_DIV_TIME
@@ -317,28 +319,32 @@ Namespace Stp.Config
     End Sub
 
     ''' <summary>
-    ''' Unlike SetMaxNumDrawingArea, this method and the other division methods do not store the
-    ''' count here. TimeRange and FrqDivValue keep using the property values.
+    ''' Like SetMaxNumDrawingArea, this method and the other division methods also store the
+    ''' count here, so TimeRange and FrqDivValue use the new value.
     ''' </summary>
     Public Sub SetMaxNumDivMag(ByVal Value As Integer)
+      _MaxNumDivMag = Value
       For i As Integer = 0 To _Ch.Length - 1
         _Ch(i).SetMaxNumDivMagnitude(Value)
       Next
     End Sub
 
     Public Sub SetMaxNumDivTime(ByVal Value As Integer)
+      _MaxNumDivTime = Value
       For i As Integer = 0 To _Ch.Length - 1
         _Ch(i).SetMaxNumDivTime(Value)
       Next
     End Sub
 
     Public Sub SetMaxNumDivDb(ByVal Value As Integer)
+      _MaxNumDivDb = Value
       For i As Integer = 0 To _Ch.Length - 1
         _Ch(i).SetMaxNumDivDb(Value)
       Next
     End Sub
 
     Public Sub SetMaxNumDivFrq(ByVal Value As Integer)
+      _MaxNumDivFrq = Value
       For i As Integer = 0 To _Ch.Length - 1
         _Ch(i).SetMaxNumDivFrq(Value)
       Next
