@@ -1920,6 +1920,7 @@ Namespace Stp.Config
          End Try
          ' Path Save
          _PathMy = Path
+         Instance.PathMy = Path
 
       End Sub
 
