@@ -75,6 +75,7 @@ Namespace Stp.Config
             End Try
 
             _PathMy = Path
+            Instance.PathMy = Path
 
         End Sub
 
