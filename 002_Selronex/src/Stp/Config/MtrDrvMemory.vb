@@ -175,9 +175,10 @@ Namespace Stp.Config
                 LoadXml(Instance, Path)
             End Try
 
-            ' This sets the field on this object, not on Instance, which after loading may be a
+            ' This sets the path on this object and on Instance, which after loading may be a
             ' different object.
             _PathMy = Path
+            Instance.PathMy = Path
         End Sub
 
 
