@@ -136,6 +136,7 @@ Namespace Stp.Config
             End Try
 
             _PathMy = Path
+            Instance.PathMy = Path
 
         End Sub
 
