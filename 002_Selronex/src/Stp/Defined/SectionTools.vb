@@ -655,9 +655,12 @@ Public Class Display
                 Dim Item1 As Byte = &H0
                 Dim Item2 As Byte = &H0
                 ' Case 1 shows the register as two characters, high byte first; for example,
-                ' "4142" gives "AB". It needs exactly four digits, because Substring throws on
-                ' shorter input and the length check above only caps the length at four. A bad
+                ' "4142" gives "AB". It needs exactly four digits, so shorter input gives an empty
+                ' string, since the length check above only caps the length at four. A bad
                 ' first byte is left out, but the second byte is still tried.
+                If Value.Length < &H4S Then
+                    Return ReturnValue
+                End If
                 If Byte.TryParse(Value.Substring(0, 2), System.Globalization.NumberStyles.HexNumber, Nothing, Item1) Then
                     ReturnValue &= Strings.ChrW(Item1)
                 End If
