@@ -390,7 +390,7 @@ Namespace Stp.Log
                 End If
             Next
             ' Delete last delimiter and Add cr-lf
-            If BitBuffer.Length > 1 Then BitBuffer.Remove(BitBuffer.Length - 1, 1) : BitBuffer.AppendLine()
+            If BitBuffer.Length > 0 Then BitBuffer.Remove(BitBuffer.Length - 1, 1) : BitBuffer.AppendLine()
             Return BitBuffer.ToString
         End Function
 
