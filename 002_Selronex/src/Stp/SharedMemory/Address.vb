@@ -10,7 +10,7 @@ Namespace Stp.SharedMemory
 #Region "Constant Section"
         ''' <summary>
         ''' Block tops and the command, block and measurement offsets below are counted in the
-        ''' core's own address units, so the M3 values are twice the C28x ones (24→48, 32→64).
+        ''' core's own address units, so the M3 values are twice the C28x ones (24→48, 26→52).
         ''' </summary>
         Const _OFFSET_C28_RAM As UInt32 = &H400         ' C28x RAM (16 bit access) offset
         ''' <summary>
@@ -31,7 +31,7 @@ Namespace Stp.SharedMemory
         Const _OFFSET_C28_RSRVD_CMD As UInt32 = 32      ' C28x Reserved command offset
         Const _OFFSET_M3_PUMP_CMD As UInt32 = 48        ' M3 Pump command offset
         Const _OFFSET_M3_TEST_CMD As UInt32 = 50        ' M3 Test command offset
-        Const _OFFSET_M3_RSRVD_CMD As UInt32 = 64       ' M3 Reserved command offset
+        Const _OFFSET_M3_RSRVD_CMD As UInt32 = 52       ' M3 Reserved command offset
 
         ''' <summary>
         ''' Used as the size of one block: the top of block n is Top + n * this value. For example,
@@ -391,9 +391,9 @@ Namespace Stp.SharedMemory
                     Case AddressIndex.C28Ram
                         Addr = _TOP_C28_RAM + _OFFSET_C28_RSRVD_CMD
                     Case AddressIndex.M3Rom
-                        Addr = _TOP_M3_ROM + _OFFSET_C28_RSRVD_CMD
+                        Addr = _TOP_M3_ROM + _OFFSET_M3_RSRVD_CMD
                     Case AddressIndex.M3Ram
-                        Addr = _TOP_M3_RAM + _OFFSET_C28_RSRVD_CMD
+                        Addr = _TOP_M3_RAM + _OFFSET_M3_RSRVD_CMD
                 End Select
 
                 Return Addr
