@@ -148,7 +148,9 @@ Public Class frm89About
             .BackColor = Color.Transparent
             ' Building the icon at the box's size selects the closest image in the icon before it
             ' is converted to a bitmap.
-            .BackgroundImage = New Icon(My.Resources.icon_iS, .Size).ToBitmap
+            Using icoSized As New Icon(My.Resources.icon_iS, .Size)
+                .BackgroundImage = icoSized.ToBitmap
+            End Using
             .BackgroundImageLayout = ImageLayout.Stretch
 
             .Hide()
