@@ -533,7 +533,9 @@ Partial Public Class frm89AmbControl
             Dim strAllLine() As String = System.IO.File.ReadAllLines(Path, encUtf8Bom)
 
             ' Set Total Count
-            Dim intCountTotal As Integer = Integer.Parse(strAllLine(0))
+            Dim intCountTotal As Integer
+            If strAllLine.Length = 0 OrElse Not Integer.TryParse(strAllLine(0), intCountTotal) Then Exit Sub
+            intCountTotal = Math.Min(intCountTotal, strAllLine.Length - 1)
 
             ' --- Initialize Component ---
             ' ComboBox
@@ -558,6 +560,7 @@ Partial Public Class frm89AmbControl
                 ' sequence quote, comma, quote. A comma inside a field without quotes next to it
                 ' stays in that field.
                 strSplit = System.Text.RegularExpressions.Regex.Split(strAllLine(i + 1), Chr(34) & "," & Chr(34))
+                If strSplit.Length < 3 Then Continue For
                 ' Only the outer quotes of the first and last fields remain after the split, and
                 ' Trim removes them.
                 strSplit(0) = strSplit(0).Trim(Defined.CharCode.DoubleQuotes)
