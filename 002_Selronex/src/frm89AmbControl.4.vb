@@ -77,7 +77,9 @@ Partial Public Class frm89AmbControl
                 StrFmt.LineAlignment = StringAlignment.Center
 
                 .DrawBackground()
-                .Graphics.FillRectangle(New Drawing.SolidBrush(DefaultBackColor), .Bounds)
+                Using BackBrush As New Drawing.SolidBrush(DefaultBackColor)
+                    .Graphics.FillRectangle(BackBrush, .Bounds)
+                End Using
 
                 .Graphics.DrawString(.Header.Text, Defined.Font(8), Brushes.Black, .Bounds, StrFmt)
             End With
@@ -529,7 +531,7 @@ Partial Public Class frm89AmbControl
         If Not _Dialog.Activated OrElse _Dialog.Paused Then Return
         If _Dialog.ProcIndex <> ProcIndex.Init AndAlso _Dialog.ProcIndex <> ProcIndex.ReadScale Then Return
 
-        If Not _Crnt.Initialized(0) Then
+        If _Dialog.ProcIndex = ProcIndex.ReadScale OrElse Not _Crnt.Initialized(0) Then
             If Not Comm.IsReadSucceeded Then
                 If Comm.IsNakResponse Then
                     If _Crnt.Initialized(0) Then
