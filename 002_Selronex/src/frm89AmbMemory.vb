@@ -555,6 +555,12 @@ Partial Public Class frm89AmbMemory
             Catch tmpEx As Exception
             End Try
             rbtDumpSizeLong.Checked = (.DumpSizeIdx = 1)
+            ' The dump handler is skipped here, so the long-mode limits are set directly.
+            If rbtDumpSizeLong.Checked Then
+                nudDumpAddr.Increment = 2
+                nudDumpInc.Increment = 2
+                nudDumpLen.Maximum = 8
+            End If
             rbtEditAccDual.Checked = (.EditAccIdx = 1)
             ' The edit handlers have no such guard. This line resets the edit values to 0 and sets
             ' their range, so it must come before Edit0Value and Edit1Value are restored.
@@ -635,7 +641,7 @@ Partial Public Class frm89AmbMemory
                 CurrentValue = Convert.ToInt32(.Value)
                 ' The value is halved before Maximum drops to 8. In the other order, NumericUpDown
                 ' would first clamp 16 to 8 and the halving would leave 4.
-                .Value = Convert.ToDecimal(CurrentValue >> 1)
+                .Value = Convert.ToDecimal(Math.Max(CurrentValue >> 1, 1))
                 .Maximum = 8
             End With
         Else
@@ -943,7 +949,13 @@ Partial Public Class frm89AmbMemory
                     MemSize *= 2
                     ' The difference is negative when the second address is lower. Convert.ToInt16
                     ' throws OverflowException if the difference is outside the Int16 range.
-                    MemOffset = Convert.ToInt16(nudEditAddr1.Value - nudEditAddr0.Value)
+                    Try
+                        MemOffset = Convert.ToInt16(nudEditAddr1.Value - nudEditAddr0.Value)
+                    Catch tmpEx As OverflowException
+                        SetObjectEnabled(True)
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End Try
                 End If
                 With _Stp.Data.AmbHandle.ReadDataSetting
                     .SetWriteParamAddress(MemAddr)
@@ -967,7 +979,13 @@ Partial Public Class frm89AmbMemory
                     MemSize *= 2
                     ' This uses the same increment rule as the read, so a write covers the same
                     ' two addresses that a dual read shows.
-                    MemOffset = Convert.ToInt16(nudEditAddr1.Value - nudEditAddr0.Value)
+                    Try
+                        MemOffset = Convert.ToInt16(nudEditAddr1.Value - nudEditAddr0.Value)
+                    Catch tmpEx As OverflowException
+                        SetObjectEnabled(True)
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End Try
                 End If
                 With _Stp.Data.AmbHandle.WriteDataSetting
                     .SetWriteParamAddress(MemAddr)
@@ -1024,9 +1042,9 @@ Partial Public Class frm89AmbMemory
         Else
             ' A word is sent as its hex digits, so 255 becomes "00FF". In dual access the second
             ' word follows directly after the first.
-            ValueToWrite.Append(Convert.ToInt32(nudEditDec0.Value).ToString("X4"))
+            ValueToWrite.Append(Convert.ToInt16(nudEditDec0.Value).ToString("X4"))
             If rbtEditAccDual.Checked Then
-                ValueToWrite.Append(Convert.ToInt32(nudEditDec1.Value).ToString("X4"))
+                ValueToWrite.Append(Convert.ToInt16(nudEditDec1.Value).ToString("X4"))
             End If
         End If
 
