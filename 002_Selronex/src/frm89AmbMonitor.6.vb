@@ -388,25 +388,33 @@ Partial Public Class frm89AmbMonitor
               PosYPos /= (2 * PosFullScale / 100)
               ' Y is subtracted because bitmap Y grows downward. The 2.5 offsets centre the 5 by
               ' 5 marker on the point.
-              DC.FillRectangle(New SolidBrush(Def.ColorPos), PosXPos + HalfWidth - 2.5F, HalfHeight - PosYPos - 2.5F, 5.0F, 5.0F)
+              Using PosBrush As New SolidBrush(Def.ColorPos)
+                DC.FillRectangle(PosBrush, PosXPos + HalfWidth - 2.5F, HalfHeight - PosYPos - 2.5F, 5.0F, 5.0F)
+              End Using
             End If
             Dim PosXPeak As Single = 0
             Dim PosYPeak As Single = 0
             If (Single.TryParse(_lblPeak(Index * 2 + 0).Text, PosXPeak) AndAlso Single.TryParse(_lblPeak(Index * 2 + 1).Text, PosYPeak)) Then
               PosXPeak /= (2 * PosFullScale / 100)
               PosYPeak /= (2 * PosFullScale / 100)
-              DC.FillRectangle(New SolidBrush(Def.ColorPeak), PosXPeak + HalfWidth - 2.5F, HalfHeight - PosYPeak - 2.5F, 5.0F, 5.0F)
+              Using PeakBrush As New SolidBrush(Def.ColorPeak)
+                DC.FillRectangle(PeakBrush, PosXPeak + HalfWidth - 2.5F, HalfHeight - PosYPeak - 2.5F, 5.0F, 5.0F)
+              End Using
             End If
           Case Item.Amb.Vib.Z
             Dim PosYPos As Single = 0
             If Single.TryParse(_lblPos(Index * 2 + 0).Text, PosYPos) Then
               PosYPos /= (2 * PosFullScale / 100)
-              DC.FillRectangle(New SolidBrush(Def.ColorPos), HalfWidth - 2.5F, HalfHeight - PosYPos - 2.5F, 5.0F, 5.0F)
+              Using PosBrush As New SolidBrush(Def.ColorPos)
+                DC.FillRectangle(PosBrush, HalfWidth - 2.5F, HalfHeight - PosYPos - 2.5F, 5.0F, 5.0F)
+              End Using
             End If
             Dim PosYPeak As Single = 0
             If Single.TryParse(_lblPeak(Index * 2 + 0).Text, PosYPeak) Then
               PosYPeak /= (2 * PosFullScale / 100)
-              DC.FillRectangle(New SolidBrush(Def.ColorPeak), HalfWidth - 2.5F, HalfHeight - PosYPeak - 2.5F, 5.0F, 5.0F)
+              Using PeakBrush As New SolidBrush(Def.ColorPeak)
+                DC.FillRectangle(PeakBrush, HalfWidth - 2.5F, HalfHeight - PosYPeak - 2.5F, 5.0F, 5.0F)
+              End Using
             End If
         End Select
 
@@ -451,9 +459,12 @@ Partial Public Class frm89AmbMonitor
         End Using
 
         ' Picturboxに描画内容を反映
+        Dim OldImage As Image = _picPos(Index).Image
         _picPos(Index).Image = PictureBmp(Index)
+        If OldImage IsNot Nothing Then OldImage.Dispose()
       End Using
     Next
+    PenBrush.Dispose()
   End Sub
 
   Private Sub DrawVibrationComponent(Index As Item.Amb.Vib)
@@ -522,9 +533,12 @@ Partial Public Class frm89AmbMonitor
       End Using
 
       ' Picturboxに描画内容を反映
+      Dim OldImage As Image = _picComp(Index).Image
       _picComp(Index).Image = PictureBmp
+      If OldImage IsNot Nothing Then OldImage.Dispose()
 
     End Using
+    PenBrush.Dispose()
   End Sub
 
   Private Sub DrawGraphHorizontal(picObj As PictureBox, Value As Double, Config As UI.DrawingConfig)
@@ -556,7 +570,9 @@ Partial Public Class frm89AmbMonitor
       PosX = Defined.Method.AdjustMinMax(PosX, ScaleOffset - 1, PictureWidth + 1, False)
 
       ' 矩形描画
-      DC.FillRectangle(New SolidBrush(Config.DrawingColor(Value, True)), 0, 0, PosX, PictureHeight)
+      Using BarBrush As New SolidBrush(Config.DrawingColor(Value, True))
+        DC.FillRectangle(BarBrush, 0, 0, PosX, PictureHeight)
+      End Using
 
       ' 目盛描画
       Using ScaleDash As New Pen(UI.Defined.ColorScaleDash, 1)
@@ -586,7 +602,10 @@ Partial Public Class frm89AmbMonitor
     End Using
 
     ' Picturboxに描画内容を反映
+    Dim OldImage As Image = picObj.Image
     picObj.Image = PictureBmp
+    If OldImage IsNot Nothing Then OldImage.Dispose()
+    PenBrush.Dispose()
   End Sub
 
 #End Region
