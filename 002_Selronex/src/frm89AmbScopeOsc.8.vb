@@ -377,7 +377,7 @@ Partial Public Class frm89AmbScopeOsc
             Using grpPnl As Graphics = Graphics.FromImage(Pic)
                 grpPnl.Clear(Def.ColorBack)
 
-                Using penG As New Pen(New SolidBrush(Def.ColorGrid), 1)
+                Using penG As New Pen(Def.ColorGrid, 1)
                     penG.DashStyle = Drawing.Drawing2D.DashStyle.Dash
 
                     For DivX As Integer = 1 To CInt(maxDivY) - 1
@@ -430,7 +430,7 @@ Partial Public Class frm89AmbScopeOsc
                             x0 = Stp.Defined.Method.AdjustMinMax(x0, Def.FrX - 1, Def.FrX + plW + 1, False)
                             y0 = Stp.Defined.Method.AdjustMinMax(y0, Def.FrY, Def.FrY + plH, False)
 
-                            Using penW = New Pen(New SolidBrush(Def.ColorCh(Ch)), 1)
+                            Using penW = New Pen(Def.ColorCh(Ch), 1)
                                 For DataIndex As Integer = 1 To _Crnt.Wave(Ch).Count - 1
                                     x1 = Def.FrX + offX + DataIndex * divValY * scaleT
                                     y1 = Def.FrY + zeroY - offY - _Crnt.Wave(Ch)(DataIndex) * scaleY
@@ -468,7 +468,7 @@ Partial Public Class frm89AmbScopeOsc
                                     xe = Def.SizeCur * 2
                                     ye = Def.SizeCur * 2
 
-                                    Using penW As New Pen(New SolidBrush(Def.ColorStrings), 2)
+                                    Using penW As New Pen(Def.ColorStrings, 2)
                                         grpPnl.DrawEllipse(penW, xb, yb, xe, ye)
                                     End Using
                                 End If
@@ -483,7 +483,9 @@ Partial Public Class frm89AmbScopeOsc
                             arrP = New Point() {New Point(CInt(xb), CInt(yb)), _
                                                 New Point(CInt(xb - Def.SizeGnd), CInt(yb - Def.SizeGnd)), _
                                                 New Point(CInt(xb - Def.SizeGnd), CInt(yb + Def.SizeGnd))}
-                            grpPnl.FillPolygon(New SolidBrush(Def.ColorCh(Ch)), arrP)
+                            Using brsG As New SolidBrush(Def.ColorCh(Ch))
+                                grpPnl.FillPolygon(brsG, arrP)
+                            End Using
                         End If
                     End If
                 Next
@@ -519,12 +521,16 @@ Partial Public Class frm89AmbScopeOsc
                             Case Else : xb = Def.FrX + valY * scaleT - strSze.Width * 0.5F
                         End Select
 
-                        grpPnl.DrawString(strY, frnt, New SolidBrush(Def.ColorStrings), xb, yb)
+                        Using brsS As New SolidBrush(Def.ColorStrings)
+                            grpPnl.DrawString(strY, frnt, brsS, xb, yb)
+                        End Using
                     Next
                 End Using
             End Using
 
+            Dim OldPic As Image = _picPlot(Index).Image
             _picPlot(Index).Image = Pic
+            If OldPic IsNot Nothing Then OldPic.Dispose()
         End If
     End Sub
 
@@ -565,7 +571,7 @@ Partial Public Class frm89AmbScopeOsc
             Using grpPnl As Graphics = Graphics.FromImage(Pic)
                 grpPnl.Clear(Def.ColorBack)
 
-                Using penG As New Pen(New SolidBrush(Def.ColorGrid), 1)
+                Using penG As New Pen(Def.ColorGrid, 1)
                     penG.DashStyle = Drawing.Drawing2D.DashStyle.Dash
 
                     For DivX As Integer = 1 To CInt(divMaxFrq) - 1
@@ -596,7 +602,9 @@ Partial Public Class frm89AmbScopeOsc
                 arrP = New Point() {New Point(CInt(x0), CInt(y0)), _
                                     New Point(CInt(x0 - Def.SizeGnd), CInt(y0 - Def.SizeGnd)), _
                                     New Point(CInt(x0 - Def.SizeGnd), CInt(y0 + Def.SizeGnd))}
-                grpPnl.FillPolygon(New SolidBrush(Def.ColorStrings), arrP)
+                Using brsG As New SolidBrush(Def.ColorStrings)
+                    grpPnl.FillPolygon(brsG, arrP)
+                End Using
 
                 'draw spectrums
                 For Ch As Integer = 0 To Stp.Protocol.AmbHandle.ScopeSetting.MaxChannelNum - 1
@@ -619,7 +627,7 @@ Partial Public Class frm89AmbScopeOsc
                             x0 = Stp.Defined.Method.AdjustMinMax(x0, Def.FrX - 1, Def.FrX + plW + 1, False)
                             y0 = Stp.Defined.Method.AdjustMinMax(y0, Def.FrY, Def.FrY + plH, False)
 
-                            Using penS As New Pen(New SolidBrush(Def.ColorCh(Ch)), 1)
+                            Using penS As New Pen(Def.ColorCh(Ch), 1)
 
                                 For DataIndex As Integer = 1 To _Crnt.Spct(Ch).Count - 1
                                     x1 = Def.FrX + offX + DataIndex * divValY * scaleF
@@ -662,7 +670,7 @@ Partial Public Class frm89AmbScopeOsc
                                     x1 = Def.SizeCur * 2
                                     y1 = Def.SizeCur * 2
 
-                                    Using penC As New Pen(New SolidBrush(Def.ColorStrings), 2)
+                                    Using penC As New Pen(Def.ColorStrings, 2)
                                         grpPnl.DrawEllipse(penC, x0, y0, x1, y1)
                                     End Using
                                 End If
@@ -672,7 +680,7 @@ Partial Public Class frm89AmbScopeOsc
                 Next
 
                 'draw captions of the axis-X
-                Using frnt As New Font(Me.Font.FontFamily, 7)
+                Using frnt As New Font(Me.Font.FontFamily, 7), brsS As New SolidBrush(Def.ColorStrings)
                     y0 = Def.FrY + plH
 
                     ' Frequencies of 1000 and up get a k suffix, so 2500 shows "2.5k".
@@ -693,12 +701,12 @@ Partial Public Class frm89AmbScopeOsc
                             Case Else : x0 = Def.FrX + val * scaleF - strSze.Width * 0.5F
                         End Select
 
-                        grpPnl.DrawString(strVal, frnt, New SolidBrush(Def.ColorStrings), x0, y0)
+                        grpPnl.DrawString(strVal, frnt, brsS, x0, y0)
                     Next
                 End Using
 
                 'draw captions of the axis-Y
-                Using frnt As New Font(Me.Font.FontFamily, 7)
+                Using frnt As New Font(Me.Font.FontFamily, 7), brsS As New SolidBrush(Def.ColorStrings)
                     Dim valU As Single = _Crnt.Conf.Ch(0).DbUnitValue
                     ' The top edge is half the dB divisions above the zero line, minus the offset.
                     ' With 10 dB/div, 8 divisions and offset 1, the top reads 30 and the bottom
@@ -712,7 +720,7 @@ Partial Public Class frm89AmbScopeOsc
                     x0 = Def.FrX - strSze.Width
                     y0 = Def.FrY - strSze.Height * 0.5F
 
-                    grpPnl.DrawString(strVal, frnt, New SolidBrush(Def.ColorStrings), x0, y0)
+                    grpPnl.DrawString(strVal, frnt, brsS, x0, y0)
 
                     val = -valU * (divMaxDb * 0.5F + offsetDb)
 
@@ -723,11 +731,13 @@ Partial Public Class frm89AmbScopeOsc
                     x0 = Def.FrX - strSze.Width
                     y0 = Def.FrY + plH - strSze.Height * 0.5F
 
-                    grpPnl.DrawString(strVal, frnt, New SolidBrush(Def.ColorStrings), x0, y0)
+                    grpPnl.DrawString(strVal, frnt, brsS, x0, y0)
                 End Using
             End Using
 
+            Dim OldPic As Image = _picPlot(Index).Image
             _picPlot(Index).Image = Pic
+            If OldPic IsNot Nothing Then OldPic.Dispose()
         End If
     End Sub
 
