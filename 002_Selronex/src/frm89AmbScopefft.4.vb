@@ -145,6 +145,7 @@ Partial Class frm89AmbScopefft
             .DataSource = Stp.Protocol.AmbHandle.PacketQty.DataTable(-1)
             Try
                 .Text = GlobalVariable._Config.AmbScopeFft.PacketNum.ToString
+                If .Text <> GlobalVariable._Config.AmbScopeFft.PacketNum.ToString Then .SelectedIndex = 6 ' Default
             Catch ex As Exception
                 ' The fallback needs the packet table to hold at least seven rows; with fewer rows
                 ' this line throws outside the Try.
@@ -417,9 +418,9 @@ Partial Class frm89AmbScopefft
                     Dim Length As Integer = 0
                     With lvwTestboxList
                         With .Items : .Clear()
-                            ' The file must hold at least Max + 5 lines, or Item(Index + 5)
-                            ' throws. A count of 0 or less adds nothing.
-                            For Index As Integer = 0 To Max - 1
+                            ' Only the lines the file holds are read, up to Max of them.
+                            ' A count of 0 or less adds nothing.
+                            For Index As Integer = 0 To Math.Min(Max, Item.Length - 5) - 1
                                 ' Only lines with exactly 4 commas, that is five fields, are
                                 ' added; other lines are skipped without an error.
                                 If Stp.Defined.Method.CountChar(Item(Index + 5), ","c, Length) AndAlso (Length = 4) Then
@@ -431,9 +432,11 @@ Partial Class frm89AmbScopefft
                                 End If
                             Next
                         End With
-                        ' ListIndex counts the rows that were added, not the file lines. It must
-                        ' be below the row count, and an empty list makes this line throw.
-                        .Items(GlobalVariable._Config.AmbScopeFft.ListIndex).Selected = True
+                        ' ListIndex counts the rows that were added, not the file lines. An
+                        ' index outside the added rows selects nothing.
+                        If GlobalVariable._Config.AmbScopeFft.ListIndex >= 0 AndAlso GlobalVariable._Config.AmbScopeFft.ListIndex < .Items.Count Then
+                            .Items(GlobalVariable._Config.AmbScopeFft.ListIndex).Selected = True
+                        End If
                     End With
                 End If
             End If
