@@ -149,9 +149,11 @@ Partial Public Class frm89AmbScopefft
         Call SetPacketNum()
         Call SetMultiple()
         Call SetGain(_FftTypeIndex)
-        Call SetParamFrqRes(True)
 
         Call UpdateUserConfig(_FftTypeIndex)
+        ' Runs after the controls hold the loaded values; only a frequency-response file writes
+        ' them, and its channels, back to the config.
+        Call SetParamFrqRes(_FftTypeIndex = frm89AmbScopefft.FftTypeIndex.Lev)
         Call UpdateFftData()
     End Sub
 
