@@ -87,7 +87,7 @@ Partial Public Class frm89AmbScopefft
       g.Clear(Def.ColorBack)
 
       '*** Draw grid ***
-      Using pn As New Pen(New SolidBrush(Def.ColorGrid), 1)
+      Using pn As New Pen(Def.ColorGrid, 1)
         pn.DashStyle = Drawing2D.DashStyle.Dash
         For i As Integer = 1 To numdivY - 1
           x1 = Def.FrX + (i * frx / numdivY)
@@ -131,7 +131,7 @@ Partial Public Class frm89AmbScopefft
         x1 = Method.AdjustMinMax(x1, Def.FrX - 1, Def.FrX + frx + 1, False)
         y1 = Method.AdjustMinMax(y1, Def.FrY, Def.FrY + fry, False)
 
-        Using PnGrd As New Pen(New SolidBrush(Def.ColorCh(Index)), 1)
+        Using PnGrd As New Pen(Def.ColorCh(Index), 1)
 
           For i As Integer = 1 To Plot.Count - 1
             x2 = Def.FrX + offX + (i * resTime * scaleX)
@@ -166,7 +166,7 @@ Partial Public Class frm89AmbScopefft
             y1 = Def.FrY + cty - offY - (Plot(_CursorIndex(Index)) * scaleY) - Def.SizeCur
             x2 = Def.SizeCur * 2
             y2 = Def.SizeCur * 2
-            Using pn As New Pen(New SolidBrush(Def.ColorStrings), 2)
+            Using pn As New Pen(Def.ColorStrings, 2)
               g.DrawEllipse(pn, x1, y1, x2, y2)
             End Using
           End If
@@ -178,11 +178,13 @@ Partial Public Class frm89AmbScopefft
         ' A right-pointing triangle at the frame edge marks the ground level, which moves with the
         ' Y offset.
         pts = New Point() {New Point(CInt(x1), CInt(y1)), New Point(CInt(x1 - Def.SizeGnd), CInt(y1 - Def.SizeGnd)), New Point(CInt(x1 - Def.SizeGnd), CInt(y1 + Def.SizeGnd))}
-        g.FillPolygon(New SolidBrush(Def.ColorCh(Index)), pts)
+        Using brG As New SolidBrush(Def.ColorCh(Index))
+          g.FillPolygon(brG, pts)
+        End Using
 
       End If
 
-      Using fnt As New Font(Font.FontFamily, 7)
+      Using fnt As New Font(Font.FontFamily, 7), brS As New SolidBrush(Def.ColorStrings)
 
         '*** Draw strings X ***
         y1 = Def.FrY + fry
@@ -215,7 +217,7 @@ Partial Public Class frm89AmbScopefft
               ' ignore the channel X offset.
               x1 = Def.FrX + (max * scaleX) - (sze.Width * 0.5F)
           End Select
-          g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), x1, y1)
+          g.DrawString(str, fnt, brS, x1, y1)
         Next i
 
         '*** Draw strings Y ***
@@ -224,21 +226,23 @@ Partial Public Class frm89AmbScopefft
         sze = g.MeasureString(str, fnt)
         x1 = Def.FrX - sze.Width
         y1 = Def.FrY + cty - (sze.Height * 0.5F) - (ddiv * (numdivX * 0.5F) * scaleY)
-        g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), x1, y1)
+        g.DrawString(str, fnt, brS, x1, y1)
 
         max = -ddiv * (numdivX * 0.5F + toffY)
         str = max.ToString
         sze = g.MeasureString(str, fnt)
         x1 = Def.FrX - sze.Width
         y1 = Def.FrY + cty - (sze.Height * 0.5F) + (ddiv * (numdivX * 0.5F) * scaleY)
-        g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), x1, y1)
+        g.DrawString(str, fnt, brS, x1, y1)
 
       End Using
 
     End Using
 
     '*** Transfer bitmap ***
+    Dim oldImage As Image = _picPlot(Index).Image
     _picPlot(Index).Image = bmp
+    If oldImage IsNot Nothing Then oldImage.Dispose()
 
   End Sub
 
@@ -283,7 +287,7 @@ Partial Public Class frm89AmbScopefft
       g.Clear(Def.ColorBack)
 
       '*** Draw grid ***
-      Using pn As New Pen(New SolidBrush(Def.ColorGrid), 1)
+      Using pn As New Pen(Def.ColorGrid, 1)
         pn.DashStyle = Drawing2D.DashStyle.Dash
 
         y2 = 10
@@ -339,7 +343,7 @@ Partial Public Class frm89AmbScopefft
         g.DrawRectangle(pn, CSng(x2), CSng(y2), CSng(x3), CSng(y3))
       End Using
 
-      Using fnt As New Font(Font.FontFamily, 7)
+      Using fnt As New Font(Font.FontFamily, 7), brS As New SolidBrush(Def.ColorStrings)
 
         '*** Draw strings Frequency ***
         y2 = 10 + fry
@@ -360,10 +364,10 @@ Partial Public Class frm89AmbScopefft
             ' Stops before a decade within 25% of maxFrequency so it does not collide with the
             ' maxFrequency label at the right edge. E.g. maxFrequency 1000 prints 1, 10 and 100,
             ' then 1k at the edge.
-            If maxFrequency >= value * 3 / 4 AndAlso maxFrequency <= value * 5 / 4 Then
+            If maxFrequency <= value * 5 / 4 Then
               Exit For
             Else
-              g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), CSng(x2), CSng(y2))
+              g.DrawString(str, fnt, brS, CSng(x2), CSng(y2))
             End If
           Next
 
@@ -374,7 +378,7 @@ Partial Public Class frm89AmbScopefft
           End If
           sze = g.MeasureString(str, fnt)
           x2 = 25 + frx - CDbl(sze.Width)
-          g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), CSng(x2), CSng(y2))
+          g.DrawString(str, fnt, brS, CSng(x2), CSng(y2))
         Else
           For index1 As Double = 0 To 10 Step 2
             value = index1 * numdivFrequency
@@ -392,7 +396,7 @@ Partial Public Class frm89AmbScopefft
               Case Else
                 x2 = 25 + (value * distFrequency) - (CDbl(sze.Width) / 2)
             End Select
-            g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), CSng(x2), CSng(y2))
+            g.DrawString(str, fnt, brS, CSng(x2), CSng(y2))
           Next
         End If
 
@@ -402,13 +406,13 @@ Partial Public Class frm89AmbScopefft
         sze = g.MeasureString(str, fnt)
         x2 = 25 - CDbl(sze.Width)
         y2 = 10 + cty - (CDbl(sze.Height) / 2) - (numdivValue * 5 * distValue)
-        g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), CSng(x2), CSng(y2))
+        g.DrawString(str, fnt, brS, CSng(x2), CSng(y2))
         value = -numdivValue * (5 + toffValue)
         str = value.ToString
         sze = g.MeasureString(str, fnt)
         x2 = 25 - CDbl(sze.Width)
         y2 = 10 + cty - (CDbl(sze.Height) / 2) + (numdivValue * 5 * distValue)
-        g.DrawString(str, fnt, New SolidBrush(Def.ColorStrings), CSng(x2), CSng(y2))
+        g.DrawString(str, fnt, brS, CSng(x2), CSng(y2))
       End Using
 
       '-----------------------------
@@ -478,7 +482,9 @@ Partial Public Class frm89AmbScopefft
             Next
           End If
           pts = New Point() {New Point(CInt(25), CInt(10 + cty - offValue)), New Point(CInt(25 - 5), CInt(10 + cty - offValue + 5)), New Point(CInt(25 - 5), CInt(10 + cty - offValue - 5))}
-          g.FillPolygon(New SolidBrush(pn.Color), pts)
+          Using brG As New SolidBrush(pn.Color)
+            g.FillPolygon(brG, pts)
+          End Using
         End Using
       End If
 
@@ -490,7 +496,7 @@ Partial Public Class frm89AmbScopefft
           ' The cursor is drawn only for indexes below the last bin. An index past that is left
           ' unchanged, unlike DrawWaveform, which clamps it.
           If _CursorIndex(Index) < Plot.Count - 1 Then
-            Using pn As New Pen(New SolidBrush(Def.ColorCur), 2)
+            Using pn As New Pen(Def.ColorCur, 2)
               If IsLogScale Then
                 ' Bin 0 goes to the left edge because log10(0) is negative infinity.
                 If _CursorIndex(Index) = 0 Then
@@ -518,7 +524,9 @@ Partial Public Class frm89AmbScopefft
       End If
 
       '*** Transfer bitmap ***
+      Dim oldImage As Image = _picPlot(Index).Image
       _picPlot(Index).Image = bmp
+      If oldImage IsNot Nothing Then oldImage.Dispose()
 
     End Using
 
