@@ -386,7 +386,7 @@ Partial Public Class frm89AmbScopefft
       ' 最上位の枠線と分割線
       ' p = new Pen(color, line width) : color は SolidBrush(Color) で実態化する
       '==========================================================================================
-      p = New Pen(New SolidBrush([Def].ColorGrid), 1)
+      p = New Pen([Def].ColorGrid, 1)
       Try
         ' 最上位の枠線と分割線の色
         p.DashStyle = Drawing2D.DashStyle.Dash
@@ -457,6 +457,7 @@ Partial Public Class frm89AmbScopefft
       ' SIZE と SPACING の算定 (Png)
       '==========================================================================================
       ft = New Font(Font.FontFamily, 7)
+      Dim br As New SolidBrush([Def].ColorStrings)
       Try
         ' Y 軸のスケール値
         ' LogScale の場合 
@@ -480,8 +481,8 @@ Partial Public Class frm89AmbScopefft
               xFrom = Math.Log10(yValue) * divXGain
               xFrom = xFrom + [Def].FrX - Convert.ToDouble(sz.Width) / 2
             End If
-            If renderXPosGrid < yValue * 0.75 OrElse renderXPosGrid > yValue * 1.25 Then
-              g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+            If renderXPosGrid > yValue * 1.25 Then
+              g.DrawString(Msg, ft, br, xFrom, yFrom)
             Else
               Exit For
             End If
@@ -493,7 +494,7 @@ Partial Public Class frm89AmbScopefft
           End If
           sz = g.MeasureString(Msg, ft)
           xFrom = [Def].FrX + workWidth - Convert.ToDouble(sz.Width)
-          g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+          g.DrawString(Msg, ft, br, xFrom, yFrom)
         Else
           For m As Double = 0 To 10 Step 2
             yValue = m * maxDivXGain
@@ -511,7 +512,7 @@ Partial Public Class frm89AmbScopefft
               Case Else
                 xFrom = [Def].FrX + (yValue * divXGain) - Convert.ToDouble(sz.Width) / 2
             End Select
-            g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+            g.DrawString(Msg, ft, br, xFrom, yFrom)
           Next m
         End If
 
@@ -520,23 +521,24 @@ Partial Public Class frm89AmbScopefft
         sz = g.MeasureString(Msg, ft)
         xFrom = [Def].FrX - Convert.ToDouble(sz.Width)
         yFrom = 10 + workYPosCenter - Convert.ToDouble(sz.Height) / 2
-        g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+        g.DrawString(Msg, ft, br, xFrom, yFrom)
 
         yValue = maxDivYGain * (4 - divYOffset)
         Msg = yValue.ToString()
         sz = g.MeasureString(Msg, ft)
         xFrom = [Def].FrX - Convert.ToDouble(sz.Width)
         yFrom = 10 + workYPosCenter - Convert.ToDouble(sz.Height) / 2 - (maxDivYGain * 4 * divYGain)
-        g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+        g.DrawString(Msg, ft, br, xFrom, yFrom)
 
         yValue = -maxDivYGain * (4 + divYOffset)
         Msg = yValue.ToString()
         sz = g.MeasureString(Msg, ft)
         xFrom = [Def].FrX - Convert.ToDouble(sz.Width)
         yFrom = 10 + workYPosCenter - Convert.ToDouble(sz.Height) / 2 + (maxDivYGain * 4 * divYGain)
-        g.DrawString(Msg, ft, New SolidBrush([Def].ColorStrings), xFrom, yFrom)
+        g.DrawString(Msg, ft, br, xFrom, yFrom)
       Finally
         If ft IsNot Nothing Then ft.Dispose()
+        br.Dispose()
       End Try
 
       '==========================================================================================
@@ -613,7 +615,7 @@ Partial Public Class frm89AmbScopefft
       If IsCursor Then
         If Plot.Count > 0 Then
           If _CursorIndex(Index) < Plot.Count - 1 Then
-            p = New Pen(New SolidBrush([Def].ColorCur), 2)
+            p = New Pen([Def].ColorCur, 2)
             Try
               If IsLogScale Then
                 If _CursorIndex(Index) = 0 Then
@@ -643,7 +645,9 @@ Partial Public Class frm89AmbScopefft
         End If
       End If
 
+      Dim oldImage As Image = _picPlot(Index).Image
       _picPlot(Index).Image = bmp
+      If oldImage IsNot Nothing Then oldImage.Dispose()
     Finally
       If g IsNot Nothing Then g.Dispose()
     End Try
@@ -653,13 +657,13 @@ Partial Public Class frm89AmbScopefft
     Dim value As String
     Select Case _PlotIndex
       Case frm89AmbScopefft.PlotIndex.Wave
-        If Index < _Plot(DataIndex.WaveA).Count - 1 Then
+        If _CursorIndex(ChIndex.A) < _Plot(DataIndex.WaveA).Count - 1 AndAlso _CursorIndex(ChIndex.B) < _Plot(DataIndex.WaveB).Count - 1 Then
           lblCurA.Text = _Plot(DataIndex.WaveA)(_CursorIndex(ChIndex.A)).ToString()
           lblCurB.Text = _Plot(DataIndex.WaveB)(_CursorIndex(ChIndex.B)).ToString()
         End If
 
       Case frm89AmbScopefft.PlotIndex.SpectA
-        If Index < _Plot(DataIndex.SpGainA).Count - 1 Then
+        If _CursorIndex(ChIndex.A) < _Plot(DataIndex.SpGainA).Count - 1 AndAlso _CursorIndex(ChIndex.B) < _Plot(DataIndex.SpPhaseA).Count - 1 Then
           freq = (GlobalVariable._Config.AmbScopeFft.ResolutionFrequency * _CursorIndex(ChIndex.A)).ToString("F2")
           value = _Plot(DataIndex.SpGainA)(_CursorIndex(ChIndex.A)).ToString("F2")
           lblCurA.Text = String.Format("{0}Hz, {1}dB", freq, value)
@@ -669,7 +673,7 @@ Partial Public Class frm89AmbScopefft
         End If
 
       Case frm89AmbScopefft.PlotIndex.SpectB
-        If Index < _Plot(DataIndex.SpGainB).Count - 1 Then
+        If _CursorIndex(ChIndex.A) < _Plot(DataIndex.SpGainB).Count - 1 AndAlso _CursorIndex(ChIndex.B) < _Plot(DataIndex.SpPhaseB).Count - 1 Then
           freq = (GlobalVariable._Config.AmbScopeFft.ResolutionFrequency * _CursorIndex(ChIndex.A)).ToString("F2")
           value = _Plot(DataIndex.SpGainB)(_CursorIndex(ChIndex.A)).ToString("F2")
           lblCurA.Text = String.Format("{0}Hz, {1}dB", freq, value)
@@ -679,7 +683,7 @@ Partial Public Class frm89AmbScopefft
         End If
 
       Case frm89AmbScopefft.PlotIndex.Trans
-        If Index < _Plot(DataIndex.TransGain).Count - 1 Then
+        If _CursorIndex(ChIndex.A) < _Plot(DataIndex.TransGain).Count - 1 AndAlso _CursorIndex(ChIndex.B) < _Plot(DataIndex.TransPhase).Count - 1 Then
           freq = (GlobalVariable._Config.AmbScopeFft.ResolutionFrequency * _CursorIndex(ChIndex.A)).ToString("F2")
           value = _Plot(DataIndex.TransGain)(_CursorIndex(ChIndex.A)).ToString("F2")
           lblCurA.Text = String.Format("{0}Hz, {1}dB", freq, value)
@@ -689,7 +693,7 @@ Partial Public Class frm89AmbScopefft
         End If
 
       Case frm89AmbScopefft.PlotIndex.Open
-        If Index < _Plot(DataIndex.LoopGain).Count - 1 Then
+        If _CursorIndex(ChIndex.A) < _Plot(DataIndex.LoopGain).Count - 1 AndAlso _CursorIndex(ChIndex.B) < _Plot(DataIndex.LoopPhase).Count - 1 Then
           freq = (GlobalVariable._Config.AmbScopeFft.ResolutionFrequency * _CursorIndex(ChIndex.A)).ToString("F2")
           value = _Plot(DataIndex.LoopGain)(_CursorIndex(ChIndex.A)).ToString("F2")
           lblCurA.Text = String.Format("{0}Hz, {1}dB", freq, value)
