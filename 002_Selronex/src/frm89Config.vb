@@ -120,7 +120,7 @@ Partial Public Class frm89Config
 
     Private Sub cboCom_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboComBaudRateBase.SelectedIndexChanged, cboComName.SelectedIndexChanged
 
-        Me.SetObjectEnabledTestButton(_Config.Link.IsSocketLinked)
+        Me.SetObjectEnabledTestButton(Me.rbtDevSck.Checked)
 
     End Sub
 
@@ -138,7 +138,7 @@ Partial Public Class frm89Config
 
     Private Sub txtSck_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSckAddr.TextChanged, txtSckPort.TextChanged
 
-        Me.SetObjectEnabledTestButton(_Config.Link.IsSocketLinked)
+        Me.SetObjectEnabledTestButton(Me.rbtDevSck.Checked)
 
     End Sub
 
