@@ -253,6 +253,10 @@ Partial Public Class frm89DebugValue
         ' not touch controls about to be disposed.
         _IsValid = False
 
+        ' Stop the highlight timer so that it does not touch labels after the form is gone.
+        tmrUpdate.Stop()
+        tmrUpdate.Dispose()
+
         ' Reset infinite repeat
         With _Stp.Data
             ' Clearing the repeat flags stops the polling this form started. Otherwise the reads
