@@ -189,6 +189,8 @@ Partial Class frm89Eeprom
         '----------------------------------------------------------------------------------------------------
         Dim Text As String = CType(sender, TabControl).TabPages(e.Index).Text
         e.Graphics.DrawString(Text, Font, Brushes.Black, e.Bounds, Format)
+        Format.Dispose()
+        Font.Dispose()
     End Sub
 #End Region
 
@@ -623,7 +625,7 @@ Partial Class frm89Eeprom
             Next
         End With
         '----------------------------------------------------------------------------------------------------
-        Enab = (GlobalVariable._Config.Eeprom.CommIndex = Stp.Eeprom.DataIndex.EepImg)
+        Enab = (Enab = True AndAlso GlobalVariable._Config.Eeprom.CommIndex = Stp.Eeprom.DataIndex.EepImg)
         '----------------------------------------------------------------------------------------------------
         With CType(tsddbComm.DropDownItems(4), ToolStripMenuItem)
             For Each Item As ToolStripMenuItem In .DropDownItems
