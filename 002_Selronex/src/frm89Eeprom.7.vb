@@ -518,6 +518,7 @@ Partial Public Class frm89Eeprom
             Dim dat_b As String = _Data(GlobalVariable._Config.Eeprom.ComparisonIndex)(Index)
             ' With no comparison source, every row keeps its side colour. Otherwise the address
             ' and hex cells turn ColorDiff wherever the two strings differ.
+            .Item(HeaderIndex.Hex, RowIndex).ToolTipText = String.Empty
             Select Case (GlobalVariable._Config.Eeprom.ComparisonIndex)
                 Case Eeprom.DataIndex.None
                     .Item(HeaderIndex.Addr, RowIndex).Style.BackColor = ColorDef
