@@ -430,7 +430,9 @@ Partial Public Class frm89Inspection
                             Else
                                 Return
                             End If
-                            PrepareComm(ProcIndex.WriteEepAll, False)
+                            If Not PrepareComm(ProcIndex.WriteEepAll, False) Then
+                                EndCommProc(False)
+                            End If
                             Return
                         End If
                     ' The default writes are single requests, so one successful write ends the
