@@ -401,7 +401,7 @@ Public Class frm89Logging
                         Next
 
                         Start = Finish
-                        Finish += Log.Item.AmbName.Length - 1
+                        Finish += Log.Item.AmbName.Length
                         For i As Integer = Start To (Finish - 1)
                             .Add(_Log.Serv.FileConfig.ItemName(i), 2)
                         Next
