@@ -80,7 +80,7 @@ Partial Public Class frm89Measure
                     stb.AppendLine(String.Format("Hz: {0}", .Hz.ToString))
                     stb.AppendLine(String.Format("rpm: {0}", .Rpm.ToString))
                     stb.AppendLine(String.Format("max: {0} Hz", Pwr.ToString))
-                    stb.AppendLine(String.Format("ratio: {0} %", Volume.ToString))
+                    stb.AppendLine(String.Format("ratio: {0} %", (Volume * 100).ToString))
                     tipComm.SetToolTip(_lblValue(Idx), stb.ToString)
                 End If
             End With
@@ -117,7 +117,7 @@ Partial Public Class frm89Measure
                     stb.AppendLine(.Unsigned.ToString)
                     stb.AppendLine(.UnsignedDivided.ToString)
                     stb.AppendLine(String.Format("max: {0} A", Pwr.ToString))
-                    stb.AppendLine(String.Format("ratio: {0} %", Volume.ToString))
+                    stb.AppendLine(String.Format("ratio: {0} %", (Volume * 100).ToString))
                     tipComm.SetToolTip(_lblValue(Idx), stb.ToString)
                 End If
             End With
@@ -462,7 +462,9 @@ DISABLE_WARNING:
             End If
         End Using
 
+        Dim oldImage As System.Drawing.Image = picObj.Image
         picObj.Image = bmScale
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     ''' <summary>
@@ -528,7 +530,9 @@ DISABLE_WARNING:
             End If
         End Using
 
+        Dim oldImage As System.Drawing.Image = picObj.Image
         picObj.Image = bmScale
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub DrawGraphSpeed()
@@ -584,7 +588,9 @@ DISABLE_WARNING:
 
         End Using
 
+        Dim oldImage As System.Drawing.Image = pictureObject.Image
         pictureObject.Image = bmMain
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub DrawGraphHorizontal(ByVal picObj As PictureBox, ByVal Value As Double, ByVal Config As UI.DrawingConfig)
@@ -618,7 +624,9 @@ DISABLE_WARNING:
 
         End Using
 
+        Dim oldImage As System.Drawing.Image = picObj.Image
         picObj.Image = bmMain
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
 #End Region
