@@ -145,8 +145,8 @@ Partial Public Class frm89Measure
                     StepW = Usl / Dff
                     Val = CSng(_Crnt.Indication(ItemIndex.AmbCrntXhP + n))
                     gX1 = Ofs + (Val - Min) * StepW
-                    ' Out-of-range values are held one pixel past the usable area, so the bar
-                    ' still ends at an edge.
+                    ' Out-of-range values are held one pixel before the usable area or past the
+                    ' bitmap's right edge, so the bar still ends at an edge.
                     gX1 = Stp.Defined.Method.AdjustMinMax(gX1, Ofs - 1.0F, BmpW + 1.0F, False)
                     ' Rows are 20 px apart with a 15 px bar, so the third bar (i = 2) starts at y
                     ' 41.5.
@@ -157,7 +157,9 @@ Partial Public Class frm89Measure
                     i += 1.0F
                 Next
             End Using
+            Dim OldImg As Image = .Image
             .Image = Drw
+            If OldImg IsNot Nothing Then OldImg.Dispose()
         End With
     End Sub
 
