@@ -167,9 +167,9 @@ Partial Public Class frm89MeasureServ
                 MsgBuf.Clear()
                 MsgBuf.AppendLine(.Info)
                 MsgBuf.AppendLine(String.Format("Max: {0} [Hz]", VMaxFreq))
-                ' The ratio is the plain quotient. Example: 450 Hz against a 600 Hz setting gives
-                ' 0.75.
-                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.Hz / VMaxFreq)))
+                ' The ratio is the quotient in percent. Example: 450 Hz against a 600 Hz setting
+                ' gives 75.
+                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.Hz / VMaxFreq) * 100))
                 tipComm.SetToolTip(_lblValue(CInt(No)), MsgBuf.ToString)
             End With
 
@@ -182,7 +182,7 @@ Partial Public Class frm89MeasureServ
                 MsgBuf.Clear()
                 MsgBuf.AppendLine(.Info)
                 MsgBuf.AppendLine(String.Format("Max: {0} [Hz]", VMaxFreq))
-                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.Hz / VMaxFreq)))
+                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.Hz / VMaxFreq) * 100))
                 tipComm.SetToolTip(_lblValue(CInt(No)), MsgBuf.ToString)
             End With
 
@@ -228,7 +228,7 @@ Partial Public Class frm89MeasureServ
                 MsgBuf.Clear()
                 MsgBuf.AppendLine(.InfoUnsigned(1, 1, 0, 1, 0))
                 MsgBuf.AppendLine(String.Format("Max: {0:F1} [A]", OCurrentMax))
-                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.UnsignedDivided / OCurrentMax)))
+                MsgBuf.AppendLine(String.Format("Ratio: {0} [%]", (.UnsignedDivided / OCurrentMax) * 100))
                 tipComm.SetToolTip(_lblValue(CInt(No)), MsgBuf.ToString)
             End With
 
