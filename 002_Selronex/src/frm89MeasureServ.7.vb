@@ -314,7 +314,9 @@ Partial Public Class frm89MeasureServ
         End Using
       End If
     End Using
+    Dim old As Image = picObj.Image
     picObj.Image = bmp
+    If old IsNot Nothing Then old.Dispose()
 
   End Sub
 
@@ -372,7 +374,9 @@ Partial Public Class frm89MeasureServ
         End Using
       End If
     End Using
+    Dim old As Image = picObj.Image
     picObj.Image = bmp
+    If old IsNot Nothing Then old.Dispose()
 
   End Sub
 
@@ -429,7 +433,9 @@ Partial Public Class frm89MeasureServ
           End Using
         Next
       End Using
+      Dim old As Image = pic.Image
       pic.Image = bmp
+      If old IsNot Nothing Then old.Dispose()
     End If
 
   End Sub
@@ -455,7 +461,9 @@ Partial Public Class frm89MeasureServ
           g.FillRectangle(bc, 0, 0, sngX, sngHeight)
         End Using
       End Using
+      Dim old As Image = picObj.Image
       picObj.Image = bmp
+      If old IsNot Nothing Then old.Dispose()
     End If
 
   End Sub
@@ -513,7 +521,9 @@ Partial Public Class frm89MeasureServ
           i += 1
         Next
       End Using
+      Dim old As Image = pic.Image
       pic.Image = bmp
+      If old IsNot Nothing Then old.Dispose()
     End If
 
   End Sub
@@ -569,7 +579,9 @@ Partial Public Class frm89MeasureServ
           g.DrawLine(p, 0, 0, sngA, sngB)
         End Using
       End Using
+      Dim old As Image = _picValue(Index).Image
       _picValue(Index).Image = bmp
+      If old IsNot Nothing Then old.Dispose()
     End If
 
   End Sub
@@ -624,7 +636,9 @@ Partial Public Class frm89MeasureServ
         End Using
 
       End Using
+      Dim old As Image = picDsw.Image
       picDsw.Image = bmp
+      If old IsNot Nothing Then old.Dispose()
     End If
 
   End Sub
