@@ -1382,10 +1382,10 @@ Partial Public Class frm89MtrChart
     ''' <summary>
     ''' Converts a mouse X position into a sample index, bounded by Method.AdjustMinMax with 0 and
     ''' DataNum, the same range InitializeChartItem gives the scroll bars. With a width of 500, diff
-    ''' is 474; PosX 262 is halfway, and with TimeRange 10 and ResolutionTime 1 that is index 300.
+    ''' is 464; PosX 257 is halfway, and with TimeRange 10 and ResolutionTime 1 that is index 300.
     ''' </summary>
     Private Function GetCursorIndex(ByVal PosX As Integer) As Integer
-        Dim diff As Double = _picChart.Width - 1 - Def.FrX
+        Dim diff As Double = _picChart.Width - 1 - Def.FrX - 10
         Dim NumData As Integer = _Config.MtrDrvChart.DataNum
         Dim min As Integer = 0
         Dim interval As Double = _Config.MtrDrvChart.ResolutionTime
@@ -1438,7 +1438,7 @@ Partial Public Class frm89MtrChart
             g.Clear(Def.ColorBack)
 
             'グラフグリッドの描画
-            Using pn As New Pen(New SolidBrush(Def.ColorGrid), 1)
+            Using pn As New Pen(Def.ColorGrid, 1)
                 pn.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
                 '縦の線
                 For i As Integer = 1 To Convert.ToInt32(divNumberX) - 1
@@ -1502,7 +1502,7 @@ Partial Public Class frm89MtrChart
                     x1 = Method.AdjustMinMax(x1, Def.FrX - 1, Def.FrX + chartWidth + 1, False)
                     y1 = Method.AdjustMinMax(y1, Def.FrY, Def.FrY + chartHeight, False)
 
-                    Using pn As New Pen(New SolidBrush(.DrawingColor), 1)
+                    Using pn As New Pen(.DrawingColor, 1)
                         For n As Integer = 1 To data.Length - 1
                             ' Sample n is placed n * ResolutionTime seconds from the left edge;
                             ' with ResolutionTime 1 and divSizeX 0.773, sample 300 lands at x ≈ 25
@@ -1523,7 +1523,7 @@ Partial Public Class frm89MtrChart
             Next
 
             '軸ラベルの表示
-            Using fn As New Font(Me.Font.FontFamily, 7)
+            Using fn As New Font(Me.Font.FontFamily, 7), br As New SolidBrush(Def.ColorStrings)
                 Str = "[%]"
                 stSize = g.MeasureString(Str, fn)
                 x1 = Def.FrX - stSize.Width
@@ -1531,7 +1531,7 @@ Partial Public Class frm89MtrChart
                 g.DrawString( _
                     Str, _
                     fn, _
-                    New SolidBrush(Def.ColorStrings), _
+                    br, _
                     x1, _
                     y1)
 
@@ -1542,7 +1542,7 @@ Partial Public Class frm89MtrChart
                 g.DrawString( _
                     Str, _
                     fn, _
-                    New SolidBrush(Def.ColorStrings), _
+                    br, _
                     x1, _
                     y1)
 
@@ -1557,7 +1557,7 @@ Partial Public Class frm89MtrChart
                     g.DrawString( _
                         Str, _
                         fn, _
-                        New SolidBrush(Def.ColorStrings), _
+                        br, _
                         x1, _
                         y1)
                 Next
@@ -1574,7 +1574,7 @@ Partial Public Class frm89MtrChart
                     g.DrawString( _
                         Str, _
                         fn, _
-                        New SolidBrush(Def.ColorStrings), _
+                        br, _
                         x1, _
                         y1)
                 Next
@@ -1604,7 +1604,7 @@ Partial Public Class frm89MtrChart
                 x2 = x1
                 y2 = Def.FrY + chartHeight
 
-                Using pn As New Pen(New SolidBrush(Def.ColorCurB), 1)
+                Using pn As New Pen(Def.ColorCurB, 1)
                     pn.DashStyle = Drawing2D.DashStyle.Dash
                     g.DrawLine(pn, x1, y1, x2, y2)
                 End Using
@@ -1619,14 +1619,16 @@ Partial Public Class frm89MtrChart
                 pnArray(1) = New Point(System.Convert.ToInt32(x1 - Def.SizeCur), System.Convert.ToInt32(y1 - (Def.SizeCur * 2)))
                 pnArray(2) = New Point(System.Convert.ToInt32(x1 + Def.SizeCur), System.Convert.ToInt32(y1 - (Def.SizeCur * 2)))
 
-                g.FillPolygon(New SolidBrush(Def.ColorCurB), pnArray)
+                Using br As New SolidBrush(Def.ColorCurB)
+                    g.FillPolygon(br, pnArray)
+                End Using
 
                 x1 = Def.FrX + pntCurA
                 y1 = Def.FrY
                 x2 = x1
                 y2 = Def.FrY + chartHeight
 
-                Using pn As New Pen(New SolidBrush(Def.ColorCurA), 1)
+                Using pn As New Pen(Def.ColorCurA, 1)
                     pn.DashStyle = Drawing2D.DashStyle.Dash
                     g.DrawLine(pn, x1, y1, x2, y2)
                 End Using
@@ -1639,12 +1641,16 @@ Partial Public Class frm89MtrChart
                 pnArray(1) = New Point(System.Convert.ToInt32(x1 - Def.SizeCur), System.Convert.ToInt32(y1 - (Def.SizeCur * 2)))
                 pnArray(2) = New Point(System.Convert.ToInt32(x1 + Def.SizeCur), System.Convert.ToInt32(y1 - (Def.SizeCur * 2)))
 
-                g.FillPolygon(New SolidBrush(Def.ColorCurA), pnArray)
+                Using br As New SolidBrush(Def.ColorCurA)
+                    g.FillPolygon(br, pnArray)
+                End Using
             End If
         Finally
             If Not g Is Nothing Then DirectCast(g, IDisposable).Dispose()
         End Try
 
+        Dim oldImage As Image = picChart.Image
         picChart.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 End Class
