@@ -1998,6 +1998,7 @@ Partial Public Class frm89MtrMemory
 
       'MenuItemの有効化を行う(個別)
       With tsddbComm
+         .DropDownItems(MenuCommIndex.Cab).Enabled = IsAllEnabled
          .DropDownItems(MenuCommIndex.WriteAll).Enabled = IsAllEnabled
          .DropDownItems(MenuCommIndex.WritePage).Enabled = IsAllEnabled
          .DropDownItems(MenuCommIndex.ReadPage).Enabled = IsAllEnabled
