@@ -377,8 +377,8 @@ Partial Public Class frm89Protocol
     ''' <param name="Cmd">有効にする場合はTrueを指定します.</param>
     Private Sub SetObjectEnabledSpeedSetPoint(ByVal Cmd As Boolean)
 
-        Me.btnPeakHoldR.Enabled = Cmd
-        Me.btnPeakHoldW.Enabled = Cmd
+        Me.btnSpeedSetPointRead.Enabled = Cmd
+        Me.btnSpeedSetPointWrite.Enabled = Cmd
 
     End Sub
 
