@@ -103,6 +103,11 @@ Partial Public Class frm89Protocol
         Reboot                  'ソフト ウェア リセット
     End Enum
 
+    ''' <summary>
+    ''' True while the debug-global labels hold values from a successful read
+    ''' </summary>
+    Private _IsDbgGlbValid As Boolean = False
+
 #End Region
 
 
@@ -220,6 +225,7 @@ Partial Public Class frm89Protocol
                 ' entries as there are labels.
                 _lblDbgGlb(i).Text = _Stp.Data.DebugGlobal.Debug(i).Hex
             Next
+            _IsDbgGlbValid = True
             '操作部を使用可能
             SetObjectEnabledDebugGlobal(True)
 
@@ -252,6 +258,7 @@ Partial Public Class frm89Protocol
                     For i As Integer = 0 To _lblDbgGlb.Count - 1
                         _lblDbgGlb(i).Text = Defined.CharCode.Exclamation
                     Next
+                    _IsDbgGlbValid = False
                 End If
 
                 SetObjectEnabledDebugGlobal(True)
@@ -401,6 +408,7 @@ Partial Public Class frm89Protocol
                 ' The flag is set before enqueuing, so the after-handler accepts the result
                 ' whenever it arrives.
                 _IsProc(ProcIndex.ReadDebugGlobal) = True
+                _IsDbgGlbValid = False
                 For i As Integer = 0 To _lblDbgGlb.Count - 1
                     ' Clearing first keeps stale values off screen if the read fails.
                     _lblDbgGlb(i).Text = String.Empty
@@ -414,10 +422,18 @@ Partial Public Class frm89Protocol
                 Dim Param As String = String.Empty
                 For i As Integer = 0 To _txtDbgGlb.Count - 1
                     Param = _txtDbgGlb(i).Text
-                    ' An empty text box writes back the value last shown in its label. For
+                    ' An empty text box writes back the value last read into its label. For
                     ' example, with three variables and only the second edited, the first and
                     ' third are sent unchanged.
-                    If String.IsNullOrEmpty(Param) Then Param = _lblDbgGlb(i).Text
+                    If String.IsNullOrEmpty(Param) Then
+                        If Not _IsDbgGlbValid Then
+                            _IsProc(ProcIndex.WriteDebugGlobal) = False
+                            SetObjectEnabledDebugGlobal(True)
+                            Me.Cursor = Cursors.Default
+                            Exit Sub
+                        End If
+                        Param = _lblDbgGlb(i).Text
+                    End If
                     _Stp.Data.DebugGlobal.SetWriteParamDebug(i, Param)
                 Next
 
