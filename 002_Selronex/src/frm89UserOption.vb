@@ -3031,7 +3031,7 @@ Public Class frm89UserOption
 
             Case SelectedTabIndex.Com
                 With Me._Edit.ComSet.Ports(Def.ComCfgIndex)
-                    .BaudRate.Set(Convert.ToInt32(_cboEdit(0).SelectedIndex))
+                    .BaudRate.Set(Convert.ToInt32(_cboEdit(0).SelectedValue))
                     .DataBits.Set(Convert.ToInt32(_cboEdit(1).SelectedValue))
                     .StopBits.Set(Convert.ToInt32(_cboEdit(2).SelectedValue))
                     .Parity.Set(Convert.ToInt32(_cboEdit(3).SelectedValue))
