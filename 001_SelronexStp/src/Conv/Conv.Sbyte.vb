@@ -23,7 +23,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(4S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(4S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
@@ -67,7 +67,7 @@ Namespace Conv
 
             ' In case the string length is smaller than data length, append 0 in L.H.S
 
-            Dim PaddedString As String = Value.PadLeft(4S, "0"c)
+            Dim PaddedString As String = If(Value, String.Empty).PadLeft(4S, "0"c)
 
             ' In case the string length is longer than data length, Truncate the extra Digits
 
