@@ -218,7 +218,7 @@ Public Class AmbControl
         ' Drops the trailing delimiter and ends the row. If no column is selected the row is empty
         ' and gets no line break. Only one character is removed, so this relies on a one-character
         ' delimiter.
-        If Bld.Length > 1 Then
+        If Bld.Length > 0 Then
             Bld.Remove(Bld.Length - 1, 1)
             Bld.AppendLine()
         End If

@@ -185,7 +185,7 @@ Public Class MotorDriver
         Next
         ' Removes the trailing delimiter and adds the line break. An empty selection gives an
         ' empty string.
-        If Bld.Length > 1 Then
+        If Bld.Length > 0 Then
             Bld.Remove(Bld.Length - 1, 1)
             Bld.AppendLine()
         End If
