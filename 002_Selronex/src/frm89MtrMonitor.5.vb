@@ -217,7 +217,9 @@ Partial Public Class frm89MtrMonitor : Inherits System.Windows.Forms.Form
       End Using
 
       ' A new bitmap replaces the box image on every call.
+      Dim OldImage As Image = picObj.Image
       picObj.Image = BmpObj
+      If OldImage IsNot Nothing Then OldImage.Dispose()
 
    End Sub
 End Class
