@@ -178,6 +178,16 @@ Public Class AmbTests
                     Assert.True(WaitFor(Function() Device.Received(" @AA5").Count = 1 AndAlso Apply.Enabled), "edit")
                     Assert.StartsWith(" @AA4" & "0101" & "0000" & "0001" & "0000" & "0001", Device.Received(" @AA4")(0))
                     Assert.StartsWith(" @AA5" & "55AA", Device.Received(" @AA5")(0))
+                    ' A negative word goes out as its four Int16 digits.
+                    Ctl(Of NumericUpDown)(Frm, "nudEditDec0").Value = -1
+                    Apply.PerformClick()
+                    Assert.True(WaitFor(Function() Device.Received(" @AA5").Count = 2 AndAlso Apply.Enabled), "negative")
+                    Assert.Equal(" @AA5" & "FFFF" & Stp.Protocol.AmbHandle.Base.Checksum("A5FFFF"), Device.Received(" @AA5")(1))
+                    ' A length of one word becomes one long, not zero.
+                    Ctl(Of NumericUpDown)(Frm, "nudDumpLen").Value = 1
+                    Ctl(Of RadioButton)(Frm, "rbtDumpSizeLong").Checked = True
+                    Assert.Equal(1D, Ctl(Of NumericUpDown)(Frm, "nudDumpLen").Value)
+                    Ctl(Of RadioButton)(Frm, "rbtDumpSizeWord").Checked = True
                     Frm.Close()
                 End Sub)
         End Using
@@ -345,6 +355,9 @@ Public Class AmbTests
                     AnswerFileDialog(Fft)
                     Run(Frm, "SaveDataFile")
                     Dim Gain As Double = Plot(6)(Bin)
+                    ' Another packet count on screen, and channel B as a test-box list row leaves it.
+                    Ctl(Of ComboBox)(Frm, "cboFrPkt").SelectedIndex = 6
+                    Ctl(Of Object)(GlobalVariable._Config, "AmbScopeFft").Ch(1).ChannelIndex = Stp.Protocol.AmbHandle.ChannelAddressIndex.ChBUniversalPosition
                     For Each List As List(Of Double) In Plot
                         List.Clear()
                     Next
@@ -352,6 +365,8 @@ Public Class AmbTests
                     Run(Frm, "LoadDataFile")
                     Assert.True(WaitFor(Function() Plot(6).Count > 0), "load")
                     Assert.Equal(Gain, Plot(6)(Bin))
+                    ' The file's 32 packets come back.
+                    Assert.Equal(3, Ctl(Of ComboBox)(Frm, "cboFrPkt").SelectedIndex)
                     Frm.Close()
                 End Sub)
         End Using

@@ -484,7 +484,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ProtocolPanel_AltEInServiceMode_ReadsLedOutputAndSecondSpeedOption()
-        Using Device As New StandIn("L=05", "90009=05", "00014=157C00FF1388")
+        Using Device As New StandIn("L=05", "90009=05", "00014=157C00FF1388", "9F001=" & String.Concat(Enumerable.Range(1, 16).Select(Function(i) i.ToString("X4"))))
             UiThread.Run(Sub()
                    Dim ServiceMode As Boolean = Selronex.GlobalVariable._IsServiceMode
                    Try
@@ -506,6 +506,16 @@ Public Class MainWindowTests
                                           Click(Panel, "btn2ndSpdR_Click")
                                           WaitFor(Function() Ctl(Panel, "lbl2ndSpdCrnt").Text = "5000", "2nd speed")
                                           Assert.Equal("Enable", Ctl(Panel, "lbl2ndSpdOpt").Text)
+                                          ' Debug globals: a write before any read sends nothing (the blank labels
+                                          ' would go out as 0000); after a read, unedited variables keep their values.
+                                          Ctl(Panel, "txtDebugGlobal00").Text = "1234"
+                                          Click(Panel, "btnDebugGlobalW_Click")
+                                          Click(Panel, "btnDebugGlobalR_Click")
+                                          WaitFor(Function() Ctl(Panel, "lblDebugGlobal15").Text.Length = 4, "debug globals read")
+                                          Assert.Equal("0010", Ctl(Panel, "lblDebugGlobal15").Text)
+                                          Click(Panel, "btnDebugGlobalW_Click")
+                                          WaitFor(Function() Ctl(Panel, "lblDebugGlobal00").Text = "1234", "debug globals written and read back")
+                                          Assert.Equal(New String() {" 9F001" & "1234" & String.Concat(Enumerable.Range(2, 15).Select(Function(i) i.ToString("X4")))}, Device.Received(" 9F001").ToArray())
                                           Panel.Close()
                                       End Sub)
                    Finally

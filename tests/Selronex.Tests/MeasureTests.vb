@@ -190,6 +190,15 @@ Public Class MeasureTests
                        Assert.Equal(New String() {"READY", "MATCHED", ""}, vars.Take(3).Select(Function(v) v.Stored).ToArray())
                        Assert.Equal(2, dev.Received(" E").Count)
 
+                       ' A bad speed fails its row instead of resending the old one; an hour past 23 fails its row.
+                       txt.Lines = {"SET_SPD 50:HZ", "SET_SPD X:HZ"}
+                       H8Ui.Call(frm, "btnSeqRun_Click", frm, EventArgs.Empty)
+                       H8Ui.WaitUntil(Function() info.Text = "Error: row 2", 10000)
+                       Assert.Equal(1, dev.Received(" h").Count)
+                       txt.Lines = {"IF_NOW 0:25:00 NOP"}
+                       H8Ui.Call(frm, "btnSeqRun_Click", frm, EventArgs.Empty)
+                       H8Ui.WaitUntil(Function() info.Text = "Error: row 1", 10000)
+
                        ' Abort ends a long wait at once.
                        txt.Lines = {"SLEEP 60:S"}
                        Dim tmr As New Windows.Forms.Timer() With {.Interval = 300}
