@@ -361,6 +361,7 @@ Namespace Firmware
     Public Overrides Sub SetDefault()
       MyBase.SetDefault()
 
+      _PathFw = ""
       _WaitTestApp = _DEF_WAIT_TEST
       _WaitTestLdr = _DEF_WAIT_TEST
       _WaitLdrBoot = _DEF_WAIT_LDR_BOOT
