@@ -249,4 +249,43 @@ Public Class ProtocolTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Socket_OpenAfterThePeerDropped_ReconnectsAndReceives()
+        ' The program opens the link on its UI thread; the receive worker of the dropped link
+        ' is still running when Open is called again.
+        Dim L As New TcpListener(IPAddress.Loopback, 0)
+        L.Start()
+        Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
+        UiThread.Run(Sub()
+                         Dim S As New Stp.Device.Socket()
+                         S.Settings.IpAddress = "127.0.0.1"
+                         S.Settings.IpPort = Port
+                         S.IsAborted = False
+                         Try
+                             Assert.True(S.Open())
+                             L.AcceptTcpClient().Close()
+                             Dim Tries As Integer = 0
+                             Do While S.Send(New Byte() {65, 13}) AndAlso Tries < 50
+                                 Tries += 1
+                                 Thread.Sleep(20)
+                             Loop
+                             Dim Pending As Task(Of TcpClient) = L.AcceptTcpClientAsync()
+                             Assert.True(S.Open(), S.Message)
+                             Using Peer As TcpClient = Pending.Result
+                                 Peer.GetStream().Write(New Byte() {1, 2, 3}, 0, 3)
+                                 Dim W As Stopwatch = Stopwatch.StartNew()
+                                 Do While S.ReceivedByteNum < 3 AndAlso W.ElapsedMilliseconds < 3000
+                                     System.Windows.Forms.Application.DoEvents()
+                                     Thread.Sleep(5)
+                                 Loop
+                                 Assert.Equal(3, S.ReceivedByteNum)
+                                 Assert.True(S.Close())
+                             End Using
+                         Finally
+                             S.Dispose()
+                             L.Stop()
+                         End Try
+                     End Sub)
+    End Sub
+
 End Class

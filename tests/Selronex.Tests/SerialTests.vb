@@ -254,6 +254,22 @@ Public Class SerialTests
     End Sub
 
     <Fact>
+    Public Sub FirmwareC28_ApplicationShorterThanHeader_ReportsInvalidDataAndSendsNoLoaderBytes()
+        Dim Loader As String = Path.GetTempFileName()
+        Dim App As String = Path.GetTempFileName()
+        File.WriteAllLines(Loader, {":000000        1011121314151617"})
+        ' 10 bytes: fewer than the 24-byte application header.
+        File.WriteAllLines(App, {":000000        40414243444546474849"})
+        Using Device As New SerialStandIn(False)
+            Dim Texts As List(Of String) = TransferByForm(Device, "rbtFw01", 1, {Loader, App}, "_Mtr",
+                Sub(Mtr) Mtr.Config.WaitTimeFirstLoaderBoot = 100)
+            Assert.Equal(1, Texts.Count)
+            Assert.Contains("invalid data", Texts(0))
+            Assert.Empty(Device.Lines("<- [C28 loader]"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FirmwareC28_WithoutApplication_ReportsFailureAndSendsNoLoaderBytes()
         Dim Loader As String = Path.GetTempFileName()
         File.WriteAllLines(Loader, {":000000        10111213"})
