@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Selronex
 
 ''' <summary>
-''' Issue 9: the AMB forms (control, test box, handle console, memory, monitor, oscilloscope, FFT),
+''' The AMB forms (control, test box, handle console, memory, monitor, oscilloscope, FFT),
 ''' opened as the program opens them once its link is up, with GlobalVariable's STP layer linked by
 ''' socket to the device stand-in (stubs/DeviceStandIn), and the file formats and rules they rest on.
 ''' </summary>

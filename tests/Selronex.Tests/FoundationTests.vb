@@ -3,7 +3,7 @@ Imports Selronex.Stp
 Imports Selronex.Stp.Defined
 
 ''' <summary>
-''' Library foundation (issue 3): FFT and windows, the log user config, and the sequence mode
+''' Library foundation: FFT and windows, the log user config, and the sequence mode
 ''' names the jobs rest on.
 ''' </summary>
 Public Class FoundationTests

@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 Imports Selronex.Stp.Protocol
 
 ''' <summary>
-''' Issue 7: the start and the main window. The forms run as the program joins them: the default
+''' The start and the main window. The forms run as the program joins them: the default
 ''' instances on one UI thread (My.Forms keeps them per thread), linked by socket to the device
 ''' stand-in (StandIn).
 ''' </summary>

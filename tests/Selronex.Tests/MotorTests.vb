@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Selronex
 
 ''' <summary>
-''' Issue 10: the motor-driver, autotest, debug and inspection forms, opened as the program opens
+''' The motor-driver, autotest, debug and inspection forms, opened as the program opens
 ''' them once its link is up, with GlobalVariable's STP layer linked by socket to the device
 ''' stand-in (stubs/DeviceStandIn).
 ''' </summary>

@@ -6,7 +6,7 @@ Imports System.Threading
 Imports Selronex.Stp.Protocol
 
 ''' <summary>
-''' Issue 4: Protocol.Application.Layer as the program creates it, linked by socket to a loopback
+''' Protocol.Application.Layer as the program creates it, linked by socket to a loopback
 ''' listener that answers with the framing of Protocol.Transmission.Layer.
 ''' </summary>
 Public Class ProtocolTests

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports Selronex.Stp
 
 ''' <summary>
-''' The program's Stp classes (issue 6): the logging engine behind every data log.
+''' The program's Stp classes: the logging engine behind every data log.
 ''' </summary>
 Public Class StpTests
 
