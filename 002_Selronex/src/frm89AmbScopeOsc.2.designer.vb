@@ -59,7 +59,7 @@ Partial Class frm89AmbScopeOsc
     Friend WithEvents lblDivDn0 As System.Windows.Forms.Label
     Friend WithEvents lblDivUp0 As System.Windows.Forms.Label
     Friend WithEvents lblAreaUp5 As System.Windows.Forms.Label
-    Friend WithEvents lblScrnDn5 As System.Windows.Forms.Label
+    Friend WithEvents lblAreaDn5 As System.Windows.Forms.Label
     Friend WithEvents lblAreaUp4 As System.Windows.Forms.Label
     Friend WithEvents lblAreaDn4 As System.Windows.Forms.Label
     Friend WithEvents lblAreaUp3 As System.Windows.Forms.Label

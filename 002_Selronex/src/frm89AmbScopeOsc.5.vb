@@ -161,7 +161,7 @@ Partial Public Class frm89AmbScopeOsc
         Next
 
         _lblAreaDn = New List(Of Label)(New Label() {Me.lblAreaDn0, Me.lblAreaDn1, Me.lblAreaDn2, _
-                                                     Me.lblAreaDn3, Me.lblAreaDn4, Me.lblScrnDn5})
+                                                     Me.lblAreaDn3, Me.lblAreaDn4, Me.lblAreaDn5})
         For i As Int32 = 0 To _lblAreaDn.Count - 1
             With _lblAreaDn.Item(i)
                 .AutoSize = False

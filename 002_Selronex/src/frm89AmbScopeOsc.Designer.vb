@@ -103,7 +103,7 @@ Partial Class frm89AmbScopeOsc
         Me.lblMeas5 = New System.Windows.Forms.Label()
         Me.lblItemMeas5 = New System.Windows.Forms.Label()
         Me.lblAreaUp5 = New System.Windows.Forms.Label()
-        Me.lblScrnDn5 = New System.Windows.Forms.Label()
+        Me.lblAreaDn5 = New System.Windows.Forms.Label()
         Me.lblDiv5 = New System.Windows.Forms.Label()
         Me.lblItemOffset5 = New System.Windows.Forms.Label()
         Me.pnlCh4 = New System.Windows.Forms.Panel()
@@ -994,7 +994,7 @@ Partial Class frm89AmbScopeOsc
         Me.pnlCh5.Controls.Add(Me.lblMeas5)
         Me.pnlCh5.Controls.Add(Me.lblItemMeas5)
         Me.pnlCh5.Controls.Add(Me.lblAreaUp5)
-        Me.pnlCh5.Controls.Add(Me.lblScrnDn5)
+        Me.pnlCh5.Controls.Add(Me.lblAreaDn5)
         Me.pnlCh5.Controls.Add(Me.chkSig5)
         Me.pnlCh5.Controls.Add(Me.lblDiv5)
         Me.pnlCh5.Controls.Add(Me.lblItemOffset5)
@@ -1190,14 +1190,14 @@ Partial Class frm89AmbScopeOsc
         Me.lblAreaUp5.TabIndex = 2
         Me.lblAreaUp5.Text = "v"
         '
-        'lblScrnDn5
+        'lblAreaDn5
         '
-        Me.lblScrnDn5.AutoSize = True
-        Me.lblScrnDn5.Location = New System.Drawing.Point(5, 20)
-        Me.lblScrnDn5.Name = "lblScrnDn5"
-        Me.lblScrnDn5.Size = New System.Drawing.Size(15, 15)
-        Me.lblScrnDn5.TabIndex = 1
-        Me.lblScrnDn5.Text = "^"
+        Me.lblAreaDn5.AutoSize = True
+        Me.lblAreaDn5.Location = New System.Drawing.Point(5, 20)
+        Me.lblAreaDn5.Name = "lblAreaDn5"
+        Me.lblAreaDn5.Size = New System.Drawing.Size(15, 15)
+        Me.lblAreaDn5.TabIndex = 1
+        Me.lblAreaDn5.Text = "^"
         '
         'lblDiv5
         '
