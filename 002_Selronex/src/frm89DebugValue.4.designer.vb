@@ -1,4 +1,0 @@
-Partial Class frm89DebugValue
-    Inherits System.Windows.Forms.Form
-
-End Class

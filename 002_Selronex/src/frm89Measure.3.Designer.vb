@@ -1,4 +1,0 @@
-Partial Class frm89Measure
-    Inherits System.Windows.Forms.Form
-
-End Class
