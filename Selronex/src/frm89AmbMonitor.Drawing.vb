@@ -459,9 +459,7 @@ Partial Public Class frm89AmbMonitor
         End Using
 
         ' Picturboxに描画内容を反映
-        Dim OldImage As Image = _picPos(Index).Image
-        _picPos(Index).Image = PictureBmp(Index)
-        If OldImage IsNot Nothing Then OldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(_picPos(Index), PictureBmp(Index))
       End Using
     Next
     PenBrush.Dispose()
@@ -533,9 +531,7 @@ Partial Public Class frm89AmbMonitor
       End Using
 
       ' Picturboxに描画内容を反映
-      Dim OldImage As Image = _picComp(Index).Image
-      _picComp(Index).Image = PictureBmp
-      If OldImage IsNot Nothing Then OldImage.Dispose()
+      Stp.UI.Obj.ReplaceImage(_picComp(Index), PictureBmp)
 
     End Using
     PenBrush.Dispose()
@@ -602,9 +598,7 @@ Partial Public Class frm89AmbMonitor
     End Using
 
     ' Picturboxに描画内容を反映
-    Dim OldImage As Image = picObj.Image
-    picObj.Image = PictureBmp
-    If OldImage IsNot Nothing Then OldImage.Dispose()
+    Stp.UI.Obj.ReplaceImage(picObj, PictureBmp)
     PenBrush.Dispose()
   End Sub
 

@@ -528,9 +528,7 @@ Partial Public Class frm89AmbScopeOsc
                 End Using
             End Using
 
-            Dim OldPic As Image = _picPlot(Index).Image
-            _picPlot(Index).Image = Pic
-            If OldPic IsNot Nothing Then OldPic.Dispose()
+            Stp.UI.Obj.ReplaceImage(_picPlot(Index), Pic)
         End If
     End Sub
 
@@ -735,9 +733,7 @@ Partial Public Class frm89AmbScopeOsc
                 End Using
             End Using
 
-            Dim OldPic As Image = _picPlot(Index).Image
-            _picPlot(Index).Image = Pic
-            If OldPic IsNot Nothing Then OldPic.Dispose()
+            Stp.UI.Obj.ReplaceImage(_picPlot(Index), Pic)
         End If
     End Sub
 

@@ -645,9 +645,7 @@ Partial Public Class frm89AmbScopefft
         End If
       End If
 
-      Dim oldImage As Image = _picPlot(Index).Image
-      _picPlot(Index).Image = bmp
-      If oldImage IsNot Nothing Then oldImage.Dispose()
+      Stp.UI.Obj.ReplaceImage(_picPlot(Index), bmp)
     Finally
       If g IsNot Nothing Then g.Dispose()
     End Try

@@ -240,9 +240,7 @@ Partial Public Class frm89AmbScopefft
     End Using
 
     '*** Transfer bitmap ***
-    Dim oldImage As Image = _picPlot(Index).Image
-    _picPlot(Index).Image = bmp
-    If oldImage IsNot Nothing Then oldImage.Dispose()
+    Stp.UI.Obj.ReplaceImage(_picPlot(Index), bmp)
 
   End Sub
 
@@ -524,9 +522,7 @@ Partial Public Class frm89AmbScopefft
       End If
 
       '*** Transfer bitmap ***
-      Dim oldImage As Image = _picPlot(Index).Image
-      _picPlot(Index).Image = bmp
-      If oldImage IsNot Nothing Then oldImage.Dispose()
+      Stp.UI.Obj.ReplaceImage(_picPlot(Index), bmp)
 
     End Using
 

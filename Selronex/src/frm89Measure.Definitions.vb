@@ -157,9 +157,7 @@ Partial Public Class frm89Measure
                     i += 1.0F
                 Next
             End Using
-            Dim OldImg As Image = .Image
-            .Image = Drw
-            If OldImg IsNot Nothing Then OldImg.Dispose()
+            Stp.UI.Obj.ReplaceImage(_picValue.Item(ItemIndex.AmbCrntXhP), Drw)
         End With
     End Sub
 

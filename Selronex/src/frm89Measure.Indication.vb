@@ -462,9 +462,7 @@ DISABLE_WARNING:
             End If
         End Using
 
-        Dim oldImage As System.Drawing.Image = picObj.Image
-        picObj.Image = bmScale
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(picObj, bmScale)
     End Sub
 
     ''' <summary>
@@ -530,9 +528,7 @@ DISABLE_WARNING:
             End If
         End Using
 
-        Dim oldImage As System.Drawing.Image = picObj.Image
-        picObj.Image = bmScale
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(picObj, bmScale)
     End Sub
 
     Private Sub DrawGraphSpeed()
@@ -588,9 +584,7 @@ DISABLE_WARNING:
 
         End Using
 
-        Dim oldImage As System.Drawing.Image = pictureObject.Image
-        pictureObject.Image = bmMain
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(pictureObject, bmMain)
     End Sub
 
     Private Sub DrawGraphHorizontal(ByVal picObj As PictureBox, ByVal Value As Double, ByVal Config As UI.DrawingConfig)
@@ -624,9 +618,7 @@ DISABLE_WARNING:
 
         End Using
 
-        Dim oldImage As System.Drawing.Image = picObj.Image
-        picObj.Image = bmMain
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(picObj, bmMain)
     End Sub
 
 #End Region

@@ -314,9 +314,7 @@ Partial Public Class frm89MeasureServ
         End Using
       End If
     End Using
-    Dim old As Image = picObj.Image
-    picObj.Image = bmp
-    If old IsNot Nothing Then old.Dispose()
+    Stp.UI.Obj.ReplaceImage(picObj, bmp)
 
   End Sub
 
@@ -374,9 +372,7 @@ Partial Public Class frm89MeasureServ
         End Using
       End If
     End Using
-    Dim old As Image = picObj.Image
-    picObj.Image = bmp
-    If old IsNot Nothing Then old.Dispose()
+    Stp.UI.Obj.ReplaceImage(picObj, bmp)
 
   End Sub
 
@@ -433,9 +429,7 @@ Partial Public Class frm89MeasureServ
           End Using
         Next
       End Using
-      Dim old As Image = pic.Image
-      pic.Image = bmp
-      If old IsNot Nothing Then old.Dispose()
+      Stp.UI.Obj.ReplaceImage(pic, bmp)
     End If
 
   End Sub
@@ -461,9 +455,7 @@ Partial Public Class frm89MeasureServ
           g.FillRectangle(bc, 0, 0, sngX, sngHeight)
         End Using
       End Using
-      Dim old As Image = picObj.Image
-      picObj.Image = bmp
-      If old IsNot Nothing Then old.Dispose()
+      Stp.UI.Obj.ReplaceImage(picObj, bmp)
     End If
 
   End Sub
@@ -521,9 +513,7 @@ Partial Public Class frm89MeasureServ
           i += 1
         Next
       End Using
-      Dim old As Image = pic.Image
-      pic.Image = bmp
-      If old IsNot Nothing Then old.Dispose()
+      Stp.UI.Obj.ReplaceImage(pic, bmp)
     End If
 
   End Sub
@@ -579,9 +569,7 @@ Partial Public Class frm89MeasureServ
           g.DrawLine(p, 0, 0, sngA, sngB)
         End Using
       End Using
-      Dim old As Image = _picValue(Index).Image
-      _picValue(Index).Image = bmp
-      If old IsNot Nothing Then old.Dispose()
+      Stp.UI.Obj.ReplaceImage(_picValue(Index), bmp)
     End If
 
   End Sub
@@ -636,9 +624,7 @@ Partial Public Class frm89MeasureServ
         End Using
 
       End Using
-      Dim old As Image = picDsw.Image
-      picDsw.Image = bmp
-      If old IsNot Nothing Then old.Dispose()
+      Stp.UI.Obj.ReplaceImage(picDsw, bmp)
     End If
 
   End Sub

@@ -1649,8 +1649,6 @@ Partial Public Class frm89MtrChart
             If Not g Is Nothing Then DirectCast(g, IDisposable).Dispose()
         End Try
 
-        Dim oldImage As Image = picChart.Image
-        picChart.Image = bmp
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Stp.UI.Obj.ReplaceImage(picChart, bmp)
     End Sub
 End Class

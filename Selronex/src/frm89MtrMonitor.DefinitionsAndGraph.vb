@@ -217,9 +217,7 @@ Partial Public Class frm89MtrMonitor : Inherits System.Windows.Forms.Form
       End Using
 
       ' A new bitmap replaces the box image on every call.
-      Dim OldImage As Image = picObj.Image
-      picObj.Image = BmpObj
-      If OldImage IsNot Nothing Then OldImage.Dispose()
+      Stp.UI.Obj.ReplaceImage(picObj, BmpObj)
 
    End Sub
 End Class

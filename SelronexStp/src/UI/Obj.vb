@@ -54,6 +54,16 @@ Public Class Obj
         End With
     End Sub
 
+    ''' <summary>
+    ''' Shows NewImage in the box and disposes the image it showed before, for boxes whose image is
+    ''' drawn anew on every update and held nowhere else.
+    ''' </summary>
+    Public Shared Sub ReplaceImage(ByVal picObj As System.Windows.Forms.PictureBox, ByVal NewImage As Image)
+        Dim OldImage As Image = picObj.Image
+        picObj.Image = NewImage
+        If OldImage IsNot Nothing Then OldImage.Dispose()
+    End Sub
+
     ''' <param name="Value">Optional Value:Setting Value</param>
     ''' <param name="Maximum">Optional Maximum:Progress Max Value</param>
     Public Shared Sub UpdateProgressValue(ByVal tspbObj As System.Windows.Forms.ToolStripProgressBar,
