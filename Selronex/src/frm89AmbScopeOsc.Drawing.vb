@@ -491,7 +491,7 @@ Partial Public Class frm89AmbScopeOsc
                 Next
 
                 'draw captions of the axis-X
-                Using frnt As New Font(Me.Font.FontFamily, 7)
+                Using frnt As New Font(Me.Font.FontFamily, 7), brsS As New SolidBrush(Def.ColorStrings)
                     yb = Def.FrY + plH
 
                     ' Labels go on every second division. The first is left-aligned and the last
@@ -521,9 +521,7 @@ Partial Public Class frm89AmbScopeOsc
                             Case Else : xb = Def.FrX + valY * scaleT - strSze.Width * 0.5F
                         End Select
 
-                        Using brsS As New SolidBrush(Def.ColorStrings)
-                            grpPnl.DrawString(strY, frnt, brsS, xb, yb)
-                        End Using
+                        grpPnl.DrawString(strY, frnt, brsS, xb, yb)
                     Next
                 End Using
             End Using
