@@ -124,27 +124,19 @@ Public Class Socket
 
         Try
 
-            ' Close Connection (also a dropped one, whose receive worker may still be running)
-            If _TcpClient.Connected OrElse _bgwRcv.IsBusy Then
-
-                _bgwRcv.CancelAsync()
-                Do While _bgwRcv.IsBusy
-                    ' Aborting during the wait returns False and leaves the old connection open.
-                    If _IsAborted Then
-                        Return False
-                    End If
-                    System.Windows.Forms.Application.DoEvents()
-                    Thread.Sleep(1)
-                Loop
-                _NetStream.Close()
-                _TcpClient.Close()
-
-            Else
-
-                If _NetStream IsNot Nothing Then _NetStream.Close()
-                _TcpClient.Close()
-
-            End If
+            ' Close Connection (also a dropped one, whose receive worker may still be running):
+            ' the worker stops before its stream is closed.
+            _bgwRcv.CancelAsync()
+            Do While _bgwRcv.IsBusy
+                ' Aborting during the wait returns False and leaves the old connection open.
+                If _IsAborted Then
+                    Return False
+                End If
+                System.Windows.Forms.Application.DoEvents()
+                Thread.Sleep(1)
+            Loop
+            If _NetStream IsNot Nothing Then _NetStream.Close()
+            _TcpClient.Close()
 
             ' Open Connection
             _TcpClient = New System.Net.Sockets.TcpClient()
