@@ -321,11 +321,10 @@ Namespace Conv
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Shared Function ToHex(ByVal Value As ULong, Optional ByVal Length As Integer = 16S) As String
-            ' The bits are reinterpreted as Long, so values above Long.MaxValue
-            ' (9223372036854775807) give the same 16 hex digits as their unsigned form.
-            Dim ConvertedValue As Long = BitConverter.ToInt64(BitConverter.GetBytes(Value), 0)
+            ' The "X" format writes every unsigned value, also those above Long.MaxValue
+            ' (9223372036854775807), as uppercase hex.
             If (Length <= Nothing) Then Length = 16S
-            Return Convert.ToString(ConvertedValue, 16).ToUpper.PadLeft(Length, "0"c)
+            Return Value.ToString("X").PadLeft(Length, "0"c)
         End Function
 
 #End Region
