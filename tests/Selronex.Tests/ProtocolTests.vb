@@ -126,6 +126,21 @@ Public Class ProtocolTests
     End Sub
 
     <Fact>
+    Public Sub ReadDrvStatus_SendsItsReadAndParsesTheAnswer()
+        Using Device As New Listener(Function(Command) If(Command = "?K", Answer(" K0012"), New Byte() {ACK}))
+            Dim Stp As Application.Layer = NewLayer(Device)
+            Try
+                Stp.SendOnce(ProcessIndex.ReadDrvStatus)
+                Assert.True(Stp.Data.DrvStatus.IsReadSucceeded, Stp.TransInfo)
+                Assert.Equal(18, CInt(Stp.Data.DrvStatus.DrvSts.Signed))
+                Assert.Equal(New String() {"?K"}, Device.Commands.ToArray)
+            Finally
+                Stp.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NakAndNoAnswer_TakeTheirErrorPaths()
         Using Device As New Listener(Function(Command) If(Command = "?e", New Byte() {NAK}, Nothing))
             Dim Stp As Application.Layer = NewLayer(Device)

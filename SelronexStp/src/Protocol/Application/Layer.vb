@@ -855,6 +855,7 @@ Public Class Layer
             Case ProcessIndex.ReadDrvCommand : Return ProcCommRead(Index, _Data.DrvCommand)
             Case ProcessIndex.WriteDrvCommand : Return ProcCommWrite(Index, _Data.DrvCommand)
             Case ProcessIndex.ReadDrvStatus49 : Return ProcCommRead(Index, _Data.DrvStatus49)
+            Case ProcessIndex.ReadDrvStatus : Return ProcCommRead(Index, _Data.DrvStatus)
             Case ProcessIndex.ReadLedOutput : Return ProcCommRead(Index, _Data.LedOutput)
             Case ProcessIndex.ReadModFonct : Return ProcCommRead(Index, _Data.ModFonct)
             Case ProcessIndex.ReadDspConfig49 : Return ProcCommRead(Index, _Data.DspConfig49)
