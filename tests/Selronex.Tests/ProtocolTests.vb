@@ -141,6 +141,23 @@ Public Class ProtocolTests
     End Sub
 
     <Fact>
+    Public Sub WriteBaudRateSwitch_RaisesTheWriteCompletedEvent()
+        Using Device As New Listener(Function(Command) New Byte() {ACK})
+            Dim Stp As Application.Layer = NewLayer(Device)
+            Try
+                Dim Written As Boolean = False
+                AddHandler Stp.Data.BaudRateSwitch.WriteProcCompleted, Sub() Written = True
+                Stp.Data.BaudRateSwitch.SetWriteParamBaudRateIndex(Global.Selronex.Stp.Defined.BaudRateIndex.Br115k2)
+                Stp.SendOnce(ProcessIndex.WriteBaudRateSwitch)
+                Assert.True(Stp.Data.BaudRateSwitch.IsWriteSucceeded, Stp.TransInfo)
+                Assert.True(Written)
+            Finally
+                Stp.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NakAndNoAnswer_TakeTheirErrorPaths()
         Using Device As New Listener(Function(Command) If(Command = "?e", New Byte() {NAK}, Nothing))
             Dim Stp As Application.Layer = NewLayer(Device)

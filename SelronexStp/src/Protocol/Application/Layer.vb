@@ -1520,8 +1520,8 @@ Public Class Layer
             Case ProcessIndex.WriteEepromImage1 : _Data.EepromImage(1).RaiseWriteProcCompletedEvent()
             Case ProcessIndex.ReadEepromImage2 : _Data.EepromImage(2).RaiseReadProcCompletedEvent()
             Case ProcessIndex.WriteEepromImage2 : _Data.EepromImage(2).RaiseWriteProcCompletedEvent()
-            Case ProcessIndex.ReadBaudRateSwitch
-            Case ProcessIndex.WriteBaudRateSwitch : _Data.BaudRateSwitch.RaiseReadProcCompletedEvent()
+            Case ProcessIndex.ReadBaudRateSwitch : _Data.BaudRateSwitch.RaiseReadProcCompletedEvent()
+            Case ProcessIndex.WriteBaudRateSwitch : _Data.BaudRateSwitch.RaiseWriteProcCompletedEvent()
             Case ProcessIndex.ReadOperationPort : _Data.OperationPort.RaiseReadProcCompletedEvent()
             Case ProcessIndex.WriteOperationPort : _Data.OperationPort.RaiseWriteProcCompletedEvent()
             Case ProcessIndex.ReadCommCount : _Data.CommCount.RaiseReadProcCompletedEvent()
