@@ -33,6 +33,12 @@ Public Class Layer
     ''' </summary>
     Private _CommInt As Generic.Queue(Of ProcessIndex)      '画面更新系の通信用
     ''' <summary>
+    ''' Held around every Enqueue, Dequeue and Clear of _CommNor and _CommInt: callers enqueue on
+    ''' their own thread while the worker takes, re-queues and clears. Only the worker removes
+    ''' items, so its Count checks need no lock.
+    ''' </summary>
+    Private ReadOnly _CommLock As New Object
+    ''' <summary>
     ''' Handshake flag: ProcCommMain sets it after its initial clears, and Start waits for it.
     ''' </summary>
     Private _IsMainLoopWorked As Boolean
@@ -681,11 +687,13 @@ Public Class Layer
     Public Sub Enqueue(ByVal Index As ProcessIndex, Optional ByVal IsInterrupted As Boolean = False)
         ' Each queue is first in, first out, and one item is taken per loop pass. Anything
         ' enqueued while the loop is stopped is kept only until the next Start clears the queues.
-        If IsInterrupted Then
-            _CommInt.Enqueue(Index)
-        Else
-            _CommNor.Enqueue(Index)
-        End If
+        SyncLock _CommLock
+            If IsInterrupted Then
+                _CommInt.Enqueue(Index)
+            Else
+                _CommNor.Enqueue(Index)
+            End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -718,8 +726,10 @@ Public Class Layer
         Dim FailCntPrevious As Boolean = False
         Dim Index As ProcessIndex
 
-        Call _CommNor.Clear()
-        Call _CommInt.Clear()
+        SyncLock _CommLock
+            Call _CommNor.Clear()
+            Call _CommInt.Clear()
+        End SyncLock
 
         _IsCommFailed = False
         ' Starting as recovered means the first successful exchange raises no CommFailRecovered.
@@ -739,12 +749,16 @@ Public Class Layer
             If _IsCommPaused Then 'DCS取得中であるか
                 'DCS取得中ならば何もしない。実際に通信は行われている。
             ElseIf _CommInt.Count > 0 Then
-                Index = _CommInt.Dequeue
+                SyncLock _CommLock
+                    Index = _CommInt.Dequeue
+                End SyncLock
                 If Not ProcCommSub(Index) Then
                     Exit While
                 End If
             ElseIf _CommNor.Count > 0 Then
-                Index = _CommNor.Dequeue
+                SyncLock _CommLock
+                    Index = _CommNor.Dequeue
+                End SyncLock
                 If Not ProcCommSub(Index) Then
                     Exit While
                 End If
@@ -757,8 +771,10 @@ Public Class Layer
             If _IsCommFailed Then
                 If Not FailCntPrevious Then
                     FailCntPrevious = True
-                    Call _CommInt.Clear()
-                    Call _CommNor.Clear()
+                    SyncLock _CommLock
+                        Call _CommInt.Clear()
+                        Call _CommNor.Clear()
+                    End SyncLock
                     _Data.Clear()
                 End If
             Else
