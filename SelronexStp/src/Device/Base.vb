@@ -9,7 +9,7 @@ Public Class Base
 
     Protected _IsAborted As Boolean
     Protected _Msg As String
-    Protected _Rcv As Queue(Of Byte)
+    Protected _Rcv As Queue(Of Byte)    ' Filled by the receive thread; each Enqueue, Dequeue and Clear holds SyncLock _Rcv.
 
 #End Region
 
@@ -87,11 +87,13 @@ Public Class Base
 
         ' The count is read once. Bytes queued by the receive thread after this point stay for the
         ' next call.
-        Dim cnt As Integer = _Rcv.Count
-        Array.Resize(Buf, cnt)
-        For i As Integer = 0 To cnt - 1
-            Buf(i) = _Rcv.Dequeue()
-        Next
+        SyncLock _Rcv
+            Dim cnt As Integer = _Rcv.Count
+            Array.Resize(Buf, cnt)
+            For i As Integer = 0 To cnt - 1
+                Buf(i) = _Rcv.Dequeue()
+            Next
+        End SyncLock
         Return True
 
     End Function

@@ -39,9 +39,11 @@ Public Class SerialPort
                 Dim Buf(0) As Byte
                 Array.Resize(Buf, cnt)
                 _Device.Read(Buf, 0, cnt)
-                For i As Integer = 0 To cnt - 1
-                    _Rcv.Enqueue(Buf(i))
-                Next
+                SyncLock _Rcv
+                    For i As Integer = 0 To cnt - 1
+                        _Rcv.Enqueue(Buf(i))
+                    Next
+                End SyncLock
             End SyncLock
             RaiseReceivedEvent()
 
@@ -246,7 +248,9 @@ Public Class SerialPort
 
             End If
 
-            _Rcv.Clear()
+            SyncLock _Rcv
+                _Rcv.Clear()
+            End SyncLock
             Return True
 
         Catch ex As Exception

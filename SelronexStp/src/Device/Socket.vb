@@ -46,9 +46,11 @@ Public Class Socket
                 If cnt > 0 Then
                     Array.Resize(Buf, cnt)
                     _NetStream.Read(Buf, 0, cnt)
-                    For i As Integer = 0 To cnt - 1
-                        _Rcv.Enqueue(Buf(i))
-                    Next
+                    SyncLock _Rcv
+                        For i As Integer = 0 To cnt - 1
+                            _Rcv.Enqueue(Buf(i))
+                        Next
+                    End SyncLock
                     ' Raised on the worker's thread, not the UI thread.
                     RaiseReceivedEvent()
                 End If
@@ -248,7 +250,9 @@ Public Class Socket
 
             End If
 
-            _Rcv.Clear()
+            SyncLock _Rcv
+                _Rcv.Clear()
+            End SyncLock
             Return True
 
         Catch ex As Exception
