@@ -297,6 +297,10 @@ Public Class MeasureTests
                          Dim same As Drawing.Color = hex.Style.BackColor
                          H8Ui.Call(frm, "SelectComparisonData", Stp.Eeprom.DataIndex.EepDir, True)
                          Assert.NotEqual(same, hex.Style.BackColor)
+
+                         ' the second record page lists its own addresses
+                         H8Ui.Call(frm, "UpdateIndicationListMain", 13)
+                         Assert.Equal("0680", map0(1, 0).Value)
                          frm.Close()
                      End Sub)
         End Using

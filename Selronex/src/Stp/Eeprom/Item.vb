@@ -67,7 +67,7 @@ Public Class Item
 				' &H0600..&H1EFF is &H1900 bytes, which is 100 blocks of 64 bytes. That is the
 				' same count as Event_Pointer's range 0..99 and Fail_Num's maximum of 100 in
 				' Info_0x05C0. Every block in this span gets the same RecordEx layout.
-				Case &H0600 To &H1EFF : Return Info_RecordEx(Address \ &H40 * &H40, Index)
+				Case &H0600 To &H1EFF : Return Info_RecordEx((Address \ &H40) * &H40, Index)
 				' &H1F00..&H1FBF is three 64-byte blocks, all of whose words are reserved.
 				Case &H1F00 To &H1FBF : Return Info_Reserved(Address \ &H40 * &H40, Index)
 				' The last block below &H2000 has its own table so that Index 31, offset &H1FFE,
