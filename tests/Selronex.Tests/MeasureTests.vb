@@ -298,9 +298,11 @@ Public Class MeasureTests
                          H8Ui.Call(frm, "SelectComparisonData", Stp.Eeprom.DataIndex.EepDir, True)
                          Assert.NotEqual(same, hex.Style.BackColor)
 
-                         ' the second record page lists its own addresses
+                         ' the second record page and the reserved page list their own addresses
                          H8Ui.Call(frm, "UpdateIndicationListMain", 13)
                          Assert.Equal("0680", map0(1, 0).Value)
+                         H8Ui.Call(frm, "UpdateIndicationListMain", 63)
+                         Assert.Equal("1F80", map0(1, 0).Value)
                          frm.Close()
                      End Sub)
         End Using

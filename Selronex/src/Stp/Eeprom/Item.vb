@@ -69,13 +69,13 @@ Public Class Item
 				' Info_0x05C0. Every block in this span gets the same RecordEx layout.
 				Case &H0600 To &H1EFF : Return Info_RecordEx((Address \ &H40) * &H40, Index)
 				' &H1F00..&H1FBF is three 64-byte blocks, all of whose words are reserved.
-				Case &H1F00 To &H1FBF : Return Info_Reserved(Address \ &H40 * &H40, Index)
+				Case &H1F00 To &H1FBF : Return Info_Reserved((Address \ &H40) * &H40, Index)
 				' The last block below &H2000 has its own table so that Index 31, offset &H1FFE,
 				' can carry EEPROM_Access_Check.
 				Case &H1FC0 To &H1FFF : Return Info_0x1FC0(&H1FC0, Index)
 				' Offsets at or above &H2000 are described as reserved rather than rejected, so a
 				' caller still gets a descriptor back.
-				Case Is >= &H2000 : Return Info_Reserved(Address \ &H40 * &H40, Index)
+				Case Is >= &H2000 : Return Info_Reserved((Address \ &H40) * &H40, Index)
 				' Returns an ItemInfo with only its default values: no name and no addresses set.
 				Case Else : Return New ItemInfo
 			End Select
