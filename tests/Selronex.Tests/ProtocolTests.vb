@@ -126,6 +126,30 @@ Public Class ProtocolTests
     End Sub
 
     <Fact>
+    Public Sub DspConfig_ReadGainsKeepTheAxesOfTheWrite()
+        ' Gains in frame order Xh, Xb, Yh, Yb, Z, then Z adjust and the four current offsets.
+        Const Data As String = "0100" & "0200" & "0300" & "0400" & "0500" & "0600" & "0007" & "0008" & "0009" & "000A"
+        Using Device As New Listener(Function(Command) If(Command = "?N", Answer(" N" & Data), New Byte() {ACK}))
+            Dim Stp As Application.Layer = NewLayer(Device)
+            Try
+                Stp.SendOnce(ProcessIndex.ReadDspConfig49)
+                Dim Dsp As [Char].DspConfig49 = Stp.Data.DspConfig49
+                Assert.True(Dsp.IsReadSucceeded, Stp.TransInfo)
+                Assert.Equal("0300", Dsp.Gain(Selronex.Stp.Item.Amb.Axis.Yh).Hex)
+                Assert.Equal(Data, Dsp.CombinedData)
+                ' The gains read, written back by axis, go out as they came in.
+                For Axis As Integer = 0 To 4
+                    Dsp.SetWriteParamGain(Axis, Dsp.Gain(Axis).Hex)
+                Next
+                Stp.SendOnce(ProcessIndex.WriteDspConfig49)
+                Assert.Equal(" N" & Data.Substring(0, 20), Device.Commands(1))
+            Finally
+                Stp.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NakAndNoAnswer_TakeTheirErrorPaths()
         Using Device As New Listener(Function(Command) If(Command = "?e", New Byte() {NAK}, Nothing))
             Dim Stp As Application.Layer = NewLayer(Device)

@@ -292,10 +292,12 @@ Namespace Protocol.Char
 
 			Dim pos As Integer = lenWrtCmd
 
-			' The reply is read in slot order 0 to 4 with no axis swap, unlike writes.
+			' The reply holds the gains in frame order, so its second and third go to _Gain(2)
+			' and _Gain(1): the same swap that SwitchAxisIndex makes for writes and CombinedData
+			' on output.
 			_Gain(0).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
-			_Gain(1).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
 			_Gain(2).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
+			_Gain(1).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
 			_Gain(3).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
 			_Gain(4).Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
 			_AdjZ.Set(Value.Substring(pos, Int16Item.Length), True) : pos += Int16Item.Length
