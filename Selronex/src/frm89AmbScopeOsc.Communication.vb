@@ -381,6 +381,12 @@ Partial Class frm89AmbScopeOsc
     Private Function PrepareComm(ByVal Index As ProcIndex, _
                                  Optional ByVal IsInterrupted As Boolean = False) As Boolean
         Select Case Index
+            Case ProcIndex.Init
+                ' The initial load takes the next polled run info; no scope data is read before a
+                ' run.
+                _Dialog.ProcIndex = Index
+                _Crnt.Initialized(ValueIndex.RunInfo) = False
+                _Crnt.Initialized(ValueIndex.ScopeData) = True
             Case ProcIndex.Wait
                 btnAbort.Enabled = True
                 _Dialog.ProcIndex = Index

@@ -259,6 +259,8 @@ Public Class AmbTests
                     Frm.Show()
                     Dim RunButton As Button = Ctl(Of Button)(Frm, "btnRun")
                     Assert.True(WaitFor(Function() RunButton.Enabled), "open")
+                    ' Opened while linked, the initial load ends without a failure message.
+                    Assert.NotEqual(Stp.UI.Defined.ColorFailureMessage, Ctl(Of ToolStripStatusLabel)(Frm, "tsslMsg").BackColor)
                     Dim Crnt As Object = Ctl(Of Object)(Frm, "_Crnt")
                     If Not Ctl(Of Boolean)(Crnt, "IsHandleUsed") Then Run(Frm, "tsmiOptHandle_Click", Nothing, EventArgs.Empty)
                     Ctl(Of ComboBox)(Frm, "cboSig0").SelectedIndex = 1
