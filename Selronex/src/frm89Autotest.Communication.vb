@@ -188,7 +188,7 @@ Partial Public Class frm89Autotest
                         _Dialog.Message = Stp.Defined.ShortMessage.InvalidOperation
                         EndCommProc(False)
                         Exit Sub
-                    Else
+                    ElseIf _Dialog.ProcIndex = ProcIndex.Init Then
                         ' During Init a NAK on the status read marks it settled and queues the
                         ' memory autotest read in its place. The step display is drawn only when
                         ' the status is unavailable.

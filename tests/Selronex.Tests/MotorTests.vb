@@ -62,6 +62,22 @@ Public Class MotorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Autotest_SingleStatusReadRefused_EndsAndEnablesTheControls()
+        Using Device As New StandIn("NAK 10110=", PumpIdTable)
+            RunLinked(Device,
+                Sub()
+                    Dim Frm As New frm89Autotest()
+                    Frm.Show()
+                    Dim Write As Button = Ctl(Of Button)(Frm, "btnWriteInit")
+                    Assert.True(WaitFor(Function() Write.Enabled), "open")
+                    Run(Frm, "BeginCommProc", Nested(Frm, "ProcIndex", "ReadAutoSt"))
+                    Assert.True(WaitFor(Function() Device.Received("?10110").Count = 2 AndAlso Write.Enabled), "status")
+                    Frm.Close()
+                End Sub)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Debug parameter snapshot and raw value monitor"
