@@ -1311,6 +1311,7 @@ Partial Public Class frm89MtrChart
             NewValue(12) = .MtrReserved(1).SignedDivided
             NewValue(13) = .MtrReserved(2).SignedDivided
             NewValue(14) = .MtrReserved(3).SignedDivided
+            NewValue(15) = .MtrReserved(4).SignedDivided
         End With
 
         For i As Integer = 0 To Def.ItemNum - 1

@@ -287,8 +287,8 @@ Public Class MotorTests
 
     <Fact>
     Public Sub MtrChart_TrendsTheMotorDriverValues()
-        ' Motor speed is word 49 of RunInfo89.
-        Using Device As New StandIn(RunInfo(New KeyValuePair(Of Integer, String)(49, "0064")))
+        ' Motor speed is word 49 of RunInfo89; word 64 is the fifth reserved word, the sixteenth item.
+        Using Device As New StandIn(RunInfo(New KeyValuePair(Of Integer, String)(49, "0064"), New KeyValuePair(Of Integer, String)(64, "0064")))
             RunLinked(Device,
                 Sub()
                     Dim Frm As New frm89MtrChart()
@@ -298,6 +298,7 @@ Public Class MotorTests
                     ' Column 5 is the maximum of each item over the chart.
                     Assert.True(WaitFor(Function() Analysis(5, 0).Value IsNot Nothing AndAlso CDbl(Analysis(5, 0).Value) > 0), Device.ToString())
                     Assert.Equal(0.0, CDbl(Analysis(5, 1).Value))
+                    Assert.True(CDbl(Analysis(5, 15).Value) > 0, Device.ToString())
                     Assert.NotNull(Ctl(Of PictureBox)(Frm, "picChart").Image)
                     Frm.Close()
                 End Sub)
