@@ -63,10 +63,17 @@ Partial Public Class frm89Protocol
             Case CommonIndex.Write
                 _IsProc(7) = True
 
-                ' Convert.ToInt32 throws on text that is not a whole number or that is out of the
-                ' Int32 range. This path therefore expects numeric text in both boxes.
-                GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamSetting(Convert.ToInt32(txt2ndSpdSet.Text))
-                GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamOption(Convert.ToInt32(txt2ndSpdOpt.Text))
+                ' Text in either box that is not a whole number in the Int32 range queues nothing,
+                ' so the flag, the controls and the cursor are restored at once.
+                Dim Setting As Integer, [Option] As Integer
+                If Not Integer.TryParse(txt2ndSpdSet.Text, Setting) OrElse Not Integer.TryParse(txt2ndSpdOpt.Text, [Option]) Then
+                    _IsProc(7) = False
+                    SetObjectEnabledSecondSpeedOption(True)
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
+                GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamSetting(Setting)
+                GlobalVariable._Stp.Data.SecondSpeedOption.SetWriteParamOption([Option])
                 GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSecondSpeedOption, False)
             ' The list path writes the same request as Write. It takes its values from the numeric
             ' box and the combo box instead of the free text boxes, so it uses the same flag 7.

@@ -677,10 +677,16 @@ Partial Public Class frm89Protocol
             Case CommonIndex.Write
                 ' write request
                 _IsProc(5) = True
-                ' Convert.ToInt32 throws FormatException on empty or non-numeric text and
-                ' OverflowException outside the Int32 range. Either one is raised before the frame
-                ' is queued.
-                GlobalVariable._Stp.Data.ProfibusAddress.SetWriteParamSetting(Convert.ToInt32(Me.txtProfAddr.Text))
+                ' Empty or non-numeric text, or a number outside the Int32 range, queues nothing, so
+                ' the flag, the controls and the cursor are restored at once.
+                Dim Setting As Integer
+                If Not Integer.TryParse(Me.txtProfAddr.Text, Setting) Then
+                    _IsProc(5) = False
+                    SetObjectEnabledProfAddr(True)
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
+                GlobalVariable._Stp.Data.ProfibusAddress.SetWriteParamSetting(Setting)
                 GlobalVariable._Stp.Enqueue(Protocol.ProcessIndex.WriteProfibusAddress, False)
             ' The List path sends the same write frame as Write, but it takes the address from
             ' nudProfAddr instead of the text box.

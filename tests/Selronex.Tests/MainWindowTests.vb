@@ -506,6 +506,11 @@ Public Class MainWindowTests
                                           Click(Panel, "btn2ndSpdR_Click")
                                           WaitFor(Function() Ctl(Panel, "lbl2ndSpdCrnt").Text = "5000", "2nd speed")
                                           Assert.Equal("Enable", Ctl(Panel, "lbl2ndSpdOpt").Text)
+                                          ' A write with its text boxes left empty queues nothing and leaves the group usable.
+                                          Click(Panel, "btn2ndSpdW_Click")
+                                          Assert.True(Ctl(Panel, "btn2ndSpdW").Enabled AndAlso Panel.Cursor = Cursors.Default)
+                                          Click(Panel, "btnProfAddrW_Click")
+                                          Assert.True(Ctl(Panel, "btnProfAddrW").Enabled AndAlso Panel.Cursor = Cursors.Default)
                                           ' Debug globals: a write before any read sends nothing (the blank labels
                                           ' would go out as 0000); after a read, unedited variables keep their values.
                                           Ctl(Panel, "txtDebugGlobal00").Text = "1234"
