@@ -174,8 +174,16 @@ Partial Public Class frm89Protocol
             Case CommonIndex.Write
                 _IsProc(9) = True
 
-                ' Like the second speed write, non-numeric text makes Convert.ToInt32 throw.
-                GlobalVariable._Stp.Data.SpeedSelection.SetWriteParamIndex(Convert.ToInt32(txtSpdSel.Text))
+                ' Like the second speed write, text that is not a whole number queues nothing and
+                ' restores the flag, the controls and the cursor at once.
+                Dim Selection As Integer
+                If Not Integer.TryParse(txtSpdSel.Text, Selection) Then
+                    _IsProc(9) = False
+                    SetObjectEnabledSpeedSelection(True)
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
+                GlobalVariable._Stp.Data.SpeedSelection.SetWriteParamIndex(Selection)
                 GlobalVariable._Stp.Enqueue(ProcessIndex.WriteSpeedSelection, False)
             Case CommonIndex.List
                 _IsProc(9) = True

@@ -511,6 +511,8 @@ Public Class MainWindowTests
                                           Assert.True(Ctl(Panel, "btn2ndSpdW").Enabled AndAlso Panel.Cursor = Cursors.Default)
                                           Click(Panel, "btnProfAddrW_Click")
                                           Assert.True(Ctl(Panel, "btnProfAddrW").Enabled AndAlso Panel.Cursor = Cursors.Default)
+                                          Click(Panel, "btnSpdSelW_Click")
+                                          Assert.True(Ctl(Panel, "btnSpdSelW").Enabled AndAlso Panel.Cursor = Cursors.Default)
                                           ' Debug globals: a write before any read sends nothing (the blank labels
                                           ' would go out as 0000); after a read, unedited variables keep their values.
                                           Ctl(Panel, "txtDebugGlobal00").Text = "1234"
