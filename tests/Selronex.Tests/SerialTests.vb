@@ -164,7 +164,7 @@ Public Class SerialTests
                    Dim T As New System.Windows.Forms.Timer With {.Interval = 20}
                    Dim Watch As Stopwatch = Stopwatch.StartNew
                    AddHandler T.Tick, Sub()
-                                          If Device.Lines("<- [ID 03] ?m").Count < 2 AndAlso Watch.ElapsedMilliseconds < 15000 Then Return
+                                          If (Device.Lines("<- [ID 03] ?m").Count < 2 OrElse Not CType(Member(F, "lblLcdUp"), Label).Text.StartsWith("NORMAL")) AndAlso Watch.ElapsedMilliseconds < 15000 Then Return
                                           T.Stop()
                                           Seen = CType(Member(F, "lblLcdUp"), Label).Text & "|" & CType(Member(F, "btnLink"), Button).Text
                                           Click(F, "btnLink_Click")
